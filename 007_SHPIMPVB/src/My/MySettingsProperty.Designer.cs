@@ -1,0 +1,16 @@
+namespace SHPIMPVB.My {
+    
+    
+    [global::Microsoft.VisualBasic.HideModuleNameAttribute()]
+    [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
+    [global::System.Runtime.CompilerServices.CompilerGeneratedAttribute()]
+    internal sealed class MySettingsProperty {
+        
+        [global::System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")]
+        internal static global::SHPIMPVB.My.MySettings Settings {
+            get {
+                return global::SHPIMPVB.My.MySettings.Default;
+            }
+        }
+    }
+}

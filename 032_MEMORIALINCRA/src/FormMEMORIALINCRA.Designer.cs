@@ -1,0 +1,78 @@
+namespace MEMORIALINCRA
+{
+	public partial class FormMEMORIALINCRA : System.Windows.Forms.Form
+	{
+		[global::System.Diagnostics.DebuggerNonUserCode]
+		public FormMEMORIALINCRA()
+		{
+			base.Load += new System.EventHandler(this.FormMEMORIALINCRA_Load);
+			base.Resize += new System.EventHandler(this.FormMEMORIALINCRA_Resize);
+			FRM = new MEMORIALINCRA.FORMBD();
+			PI = 3.14159265358979;
+			XVERTICE = new string[100000];
+			XPONTO = new string[100000];
+			XDISTANCIA = new string[100000];
+			XAZIMUTE = new string[100000];
+			XCOORDX = new string[100000];
+			XCOORDY = new string[100000];
+			XCOORDZ = new string[100000];
+			XSGX = new string[100000];
+			XSGY = new string[100000];
+			XSGZ = new string[100000];
+			XSITUACAO = new string[100000];
+			XCONFRONTA = new string[100000];
+			XFESCALA = new string[100000];
+			XLATITUDE = new string[100000];
+			XLONGITUDE = new string[100000];
+			XRAIO = new string[100000];
+			XCOMP = new string[100000];
+			XHANDLE = new string[100000];
+			XCOORDTLX = new string[10000];
+			XCOORDTLY = new string[10000];
+			XCOORDTLZ = new string[10000];
+			XLATDEC = new string[10000];
+			XLONDEC = new string[10000];
+			XDISTUTM = new string[10000];
+			XDISTTL = new string[10000];
+			XAZMUTM = new string[10000];
+			XAZMTL = new string[10000];
+			XMETPOS = new string[10000];
+			XTIPLIM = new string[10000];
+			XCNS = new string[10000];
+			XMATR = new string[10000];
+			XDADOSPDF = new string[10000];
+			XLPONTO = new string[5];
+			XLSITUA = new string[6];
+			XLCONFRO = new string[5];
+			XLSITUAX = new string[6];
+			XLCONFROX = new string[5];
+			XLMC = new string[8];
+			XLHE = new string[2];
+			XLCC = new string[6];
+			XLESC = new string[20];
+			XLFOR = new string[10];
+			XLDATUM = new string[4];
+			XLNCDA = new string[6];
+			XLNCDD = new string[5];
+			XLNCDC = new string[13];
+			XLNCDG = new string[13];
+			XLNCDS = new string[5];
+			XFLAGNORMAU = 0;
+			XFLAGNORMAS = 0;
+			this.doc = Gssoft.Gscad.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument;
+			this.ed = this.doc.Editor;
+			this.InitializeComponent();
+		}
+
+		[global::System.Diagnostics.DebuggerNonUserCode]
+		protected override void Dispose(bool Disposing)
+		{
+			bool flag = Disposing && this.components != null;
+			if (flag)
+			{
+				this.components.Dispose();
+			}
+			base.Dispose(Disposing);
+		}
+	}
+}

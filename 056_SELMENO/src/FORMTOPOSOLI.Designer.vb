@@ -1,0 +1,86 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Class FormTOPOSOLI
+    Inherits System.Windows.Forms.Form
+
+    'Descartar substituições de formulário para limpar a lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Exigido pelo Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'OBSERVAÇÃO: o procedimento a seguir é exigido pelo Windows Form Designer
+    'Pode ser modificado usando o Windows Form Designer.  
+    'Não o modifique usando o editor de códigos.
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FormTOPOSOLI))
+        Me.LBLCONFIGURA = New System.Windows.Forms.Label()
+        Me.PictureBox1 = New System.Windows.Forms.PictureBox()
+        Me.BTOK = New System.Windows.Forms.Button()
+        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'LBLCONFIGURA
+        '
+        Me.LBLCONFIGURA.BackColor = System.Drawing.SystemColors.HighlightText
+        Me.LBLCONFIGURA.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.LBLCONFIGURA.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LBLCONFIGURA.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LBLCONFIGURA.ForeColor = System.Drawing.Color.Maroon
+        Me.LBLCONFIGURA.Location = New System.Drawing.Point(9, 12)
+        Me.LBLCONFIGURA.Name = "LBLCONFIGURA"
+        Me.LBLCONFIGURA.Size = New System.Drawing.Size(582, 234)
+        Me.LBLCONFIGURA.TabIndex = 10
+        Me.LBLCONFIGURA.Text = resources.GetString("LBLCONFIGURA.Text")
+        Me.LBLCONFIGURA.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'PictureBox1
+        '
+        Me.PictureBox1.Image = CType(resources.GetObject("PictureBox1.Image"), System.Drawing.Image)
+        Me.PictureBox1.Location = New System.Drawing.Point(364, 12)
+        Me.PictureBox1.Name = "PictureBox1"
+        Me.PictureBox1.Size = New System.Drawing.Size(603, 563)
+        Me.PictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
+        Me.PictureBox1.TabIndex = 11
+        Me.PictureBox1.TabStop = False
+        '
+        'BTOK
+        '
+        Me.BTOK.BackColor = System.Drawing.Color.Aqua
+        Me.BTOK.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.BTOK.Font = New System.Drawing.Font("Microsoft Sans Serif", 19.8!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BTOK.Location = New System.Drawing.Point(364, 587)
+        Me.BTOK.Name = "BTOK"
+        Me.BTOK.Size = New System.Drawing.Size(171, 60)
+        Me.BTOK.TabIndex = 9
+        Me.BTOK.Text = "OK"
+        Me.BTOK.UseVisualStyleBackColor = False
+        '
+        'FormTOPOSOLI
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(8.0!, 16.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(971, 659)
+        Me.Controls.Add(Me.LBLCONFIGURA)
+        Me.Controls.Add(Me.PictureBox1)
+        Me.Controls.Add(Me.BTOK)
+        Me.Name = "FormTOPOSOLI"
+        Me.Text = "FormTOPOSOLI"
+        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+
+    Friend WithEvents LBLCONFIGURA As Label
+    Friend WithEvents PictureBox1 As PictureBox
+    Friend WithEvents BTOK As Button
+End Class
