@@ -205,6 +205,27 @@ Partial Friend Class FormSONDAGEM
         TXTCA3S.Text = GOLPES(I, 7)
 
     End Sub
+    Private Sub LBMATERIAL_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LBMATERIAL.SelectedIndexChanged
+        ' Same as LBGOLPES: ILBM is 0-based, MATERIAL rows 1-based. The combo index comes back
+        ' from the short name in columns 3-6.
+        ILBM = LBMATERIAL.SelectedIndex
+        I = ILBM + 1
+        If ILBM > -1 Then
+            TXTPROF1S.Text = MATERIAL(I, 1)
+            TXTPROF2S.Text = MATERIAL(I, 2)
+            ComboBox1.SelectedIndex = SUBIMATERIAL(MATERIAL(I, 3))
+            ComboBox2.SelectedIndex = SUBIMATERIAL(MATERIAL(I, 4))
+            ComboBox3.SelectedIndex = SUBIMATERIAL(MATERIAL(I, 5))
+            ComboBox4.SelectedIndex = SUBIMATERIAL(MATERIAL(I, 6))
+            If FLAGGEO = True Then
+                TXTTEXTO1.Text = MATERIAL(I, 7)
+                TXTTEXTO2.Text = MATERIAL(I, 8)
+                TXTTEXTO3.Text = MATERIAL(I, 9)
+            Else
+                TXTTEXTO.Text = MATERIAL(I, 7)
+            End If
+        End If
+    End Sub
     Private Sub SONDAGEM_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
         ' The calling program passes its paths through these AutoCAD user string variables.
@@ -486,9 +507,13 @@ Partial Friend Class FormSONDAGEM
                 CA3 = MATERIAL(I, 7)
 
                 ' Columns 1 to 6 go on one line and column 7 on its own line, so each layer takes
-                ' two lines.
+                ' two lines (four in the BELSANEX layout, whose columns 8 and 9 follow).
                 PrintLine(2, GO0 & GO1 & CA1 & GO2 & CA2 & GO3)
                 PrintLine(2, CA3)
+                If FLAGGEO = True Then
+                    PrintLine(2, MATERIAL(I, 8))
+                    PrintLine(2, MATERIAL(I, 9))
+                End If
 
 
             Next
@@ -511,6 +536,109 @@ Partial Friend Class FormSONDAGEM
             MsgBox("Nenhum arquivo foi escolhido ou o procedimento foi cancelado pelo usuário.", MsgBoxStyle.Information, "Arquivo não definido")
         End If
 
+    End Sub
+    Private Sub CMDABRIRDADOS_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMDABRIRDADOS.Click
+        Dim V, W() As String
+
+        If FLAGSALVAR = True Then
+            If MsgBox("Deseja SALVAR ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Aviso") = MsgBoxResult.Yes Then
+                CMDSALVARDADOS_Click(CMDSALVARDADOS, New System.EventArgs())
+            End If
+        End If
+
+        With OpenFileDialog1
+            .Title = "Selecione Arquivo de Sondagem..."
+            .Filter = "Arquivo de Sondagem (*.txt) |*.txt"
+            .FileName = ""
+            If .ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
+            XARQTXT = .FileName
+        End With
+
+        ' Reads back the layout CMDSALVARDADOS writes: 20 header lines whose value starts at
+        ' column 25, the row count, NG rows, the layer count line, then the layers.
+        FileOpen(2, XARQTXT, OpenMode.Input)
+        For I = 1 To 20
+            LINHA(I) = Mid(LineInput(2), 25)
+        Next
+        TXTREFE.Text = LINHA(1)
+        TXTCLIE.Text = LINHA(2)
+        TXTENDR.Text = LINHA(3)
+        TXTBCES.Text = LINHA(4)
+        For J = 0 To UBound(TIPOREL)
+            If TIPOREL(J) = LINHA(5) Then ComboBox0.SelectedIndex = J
+        Next
+        TXTNFUR.Text = LINHA(6)
+        K = InStr(LINHA(7), "-")
+        TXTDIMA.Text = Mid(LINHA(7), 1, K - 1)
+        TXTDTMA.Text = Mid(LINHA(7), K + 1)
+        TXTCOT1.Text = LINHA(8)
+        TXTENGE.Text = LINHA(9)
+        TXTNAIN.Text = Trim(Mid(LINHA(10), 1, 10))
+        TXTNAINDH.Text = Trim(Mid(LINHA(10), 11, 20))
+        TXTNAFI.Text = Trim(Mid(LINHA(11), 1, 10))
+        TXTNAFIDH.Text = Trim(Mid(LINHA(11), 11, 20))
+        TXTDENU.Text = LINHA(12)
+        TXTDEST.Text = LINHA(13)
+        TXTELC1.Text = Trim(Mid(LINHA(14), 1, 5))
+        TXTELC2.Text = Trim(Mid(LINHA(14), 6, 5))
+        TXTELC3.Text = Trim(Mid(LINHA(14), 11, 5))
+        TXTDATAFS.Text = LINHA(15)
+        TXTHOFS1.Text = Trim(Mid(LINHA(16), 1, 5)) : TXTNAFS1.Text = Trim(Mid(LINHA(16), 6, 5))
+        TXTHOFS2.Text = Trim(Mid(LINHA(17), 1, 5)) : TXTNAFS2.Text = Trim(Mid(LINHA(17), 6, 5))
+        TXTHOFS3.Text = Trim(Mid(LINHA(18), 1, 5)) : TXTNAFS3.Text = Trim(Mid(LINHA(18), 6, 5))
+        TXTHOFS4.Text = Trim(Mid(LINHA(19), 1, 5)) : TXTNAFS4.Text = Trim(Mid(LINHA(19), 6, 5))
+        TXTCOMEN.Text = LINHA(20)
+
+        ' A blow row is the depth and then one "gg/cc" token a pair; pairs 2 and 3 are absent
+        ' when they were empty.
+        NG = Val(LineInput(2))
+        For I = 1 To NG
+            W = LineInput(2).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+            For J = 1 To 7
+                GOLPES(I, J) = ""
+            Next
+            GOLPES(I, 1) = W(0)
+            For J = 1 To UBound(W)
+                V = W(J)
+                GOLPES(I, 2 * J) = Mid(V, 1, InStr(V, "/") - 1)
+                GOLPES(I, 2 * J + 1) = Mid(V, InStr(V, "/") + 1)
+            Next
+        Next
+
+        ' A layer line is the two depths and the four short names; the bottom depth may be
+        ' empty. The long names come back from the short ones.
+        NM = Val(LineInput(2))
+        For I = 1 To NM
+            W = LineInput(2).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+            For J = 1 To 16
+                MATERIAL(I, J) = ""
+            Next
+            MATERIAL(I, 1) = W(0)
+            If UBound(W) = 5 Then MATERIAL(I, 2) = W(1)
+            For J = 3 To 6
+                MATERIAL(I, J) = W(UBound(W) + J - 6)
+                MATERIAL(I, J + 10) = SUBMATERIAL(MATERIAL(I, J))
+            Next
+            MATERIAL(I, 7) = LineInput(2)
+            If FLAGGEO = True Then
+                MATERIAL(I, 8) = LineInput(2)
+                MATERIAL(I, 9) = LineInput(2)
+            End If
+        Next
+        FileClose(2)
+
+        LBGOLPES.Items.Clear()
+        For I = 1 To NG
+            LBGOLPES.Items.Add(GOLPES(I, 1) & "    " & GOLPES(I, 2) & "    " & GOLPES(I, 3) & "       " & GOLPES(I, 4) & "    " & GOLPES(I, 5) & "        " & GOLPES(I, 6) & "    " & GOLPES(I, 7))
+        Next
+        Call SUBLBMATERIAL()
+        ILB = -1 : ILBM = -1
+
+        FRMSONDAGEM.Text = XARQTXT
+        Text = XNOME + " * BOLETIM DE SONDAGEM"
+
+        ' Last, because every TextChanged handler above marked the form unsaved.
+        FLAGSALVAR = False
     End Sub
     Private Sub CMDDESENHAR_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMDDESENHAR.Click
 

@@ -12,8 +12,21 @@ Partial Friend Class FormSONDAGEM
     Dim I, NM As Short
     Dim XARQREF As String
     Dim XFLAGVERIFICA As Boolean
-    Dim MATERIAL(,) As String
-    Dim LMC(), LMN() As String
+    Dim MATERIAL(999, 16) As String
+    Dim LMC(10), LMN(10) As String
+    Dim MATERIALV(999, 16), GOLPES(999, 7), GOLPESV(999, 7) As String
+    Dim J, K, NG As Short
+    Dim ILB, ILBM, ILM1, ILM2, ILM3, ILM4 As Integer
+    Dim FLAGSALVAR, FLAGINS, FLAGGEO As Boolean
+    Dim TXT, TXTHT1, TXTHT2, TXTHT3, TXTHT4 As String
+    Dim XARQDAT, XARQTXT, XNOME As String
+    Dim XTIPO As Short
+    Dim LI(20), LINHA(20) As String
+    ''' <summary>
+    ''' Report models offered by ComboBox0 ("Modelo Relatorio"); the chosen one is saved on line 5 of
+    ''' the log and handed to the drawing program in USERS5.
+    ''' </summary>
+    Dim TIPOREL() As String = {"MODELO-1", "MODELO-2"}
 
     Public WithEvents TXTCLIE As TextBox
     Public WithEvents TXTREFE As TextBox

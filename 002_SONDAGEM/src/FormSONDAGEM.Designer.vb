@@ -1,4 +1,4 @@
-Partial Class FormSONDAGEM
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Class FormSONDAGEM
     Inherits System.Windows.Forms.Form
 
     Public WithEvents TXTPROF2S As System.Windows.Forms.TextBox
@@ -45,4 +45,59 @@ Partial Class FormSONDAGEM
     Public WithEvents CMDSALVARDADOS As System.Windows.Forms.Button
     Public WithEvents CMDABRIRDADOS As System.Windows.Forms.Button
     Public WithEvents Frame4 As System.Windows.Forms.GroupBox
+    <System.Diagnostics.DebuggerNonUserCode()> Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+    <System.Diagnostics.DebuggerNonUserCode()> Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)
+        If Disposing AndAlso components IsNot Nothing Then components.Dispose()
+        MyBase.Dispose(Disposing)
+    End Sub
+    Private components As System.ComponentModel.IContainer
+    Public WithEvents CMDFR1 As System.Windows.Forms.Button
+    Public WithEvents CMDFR2 As System.Windows.Forms.Button
+    Public WithEvents CMDFR3 As System.Windows.Forms.Button
+    Public WithEvents FRMSONDAGEM As System.Windows.Forms.GroupBox
+    Public WithEvents Frame1 As System.Windows.Forms.GroupBox
+    Public WithEvents Frame6 As System.Windows.Forms.GroupBox
+    Public WithEvents Frame7 As System.Windows.Forms.GroupBox
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents Label3 As System.Windows.Forms.Label
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Public WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents Label7 As System.Windows.Forms.Label
+    Public WithEvents Label24 As System.Windows.Forms.Label
+    Public WithEvents Label33 As System.Windows.Forms.Label
+    Public WithEvents Label44 As System.Windows.Forms.Label
+    Public WithEvents Label45 As System.Windows.Forms.Label
+    Public WithEvents Label46 As System.Windows.Forms.Label
+    Public WithEvents Label47 As System.Windows.Forms.Label
+    Public WithEvents Label48 As System.Windows.Forms.Label
+    Public WithEvents Label49 As System.Windows.Forms.Label
+    Public WithEvents Label50 As System.Windows.Forms.Label
+    Public WithEvents Label54 As System.Windows.Forms.Label
+    Public WithEvents Label55 As System.Windows.Forms.Label
+    Public WithEvents Label56 As System.Windows.Forms.Label
+    Public WithEvents Label57 As System.Windows.Forms.Label
+    Public WithEvents Label58 As System.Windows.Forms.Label
+    Public WithEvents Label59 As System.Windows.Forms.Label
+    Public WithEvents Label60 As System.Windows.Forms.Label
+    Public WithEvents Label61 As System.Windows.Forms.Label
+    Public WithEvents Label62 As System.Windows.Forms.Label
+    Public WithEvents Label63 As System.Windows.Forms.Label
+    Public WithEvents TXTPROF1S As System.Windows.Forms.TextBox
+    Public WithEvents TXTELC1 As System.Windows.Forms.TextBox
+    Public WithEvents TXTELC2 As System.Windows.Forms.TextBox
+    Public WithEvents TXTELC3 As System.Windows.Forms.TextBox
+    Public WithEvents TXTDATAFS As System.Windows.Forms.TextBox
+    Public WithEvents TXTHOFS1 As System.Windows.Forms.TextBox
+    Public WithEvents TXTHOFS2 As System.Windows.Forms.TextBox
+    Public WithEvents TXTHOFS3 As System.Windows.Forms.TextBox
+    Public WithEvents TXTHOFS4 As System.Windows.Forms.TextBox
+    Public WithEvents TXTNAFS1 As System.Windows.Forms.TextBox
+    Public WithEvents TXTNAFS2 As System.Windows.Forms.TextBox
+    Public WithEvents TXTNAFS3 As System.Windows.Forms.TextBox
+    Public WithEvents TXTNAFS4 As System.Windows.Forms.TextBox
+    Public WithEvents ToolTip1 As System.Windows.Forms.ToolTip
 End Class

@@ -398,7 +398,7 @@ Partial Friend Class FormSONDAGEM
         ILM1 = ComboBox1.SelectedIndex
         If ILM1 > -1 Then TXTHT1 = LMN(ILM1)
     End Sub
-    Private Sub COMBOBOX1_Exit(ByVal Cancel As Boolean)
+    Private Sub COMBOBOX1_Exit() Handles ComboBox1.Leave
         If ComboBox2.Text = "" Then ComboBox2.SelectedIndex = 0
 
     End Sub
@@ -406,14 +406,14 @@ Partial Friend Class FormSONDAGEM
         ILM2 = ComboBox2.SelectedIndex
         If ILM2 > -1 Then TXTHT2 = LMN(ILM2)
     End Sub
-    Private Sub COMBOBOX2_Exit(ByVal Cancel As Boolean)
+    Private Sub COMBOBOX2_Exit() Handles ComboBox2.Leave
         If ComboBox3.Text = "" Then ComboBox3.SelectedIndex = 0
     End Sub
     Private Sub ComboBox3_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ComboBox3.TextChanged
         ILM3 = ComboBox3.SelectedIndex
         If ILM3 > -1 Then TXTHT3 = LMN(ILM3)
     End Sub
-    Private Sub COMBOBOX3_Exit(ByVal Cancel As Boolean)
+    Private Sub COMBOBOX3_Exit() Handles ComboBox3.Leave
         If ComboBox4.Text = "" Then ComboBox4.SelectedIndex = 0
     End Sub
     Private Sub ComboBox4_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ComboBox4.TextChanged

@@ -30,18 +30,18 @@ Public Class ClassMEMORIAL
         Dim nResbuf = rbfArgs.AsArray
         ' Needs two arguments: install folder first, then the model file. If fewer are passed, the
         ' exception is raised outside the Try, so it reaches AutoCAD instead of returning 0.
-        XDRV = CType(nResbuf.GetValue(0), TypedValue).Value
-        XARQMOD = CType(nResbuf.GetValue(1), TypedValue).Value
+        Drive = CType(nResbuf.GetValue(0), TypedValue).Value
+        ModelFileName = CType(nResbuf.GetValue(1), TypedValue).Value
 
         Try
-            ' The name is joined with a leading backslash, so XDRV must not end in one.
-            Dim programa As String = XDRV + "\MEMORIAL-MODELO.exe"
+            ' The name is joined with a leading backslash, so Drive must not end in one.
+            Dim programa As String = Drive + "\MEMORIAL-MODELO.exe"
 
             Dim processInfo As New ProcessStartInfo
             processInfo.FileName = programa
             ' Each argument is quoted so that paths with spaces stay one argument, e.g. "LOTEURB"
             ' "C:\Modelos\a b.dwt".
-            LINHA = Chr(34) & "LOTEURB" & Chr(34) & " " & Chr(34) & XARQMOD & Chr(34)
+            LINHA = Chr(34) & "LOTEURB" & Chr(34) & " " & Chr(34) & ModelFileName & Chr(34)
             processInfo.Arguments = LINHA
             processInfo.CreateNoWindow = False
             processInfo.WindowStyle = ProcessWindowStyle.Hidden
@@ -68,15 +68,15 @@ Public Class ClassMEMORIAL
         Dim nResbuf = rbfArgs.AsArray
         ' Needs three arguments: install folder, then the document and spreadsheet paths, passed
         ' to the helper in that order.
-        XDRV = CType(nResbuf.GetValue(0), TypedValue).Value
+        Drive = CType(nResbuf.GetValue(0), TypedValue).Value
         XMODDOC = CType(nResbuf.GetValue(1), TypedValue).Value
-        XMODXLS = CType(nResbuf.GetValue(2), TypedValue).Value
+        SpreadsheetModel = CType(nResbuf.GetValue(2), TypedValue).Value
 
         Try
-            Dim programa As String = XDRV + "\5MEMORIAL-MODELO-DOC.EXE"
+            Dim programa As String = Drive + "\5MEMORIAL-MODELO-DOC.EXE"
             Dim processInfo As New ProcessStartInfo
             processInfo.FileName = programa
-            LINHA = Chr(34) & XMODDOC & Chr(34) & " " & Chr(34) & XMODXLS & Chr(34)
+            LINHA = Chr(34) & XMODDOC & Chr(34) & " " & Chr(34) & SpreadsheetModel & Chr(34)
             processInfo.Arguments = LINHA
             processInfo.CreateNoWindow = False
             processInfo.WindowStyle = ProcessWindowStyle.Hidden
@@ -99,15 +99,15 @@ Public Class ClassMEMORIAL
 
         Dim nResbuf = rbfArgs.AsArray
         ' Same arguments as FCMLUMODELODOC, but a different helper is run.
-        XDRV = CType(nResbuf.GetValue(0), TypedValue).Value
+        Drive = CType(nResbuf.GetValue(0), TypedValue).Value
         XMODDOC = CType(nResbuf.GetValue(1), TypedValue).Value
-        XMODXLS = CType(nResbuf.GetValue(2), TypedValue).Value
+        SpreadsheetModel = CType(nResbuf.GetValue(2), TypedValue).Value
 
         Try
-            Dim programa As String = XDRV + "\5MEMORIAL-MODELO-DOCXRTF.exe"
+            Dim programa As String = Drive + "\5MEMORIAL-MODELO-DOCXRTF.exe"
             Dim processInfo As New ProcessStartInfo
             processInfo.FileName = programa
-            LINHA = Chr(34) & XMODDOC & Chr(34) & " " & Chr(34) & XMODXLS & Chr(34)
+            LINHA = Chr(34) & XMODDOC & Chr(34) & " " & Chr(34) & SpreadsheetModel & Chr(34)
             processInfo.Arguments = LINHA
             processInfo.CreateNoWindow = False
             processInfo.WindowStyle = ProcessWindowStyle.Hidden

@@ -332,7 +332,9 @@ namespace SHPIMPVB
                     try
                     {
                         string cp = File.ReadAllText(cpgPath).Trim();
-                        dbfEncoding = Encoding.GetEncoding(cp);
+                        // A code page number ("1252", "ANSI 1252") is not an encoding name.
+                        var num = System.Text.RegularExpressions.Regex.Match(cp, @"^(?:ANSI\s*)?(\d+)$", System.Text.RegularExpressions.RegexOptions.IgnoreCase);
+                        dbfEncoding = num.Success ? Encoding.GetEncoding(int.Parse(num.Groups[1].Value)) : Encoding.GetEncoding(cp);
                     }
                     catch { }
                 }

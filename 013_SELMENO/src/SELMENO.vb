@@ -13,8 +13,18 @@ Imports Newtonsoft.Json.Linq
 Partial Public Class SELMENO
     Implements IExtensionApplication
 
-    Private Declare Ansi Function GetVolumeInformation Lib "kernel32" Alias "GetVolumeInformationA" (ByVal lpRootPathName As String, ByVal lpVolumeNameBuffer As String, ByVal nVolumeNameSize As Integer, ByRef lpVolumeSerialNumber As Integer, ByRef lpMaximumComponentLength As Integer, ByRef lpFileSystemFlags As Integer, ByVal lpFileSystemNameBuffer As String, ByVal nFileSystemNameSize As Integer) As Integer
+    Private Declare Ansi Function GetVolumeInformationA Lib "kernel32" Alias "GetVolumeInformationA" (ByVal lpRootPathName As String, ByVal lpVolumeNameBuffer As String, ByVal nVolumeNameSize As Integer, ByRef lpVolumeSerialNumber As Integer, ByRef lpMaximumComponentLength As Integer, ByRef lpFileSystemFlags As Integer, ByVal lpFileSystemNameBuffer As String, ByVal nFileSystemNameSize As Integer) As Integer
+    ' Fora do Windows nao ha kernel32: a chamada falha como a API falha (retorno 0).
+    Private Function GetVolumeInformation(ByVal lpRootPathName As String, ByVal lpVolumeNameBuffer As String, ByVal nVolumeNameSize As Integer, ByRef lpVolumeSerialNumber As Integer, ByRef lpMaximumComponentLength As Integer, ByRef lpFileSystemFlags As Integer, ByVal lpFileSystemNameBuffer As String, ByVal nFileSystemNameSize As Integer) As Integer
+        Try
+            Return GetVolumeInformationA(lpRootPathName, lpVolumeNameBuffer, nVolumeNameSize, lpVolumeSerialNumber, lpMaximumComponentLength, lpFileSystemFlags, lpFileSystemNameBuffer, nFileSystemNameSize)
+        Catch ex As DllNotFoundException
+            Return 0
+        End Try
+    End Function
     Private Declare Ansi Function SetVolumeLabel Lib "kernel32" Alias "SetVolumeLabelA" (ByVal lpRootPathName As String, ByVal lpVolumeName As String) As Long
+
+    Public Shared MF_ResultCode As Integer
 
     Private Sub Initialize() Implements IExtensionApplication.Initialize
     End Sub
@@ -25,6 +35,8 @@ Partial Public Class SELMENO
     ' ============================================================
     '   Arquivo local de controle TC2K
     ' ============================================================
+    ' Pasta do arquivo: %ProgramData%\Valnero (C:\ProgramData\Valnero no Windows).
+    Private Shared ReadOnly XPASTATC2K As String = Path.Combine(If(Environment.GetEnvironmentVariable("ProgramData"), "C:\ProgramData"), "Valnero")
     <LispFunction("VALNEROTC2KGRAVA")>
     Public Function VALNEROTC2KGRAVA(ByVal rbfArgs As ResultBuffer) As ResultBuffer
         Dim arglist As Array = rbfArgs.AsArray()
@@ -34,14 +46,14 @@ Partial Public Class SELMENO
         Dim XRET As ResultBuffer
 
         XID = CType(arglist.GetValue(0), TypedValue).Value.ToString().Trim()
-        XARQ = "C:\ProgramData\Valnero\TC2K-" & XID & ".DAT"
+        XARQ = Path.Combine(XPASTATC2K, "TC2K-" & XID & ".DAT")
         XMAQUINA = Environment.MachineName
         XHOJE = DateTime.Now.ToString("yyMMdd")
         XCOD = 0
         XMSG = "OK"
 
         Try
-            Directory.CreateDirectory("C:\ProgramData\Valnero")
+            Directory.CreateDirectory(XPASTATC2K)
             If File.Exists(XARQ) Then
                 XCOD = 2
                 XMSG = "JA-EXISTE"
@@ -54,7 +66,7 @@ Partial Public Class SELMENO
                 XCOD = 1
                 XMSG = "CRIADO"
             End If
-        Catch ex As Gssoft.Gscad.Runtime.Exception
+        Catch ex As System.Exception
             XCOD = 0
             XMSG = "ERRO:" & ex.Message
         End Try
@@ -77,7 +89,7 @@ Partial Public Class SELMENO
         Dim XRET As ResultBuffer
 
         XID = CType(arglist.GetValue(0), TypedValue).Value.ToString().Trim()
-        XARQ = "C:\ProgramData\Valnero\TC2K-" & XID & ".DAT"
+        XARQ = Path.Combine(XPASTATC2K, "TC2K-" & XID & ".DAT")
         XMAQUINA = Environment.MachineName
         XHOJE = DateTime.Now.ToString("yyMMdd")
         XCOD = 0
@@ -126,7 +138,7 @@ Partial Public Class SELMENO
                 XUDATA = XUDATAARQ
                 XSTATUS = If(XCOD = 9, XSTATUS, "OK")
             End If
-        Catch ex As Gssoft.Gscad.Runtime.Exception
+        Catch ex As System.Exception
             XCOD = 0
             XSTATUS = "ERRO:" & ex.Message
         End Try
@@ -153,14 +165,14 @@ Partial Public Class SELMENO
 
         XID = CType(arglist.GetValue(0), TypedValue).Value.ToString().Trim()
         XDIAS = CInt(CType(arglist.GetValue(1), TypedValue).Value)
-        XARQ = "C:\ProgramData\Valnero\TC2K-" & XID & ".DAT"
+        XARQ = Path.Combine(XPASTATC2K, "TC2K-" & XID & ".DAT")
         XMAQUINA = Environment.MachineName
         XHOJE = DateTime.Now.ToString("yyMMdd")
         XCOD = 0
         XMSG = "OK"
 
         Try
-            Directory.CreateDirectory("C:\ProgramData\Valnero")
+            Directory.CreateDirectory(XPASTATC2K)
             If File.Exists(XARQ) Then File.SetAttributes(XARQ, FileAttributes.Normal)
             Dim XHASH As String = GerarHashTC2K(XMAQUINA & XHOJE & XDIAS.ToString() & "<TC2K-SALT>")
             Dim XLINHAS As String() = {"CNAME=" & XMAQUINA, "NDATA=" & XHOJE, "UDATA=" & XHOJE, "TOTD=" & XDIAS.ToString(), "STATUS=TESTE", "HASH=" & XHASH}
@@ -168,7 +180,7 @@ Partial Public Class SELMENO
             File.SetAttributes(XARQ, FileAttributes.Hidden Or FileAttributes.System)
             XCOD = 1
             XMSG = "TESTE-" & XDIAS.ToString() & "-DIAS"
-        Catch ex As Gssoft.Gscad.Runtime.Exception
+        Catch ex As System.Exception
             XCOD = 0
             XMSG = "ERRO:" & ex.Message
         End Try
@@ -223,6 +235,26 @@ Partial Public Class SELMENO
                     Dim XFRM23 As New FormMSG23()
                     Gssoft.Gscad.ApplicationServices.Application.ShowModalDialog(XFRM23)
                     XFRM23.Close()
+                Case 0
+                    Dim XFRM0 As New FormMSG0()
+                    Gssoft.Gscad.ApplicationServices.Application.ShowModalDialog(XFRM0)
+                    XFRM0.Close()
+                Case 1
+                    Dim XFRM1 As New FormMSG1()
+                    Gssoft.Gscad.ApplicationServices.Application.ShowModalDialog(XFRM1)
+                    XFRM1.Close()
+                Case 2
+                    Dim XFRM2 As New FormMSG2()
+                    Gssoft.Gscad.ApplicationServices.Application.ShowModalDialog(XFRM2)
+                    XFRM2.Close()
+                Case 3
+                    Dim XFRM3 As New FormMSG3()
+                    Gssoft.Gscad.ApplicationServices.Application.ShowModalDialog(XFRM3)
+                    XFRM3.Close()
+                Case 4
+                    Dim XFRM4 As New FormMSG4()
+                    Gssoft.Gscad.ApplicationServices.Application.ShowModalDialog(XFRM4)
+                    XFRM4.Close()
             End Select
         Catch
         End Try
@@ -282,7 +314,7 @@ Partial Public Class SELMENO
                 Else
                     XSERIALSTR = XSERIAL.ToString()
                     XHEX = Hex(XSERIAL.ToString())
-                    If Len(XHEX) < 8 Then XHEX = "0" & XHEX
+                    XHEX = XHEX.PadLeft(8, "0"c)
                     XCHAVE = Mid(XHEX, 1, 4) & "-" & Mid(XHEX, 5, 4)
                     Dim XARQS As String() = Directory.GetFiles(XDRIVE, XPROG & XVER & "*.exe")
                     If XARQS.Length > 0 Then XRESULT = XCHAVE
@@ -312,7 +344,7 @@ Partial Public Class SELMENO
         End If
         XSERIALSTR = XSERIAL.ToString()
         XHEX = Hex(XSERIAL.ToString())
-        If Len(XHEX) < 8 Then XHEX = "0" & XHEX
+        XHEX = XHEX.PadLeft(8, "0"c)
         XCHAVE = Mid(XHEX, 1, 4) & "-" & Mid(XHEX, 5, 4)
 
         XRET = New ResultBuffer(New TypedValue(5005, XCHAVE))

@@ -29,7 +29,7 @@ Public Class FormSOLICITA
             '----------------------------------------------
             TXTCGC.Text = mascaraCNPJ_CPF(TXTCGC.Text)
 
-            If SomenteNumeros(TXTCGC.Text).Length = 14 Then
+            If SomenteNumeros(TXTCGC.Text).Length = 14 Or SomenteNumeros(TXTCGC.Text).Length = 11 Then
                 XCGC = SomenteNumeros(TXTCGC.Text)
             Else
                 XCGC = TXTCGC.Text

@@ -623,8 +623,8 @@ Public Class FormCONVGEOUTM
 
         ' Example: 5°2'29.43" S gives -(5 + 2/60 + 29.43/3600) ≈ -5.0415083, and 38°18'57.66" W
         ' gives ≈ -38.3160167.
-        VVLAT1 = (Math.Abs(XLAG) + (XLAM / 60 + XLAS / 3600)) * Math.Sign(XLAG)
-        VVLON1 = (Math.Abs(XLOG) + (XLOM / 60 + XLOS / 3600)) * Math.Sign(XLOG)
+        VVLAT1 = (Math.Abs(XLAG) + (XLAM / 60 + XLAS / 3600)) * If(XLAG = 0, XN, Math.Sign(XLAG))
+        VVLON1 = (Math.Abs(XLOG) + (XLOM / 60 + XLOS / 3600)) * If(XLOG = 0, XI, Math.Sign(XLOG))
 
         Dim XLA As Double
         Dim XLO As Double
@@ -1022,7 +1022,7 @@ Public Class FormCONVGEOUTM
         VLOND = (VGLON + VMLON / 60 + VSLON / 3600) * VSINLON
 
         ' meridiano central e fuso
-        VMC = Fix(VLOND / 6) * 6 + 3
+        VMC = Int(VLOND / 6) * 6 + 3
         VFUSO1 = Fix(VMC / 6) + 31
         VMC2 = VMC
         VFUSO2 = Fix(VMC2 / 6) + 31
@@ -1108,12 +1108,12 @@ Public Class FormCONVGEOUTM
     End Sub
 
     ''' <summary>
-    ''' The key must already exist, because OpenSubKey returns Nothing otherwise and the next line
-    ''' throws. "123" and "456" are the fallback texts when the UTM values are absent.
+    ''' CreateSubKey opens the key, or creates it on a new machine.
+    ''' "123" and "456" are the fallback texts when the UTM values are absent.
     ''' </summary>
     Private Sub LE_VAR_REGX()
 
-        K_MICREG = Registry.CurrentUser.OpenSubKey(MICREG)
+        K_MICREG = Registry.CurrentUser.CreateSubKey(MICREG)
 
         XTIPO = K_MICREG.GetValue("VXTIPO")
         XUTMX = K_MICREG.GetValue("VXUTMX", "123").ToString
@@ -1125,7 +1125,7 @@ Public Class FormCONVGEOUTM
 
     Private Sub GR_VAR_REGX()
 
-        ' Opens the key for writing. SetValue does not create the key, so it must already exist.
+        ' Opens the key for writing. SetValue does not create the key; LE_VAR_REGX has made it.
         K_MICREG = Registry.CurrentUser.OpenSubKey(MICREG, RegistryKeyPermissionCheck.ReadWriteSubTree)
 
         K_MICREG.SetValue("VXTIPO", XTIPO, RegistryValueKind.DWord)

@@ -586,7 +586,7 @@ Public Class FormCONVUTMGEO
                 ' skipped. They are not counted in XLIDAS.
                 If XL.Length = 0 Then Continue For
                 If XL.StartsWith(";") Then Continue For
-                Dim XC As String() = XL.Split(","c, StringSplitOptions.None)
+                Dim XC As String() = XL.Split({","c}, StringSplitOptions.None)
                 If XC.Length < 3 Then Continue For
                 XLIDAS += 1
                 Dim XPT As String = XC(0).Trim()
@@ -616,7 +616,7 @@ Public Class FormCONVUTMGEO
                     XSTL.DE_GEODESICAS(XLAT, XLON, XX, XY, XQUEDA)
                     Dim XMSG As String = ""
                     Dim XST As Integer = XSTL.VALIDA(XX, XY, XZ, XTEMZ, XMSG)
-                    Dim XMSG1 As String = XMSG.Replace(vbCrLf, " ").Trim()
+                    Dim XMSG1 As String = XMSG.Replace(vbCrLf, " ").Replace(vbLf, " ").Trim()
                     ' A point with status 2 appears only as a "*REJEITADO" comment line and is not
                     ' converted. Status 1 is still converted.
                     If XST = 2 Then
@@ -752,11 +752,11 @@ Public Class FormCONVUTMGEO
     End Sub
 
     ''' <summary>
-    ''' OpenSubKey returns Nothing if MICREG does not exist. The defaults are datum 3 (SIRGAS2000),
+    ''' CreateSubKey opens MICREG, or creates it on a new machine. The defaults are datum 3 (SIRGAS2000),
     ''' MC index 6 (45 W) and hemisphere 1 (S).
     ''' </summary>
     Private Sub LE_VAR_REGX()
-        K_MICREG = Registry.CurrentUser.OpenSubKey(MICREG)
+        K_MICREG = Registry.CurrentUser.CreateSubKey(MICREG)
         XTIPO = K_MICREG.GetValue("VXTIPO")
         XUTMX = K_MICREG.GetValue("VXUTMX", "123").ToString
         XUTMY = K_MICREG.GetValue("VXUTMY", "456").ToString
@@ -781,11 +781,11 @@ Public Class FormCONVUTMGEO
         K_MICREG.SetValue("VXUTMY", XUTMY, RegistryValueKind.String)
         K_MICREG.SetValue("VXIDATUM", IDATUM, RegistryValueKind.DWord)
         K_MICREG.SetValue("VXIMC", IMC, RegistryValueKind.DWord)
-        K_MICREG.SetValue("VXEW", IEW, RegistryValueKind.DWord)
+        K_MICREG.SetValue("VXIEW", IEW, RegistryValueKind.DWord)
         K_MICREG.SetValue("VXIHE", IHE, RegistryValueKind.DWord)
         K_MICREG.SetValue("VXIARQU", IARQU, RegistryValueKind.DWord)
         K_MICREG.SetValue("VXISEP", ISEP, RegistryValueKind.DWord)
-        K_MICREG.SetValue("VXEXT", IEXT, RegistryValueKind.DWord)
+        K_MICREG.SetValue("VXIEXT", IEXT, RegistryValueKind.DWord)
         K_MICREG.SetValue("VXIARQG", IARQG, RegistryValueKind.DWord)
         K_MICREG.Close()
     End Sub
@@ -843,7 +843,7 @@ Public Class FormCONVUTMGEO
                 Loop
                 Dim XLS As String() = XLINHA.Split(New String() {","}, StringSplitOptions.None)
                 VVPT = XLS(0)
-                If XLS.Length > 1 Then
+                If XLS.Length > 2 Then
                     If IARQU = 0 Then
                         VVUTMX = XLS(1)
                         VVUTMY = XLS(2)

@@ -667,7 +667,7 @@ NLY:    MsgBox("Arquivo com Coordenadas UTM convertida para GEO com sucesso!")
         '
         ' FATOR DE ESCALA MERIDIANO CENTRAL
         '
-        CML = Fix((Fix(LONDEC / 6) * 6) + 3)
+        CML = Fix((Int(LONDEC / 6) * 6) + 3)
         MC = Fix((Fix(CML / 6) + 31))
         CMD = CML
         IMC = Fix((Fix(CMD / 6) + 31))
@@ -723,9 +723,8 @@ NLY:    MsgBox("Arquivo com Coordenadas UTM convertida para GEO com sucesso!")
     Private Sub LE_VAR_REGX()
 
         '
-        K_MICREG = Registry.CurrentUser.OpenSubKey(MICREG)
-        ' The MICREG key must already exist, because OpenSubKey returns Nothing when it is
-        ' missing.
+        K_MICREG = Registry.CurrentUser.CreateSubKey(MICREG)
+        ' CreateSubKey opens the MICREG key, or creates it when it is missing.
         XTIPO = K_MICREG.GetValue("VXTIPO")
         XUTMX = K_MICREG.GetValue("VXUTMX", "123").ToString
         XUTMY = K_MICREG.GetValue("VXUTMY", "456").ToString

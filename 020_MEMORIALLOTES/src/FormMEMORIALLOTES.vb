@@ -793,7 +793,7 @@ Public Class FormMEMORIALLOTES
         VSXTFONTE = ComboBox6.Text
     End Sub
 
-    Private Sub ComboBox17_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox17_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox17.SelectedIndexChanged
         IDATUM = ComboBox17.SelectedIndex
         XDATUM = XLDATUM(IDATUM)
     End Sub

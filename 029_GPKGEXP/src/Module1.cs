@@ -64,7 +64,7 @@ namespace GPKGEXP
         {
             string exeDir = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location);
             // Adiciona a pasta do exe ao caminho de busca de DLLs para o sqlite3.dll ser encontrado
-            SetDllDirectory(exeDir);
+            if (Environment.OSVersion.Platform == PlatformID.Win32NT) SetDllDirectory(exeDir);
             if (args.Length < 1)
             {
                 System.Console.WriteLine("Uso: A-GPKGEXPVB.exe <arquivo.PTS>");

@@ -704,7 +704,7 @@ FIMX:
         SUB_MEMORIAL_GR_VAR()
         Me.Close()
     End Sub
-    Private Sub CMDVIDEOA_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CMDVIDEOA.Click
+    Private Sub CMDVIDEOA_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles VideoAButton.Click
         VIXTIPO = 7
         SUB_MEMORIAL_GR_VAR()
         Me.Close()
@@ -730,7 +730,7 @@ FIMX:
         Me.Close()
     End Sub
 
-    Private Sub CMDSAIR_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMDSAIR.Click
+    Private Sub CMDSAIR_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ExitButton.Click
         VIXTIPO = 0
         ' When the load-time registry read or write failed, only VIXTIPO = 0 is written, so the
         ' state of this session is not saved.

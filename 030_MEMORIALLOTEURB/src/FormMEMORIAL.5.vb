@@ -131,7 +131,7 @@ Partial Public Class FormMEMORIAL
                             ' radius in columns 21-40, matching the padding applied when saving.
                             XDISTANCIA(ResultIndex) = Mid$(W23, 4, 17)
                             XRAIO(ResultIndex) = Mid$(W23, 21, 20)
-                            XCOMP(ResultIndex) = Mid$(W23, 36)
+                            XCOMP(ResultIndex) = Mid$(W23, 41)
                             XAZIMUTE(ResultIndex) = Mid$(W24, 4)
                             XCOORDX(ResultIndex) = Mid$(W25, 4)
                             XCOORDY(ResultIndex) = Mid$(W26, 4)

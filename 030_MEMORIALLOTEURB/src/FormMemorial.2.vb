@@ -4,11 +4,6 @@ Imports Teigha.DatabaseServices.TransactionManager
 Imports Teigha.Geometry
 Imports TIG = Teigha.DatabaseServices
 Imports System.Math
-Imports _2_MetodosAuxiliaresProcessamento
-Imports CODIGOSMEMORIALLOTEAMENTO
-Imports CODIGOSFUNCOESMEMORIAL
-Imports _3_Desenhar
-Imports TSHAPE
 
 
 Partial Public Class FormMEMORIAL

@@ -104,8 +104,8 @@ Partial Public Class FormMEMORIALGERAL
         LatitudeCDMC = ((LAT_GRAUS + (LAT_SEGUNDOS / 60) + (LAT_DECIMOS / 3600)) * (SINAL_LAT))
         LongitudeCDMC = ((LON_GRAUS + (LON_SEGUNDOS / 60) + (LON_DECIMOS / 3600)) * (SINAL_LON))
 
-        ' Int rounds down, so -45.5 gives Int(-7.58) = -8, then -48 + 3 = -45. The next line turns
-        ' -45 into Int(-7.5) + 31 = 23, the UTM zone number.
+        ' Int rounds down, so -45.5 gives Int(-7.58) = -8, then -48 + 3 = -45, the central meridian
+        ' used below. The next line turns -45 into Int(-7.5) + 31 = 23, the UTM zone number.
         FusoMC = Int(LongitudeCDMC / 6) * 6 + 3
         MeridianoCentralMC = Int(FusoMC / 6) + 31
         FusoOrigemP = FusoMC
@@ -114,11 +114,11 @@ Partial Public Class FormMEMORIALGERAL
         Const K0 As Double = 0.9996
         Const F As Double = 1
         ' Spherical point scale k0 / sqrt(1 - (cos lat · sin dLon)²), with dLon taken against
-        ' MeridianoCentralOrigemMC. F is the 1 under the root.
-        K = K0 / Math.Sqrt(F - (Math.Cos(RADIANOS(LatitudeCDMC)) * Math.Sin(RADIANOS(LongitudeCDMC - MeridianoCentralOrigemMC))) ^ 2)
+        ' the central meridian FusoOrigemP. F is the 1 under the root.
+        K = K0 / Math.Sqrt(F - (Math.Cos(RADIANOS(LatitudeCDMC)) * Math.Sin(RADIANOS(LongitudeCDMC - FusoOrigemP))) ^ 2)
 
         ' Convergence taken as the longitude difference times sin lat, in degrees.
-        ValorConv = ((LongitudeCDMC - MeridianoCentralOrigemMC) * (Math.Sin(RADIANOS(LatitudeCDMC))))
+        ValorConv = ((LongitudeCDMC - FusoOrigemP) * (Math.Sin(RADIANOS(LatitudeCDMC))))
 
         If ValorConv < 0 Then
             CONVMAN = "-"

@@ -261,7 +261,7 @@ Partial Public Class FormMEMORIALGERAL
         SUB_MEMORIAL_LE_VAR        ' le variaveis
         FLAGOK = True
         ' Brings this window in front of the host CAD window when it opens.
-        SetForegroundWindow(Me.Handle)
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then SetForegroundWindow(Me.Handle)
         ' The baseline is taken last, after every list and default is in place, so later resizes
         ' scale from the finished layout.
         RESIZEFORM()

@@ -165,7 +165,7 @@ Partial Public Class FormMEMORIALGERAL
         OpenFileDialog1.FileName = NOMEARQ
         OpenFileDialog1.DefaultExt = "MEM"
         OpenFileDialog1.Filter = "Arquivo de Memorial (*.MEM) |*.MEM"
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         NOMEARQ = OpenFileDialog1.FileName
         Me.Text = NOMEARQ
         VSXMEARQ = NOMEARQ
@@ -180,7 +180,7 @@ Partial Public Class FormMEMORIALGERAL
         SaveFileDialog1.Title = "Selecione Arquivo de Memorial..."
         SaveFileDialog1.Filter = "Arquivo de Memorial (*.MEM) |*.MEM"
         SaveFileDialog1.FileName = NOMEARQ
-        SaveFileDialog1.ShowDialog()
+        If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         NOMEARQ = SaveFileDialog1.FileName
         Me.Text = NOMEARQ

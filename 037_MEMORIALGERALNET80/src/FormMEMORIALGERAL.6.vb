@@ -93,10 +93,10 @@ Partial Public Class FormMEMORIALGERAL
                 XVERTICE(I) = Mid(X21, 4)
                 XPONTO(I) = Mid(X22, 4)
                 ' This line holds three values by column: the distance in columns 4 to 20, the
-                ' radius from column 21, and the next value from column 36.
+                ' radius from column 21, and the next value from column 41.
                 XDISTANCIA(I) = Mid(X23, 4, 17)
                 XRAIO(I) = Mid(X23, 21, 20)
-                XCOMP(I) = Mid(X23, 36)
+                XCOMP(I) = Mid(X23, 41)
                 XAZIMUTE(I) = Mid(X24, 4)
                 XCOORDX(I) = Mid(X25, 4)
                 XCOORDY(I) = Mid(X26, 4)
@@ -161,7 +161,7 @@ Partial Public Class FormMEMORIALGERAL
         NCDC = X63
         NCDG = X64
 
-        Me.ComboBox11.Text = XLNCDA(NCDA)
+        Me.ComboBox11.Text = XLNCDA(NCDA + 1)
         Me.ComboBox8.Text = XLNCDD(NCDD)
         Me.ComboBox9.Text = XLNCDC(NCDC)
         Me.ComboBox14.Text = XLNCDG(NCDG)
@@ -179,10 +179,10 @@ Partial Public Class FormMEMORIALGERAL
         Me.TXTTITULO.Text = X72
         Me.TXTCREA.Text = X73
         Me.TXT74.Text = X74
-        X75 = LineInput(2)
-        X76 = LineInput(2)
-        X77 = LineInput(2)
-        X78 = LineInput(2)
+        X75 = Mid(LineInput(2), 4)
+        X76 = Mid(LineInput(2), 4)
+        X77 = Mid(LineInput(2), 4)
+        X78 = Mid(LineInput(2), 4)
         Me.TXT81.Text = X75
         Me.TXT82.Text = X76
         Me.TXT83.Text = X77

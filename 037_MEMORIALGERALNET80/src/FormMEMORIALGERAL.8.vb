@@ -250,11 +250,12 @@ Partial Public Class FormMEMORIALGERAL
 
     Sub SUB_MEMORIAL_LE_VAR()
 
-        ' VSXIDE, VSXIDEV and VSXDRV are read without a default, so they must exist in the key.
-        K_MGEREG = Registry.CurrentUser.OpenSubKey(MGEREG)
-        VSXIDE = K_MGEREG.GetValue("VSXIDE").ToString
-        VSXIDEV = K_MGEREG.GetValue("VSXIDEV").ToString
-        VSXDRV = K_MGEREG.GetValue("VSXDRV").ToString
+        ' The key is created when missing, and VSXIDE, VSXIDEV and VSXDRV read as empty until the
+        ' caller writes them.
+        K_MGEREG = Registry.CurrentUser.CreateSubKey(MGEREG)
+        VSXIDE = K_MGEREG.GetValue("VSXIDE", "").ToString
+        VSXIDEV = K_MGEREG.GetValue("VSXIDEV", "").ToString
+        VSXDRV = K_MGEREG.GetValue("VSXDRV", "").ToString
         VSXIDELIC = K_MGEREG.GetValue("VSXIDELIC", "").ToString
 
         VSXUSERR3 = K_MGEREG.GetValue("VSXUSERR3", "").ToString

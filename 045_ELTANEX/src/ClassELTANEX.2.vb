@@ -210,7 +210,7 @@ Partial Public Class ClassELTANEX
             OUTX = "0"
             OUTY = "0"
         End Try
-        Return New Teigha.DatabaseServices.ResultBuffer(New Teigha.DatabaseServices.TypedValue(LispDataType.Double, CDbl(OUTY)), New Teigha.DatabaseServices.TypedValue(LispDataType.Double, CDbl(OUTX)), New Teigha.DatabaseServices.TypedValue(LispDataType.Int16, RETCOD))
+        Return New Teigha.DatabaseServices.ResultBuffer(New Teigha.DatabaseServices.TypedValue(LispDataType.Double, Double.Parse(OUTY, CultureInfo.InvariantCulture)), New Teigha.DatabaseServices.TypedValue(LispDataType.Double, Double.Parse(OUTX, CultureInfo.InvariantCulture)), New Teigha.DatabaseServices.TypedValue(LispDataType.Int16, RETCOD))
     End Function
     <LispFunction("FCUTMGEO2")> _
     Public Function FCUTMGEO2(rbfArgs As Teigha.DatabaseServices.ResultBuffer) As Teigha.DatabaseServices.ResultBuffer

@@ -196,7 +196,8 @@ Partial Public Class ClassELTANEX
             MELI = A2 / Sqrt(1 - e2SQ2 * (Sin(LATF)) ^ 2) - RLOM
         Loop While (Math.Abs(MELI) > 10 ^ -11)
         LONF = Math.Atan(LONS / LATS)
-        ELIF = ELI1
+        ' Height above the target ellipsoid from the shifted geocentric position.
+        ELIF = Sqrt(LATS * LATS + LONS * LONS) / Cos(LATF) - A2 / Sqrt(1 - e2SQ2 * (Sin(LATF)) ^ 2)
 
 
         'Variaveis 2GR e UTM
@@ -204,7 +205,7 @@ Partial Public Class ClassELTANEX
 
         LAT2 = LATF * 180.0 / Math.PI
         LON2 = LONF * 180.0 / Math.PI
-        ELI2 = ELIS
+        ELI2 = ELIF
 
         LAT2GR = LAT2
         LON2GR = LON2
@@ -659,7 +660,7 @@ Partial Public Class ClassELTANEX
         Dim angleDegrees = CType(CType(args(1), TypedValue).Value, Single)
 
         Dim filename = Path.GetDirectoryName(inputImagePath)
-        Dim outputImagePath = filename & "\myimg.jpg" ' output path
+        Dim outputImagePath = Path.Combine(filename, "myimg.jpg") ' output path
         Dim arquivo As Image = New Bitmap(inputImagePath) ' get image
 
 

@@ -159,9 +159,9 @@ Partial Public Class ClassELTANEX
         AngGMS = AngGMS * SINAL
         ANG = AngGMS
         GR = Fix(ANG)
-        ' Round to 14 places before truncating so binary error cannot drop a minute: 10.30 - 10
-        ' gives 0.29999…, which Fix would turn into 29.
-        ANG = Math.Round((ANG - GR) * 100, 14)
+        ' Round to 10 places before truncating so binary error cannot drop a minute: 10.30 - 10
+        ' gives 0.29999…, which Fix would turn into 29 (46.36 - 46 is 0.35999999999999943).
+        ANG = Math.Round((ANG - GR) * 100, 10)
         MI = Fix(ANG)
         ANG = ANG - MI
         SE = ANG * 100
@@ -344,10 +344,9 @@ Partial Public Class ClassELTANEX
             Dim ExePath As String = AppPath & "\MODULOS\ONR-CONSULTA.exe"
             Dim psi As New ProcessStartInfo
             psi.FileName = ExePath
-            ' ArgumentList quotes each entry, so "x, y" reaches the module as one argument despite
+            ' The coordinates are quoted, so "x, y" reaches the module as one argument despite
             ' its comma and space.
-            psi.ArgumentList.Add(Coordendas)
-            psi.ArgumentList.Add(TipoConsulta)
+            psi.Arguments = """" & Coordendas & """ " & TipoConsulta
             psi.UseShellExecute = False
             psi.CreateNoWindow = True
             ' The process is started without waiting, so "OK" only means it was launched.

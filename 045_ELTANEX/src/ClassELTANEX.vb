@@ -127,7 +127,7 @@ Partial Public Class ClassELTANEX
         ' Matching is ordinal and case-sensitive. "<Style " and "<Data " carry a trailing space,
         ' so "<StyleMap" and other longer names are not split a second time. "<Icon>" keeps its
         ' ">" so "<IconStyle>" is not matched.
-        Dim TAGS() As String = {"<?xml", "<kml", "</kml>", "<Document>", "</Document>", "<Folder>", "</Folder>",
+        Dim TAGS() As String = {"<kml", "</kml>", "<Document>", "</Document>", "<Folder>", "</Folder>",
                                 "<Placemark>", "</Placemark>", "<Point>", "</Point>", "<LineString>", "</LineString>",
                                 "<Polygon>", "</Polygon>", "<LinearRing>", "</LinearRing>",
                                 "<outerBoundaryIs>", "</outerBoundaryIs>", "<innerBoundaryIs>", "</innerBoundaryIs>",
@@ -226,9 +226,8 @@ Partial Public Class ClassELTANEX
         Dim XDIR As String, XZIP As String
         RBARR = rbfArgs.AsArray
         vDIR = RBARR(0) : XDIR = vDIR.Value
-        ' A relative file name, so GetDirectoryName returns "" and the check and delete use the
-        ' process's current directory.
-        XZIP = "SIGCAR.ZIP"
+        ' The zip inside the folder given.
+        XZIP = System.IO.Path.Combine(XDIR, "SIGCAR.ZIP")
         Try
             If Not System.IO.Directory.Exists(XDIR) Then
                 Throw New System.IO.DirectoryNotFoundException("Pasta não encontrada: " & XDIR)

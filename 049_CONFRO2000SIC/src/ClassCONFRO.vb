@@ -1135,7 +1135,7 @@ Public Class ClassCONFRO
         Dim K As Integer
         For K = 0 To N - 1
             Dim POLIGONO As List(Of List(Of Double())) = POLIGONOS.Item(K)
-            If POLIGONO.Count > 0 Then
+            If POLIGONO.Count > 0 AndAlso ATRIBUTOS.Item(K) IsNot Nothing Then
                 Dim REG As Dictionary(Of String, String) = ATRIBUTOS.Item(K)
 
                 ' CAMPOS COMUNS DO SICAR, QUALQUER OUTRO ACRESCENTAR AI 
@@ -1360,6 +1360,8 @@ Public Class ClassCONFRO
                 Next j
 
                 reg.Add(d)
+            Else
+                reg.Add(Nothing) ' registro apagado: guarda a posição, a forma dele fica de fora
             End If
             p += tamReg
         Next k

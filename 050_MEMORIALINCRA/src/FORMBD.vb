@@ -586,9 +586,7 @@ Partial Public Class FORMBD
   End Sub
 
     Private Sub CMDVOLTAR_Click(sender As Object, e As EventArgs) Handles BTNVOLTAR.Click
-        ' Closes through Form.ActiveForm, which here is this form, since its button was just
-        ' pressed.
-        Me.ActiveForm.Close()
+        Me.Close()
     End Sub
 
     Private Sub BTNEXCLUIR_Click(sender As Object, e As EventArgs) Handles BTNEXCLUIR.Click
@@ -864,21 +862,19 @@ Partial Public Class FORMBD
             X08 = TXTCertifica.Text
             X74 = TXTAtrt.Text
             FLAGBDEXP = True
-            ' Form.ActiveForm is the application's active form, which is this one when one of its
-            ' buttons was clicked.
-            Me.ActiveForm.Close()
+            Me.Close()
         Case "TabProprietarios"
             X03 = TXTProprieta.Text
             X09 = TXTCpfcpj.Text
             FLAGBDEXP = True
-            Me.ActiveForm.Close()
+            Me.Close()
         Case "TabResponsaveisTecnicos"
             X01 = TXTCOD.Text
             X71 = TXTResptec.Text
             X72 = TXTTitulo.Text
             X73 = TXTCR.Text
             FLAGBDEXP = True
-            Me.ActiveForm.Close()
+            Me.Close()
     End Select
 
   End Sub

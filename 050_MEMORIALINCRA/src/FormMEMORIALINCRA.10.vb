@@ -132,21 +132,21 @@ Partial Public Class FormMEMORIALINCRA
             TXTRESPONSAVEL.Text = Mid(X71, 4)
             TXTTITULO.Text = Mid(X72, 4)
 
-            If Mid(X73, 1, 4) = "CFTA" Then
-                X73 = Mid(X73, 5)
-                ComboBox2.Text = Mid(X73, 1, 4)
-            ElseIf Mid(X73, 1, 3) = "CFT" Then
-                X73 = Mid(X73, 4)
-                ComboBox2.Text = Mid(X73, 1, 3)
-            ElseIf Mid(X73, 1, 3) = "CRT" Then
-                X73 = Mid(X73, 4)
-                ComboBox2.Text = Mid(X73, 1, 3)
-            ElseIf Mid(X73, 1, 3) = "CAU" Then
-                X73 = Mid(X73, 4)
-                ComboBox2.Text = Mid(X73, 1, 3)
-            ElseIf Mid(X73, 1, 3) = "RRT" Then
-                X73 = Mid(X73, 4)
-                ComboBox2.Text = Mid(X73, 1, 3)
+            If Mid(X73, 4, 4) = "CFTA" Then
+                ComboBox2.Text = Mid(X73, 4, 4)
+                X73 = Mid(X73, 8)
+            ElseIf Mid(X73, 4, 3) = "CFT" Then
+                ComboBox2.Text = Mid(X73, 4, 3)
+                X73 = Mid(X73, 7)
+            ElseIf Mid(X73, 4, 3) = "CRT" Then
+                ComboBox2.Text = Mid(X73, 4, 3)
+                X73 = Mid(X73, 7)
+            ElseIf Mid(X73, 4, 3) = "CAU" Then
+                ComboBox2.Text = Mid(X73, 4, 3)
+                X73 = Mid(X73, 7)
+            ElseIf Mid(X73, 4, 3) = "RRT" Then
+                ComboBox2.Text = Mid(X73, 4, 3)
+                X73 = Mid(X73, 7)
             Else
                 X73 = Mid(X73, 4)
                 ComboBox2.Text = "CREA"

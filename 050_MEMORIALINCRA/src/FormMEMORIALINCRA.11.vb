@@ -161,57 +161,57 @@ Partial Public Class FormMEMORIALINCRA
     ''' field gets the focus and a message names it.
     ''' </summary>
     Private Sub VERIFICADADOSX()
-        If IsNothing(TXTIMOVEL.Text) Then
+        If TXTIMOVEL.Text = "" Then
             TXTIMOVEL.Focus()
             MsgBox("*** Informe o Imovel. ***")
             Exit Sub
         End If
-        If IsNothing(TXTPROPRIETARIO.Text) Then
+        If TXTPROPRIETARIO.Text = "" Then
             TXTPROPRIETARIO.Focus()
             MsgBox("*** Informe o Proprietario. ***")
             Exit Sub
         End If
-        If IsNothing(TXTMUNICIPIO.Text) Then
+        If TXTMUNICIPIO.Text = "" Then
             TXTMUNICIPIO.Focus()
             MsgBox("*** Informe o Municipio. ***")
             Exit Sub
         End If
-        If IsNothing(TXTESTADO.Text) Then
+        If TXTESTADO.Text = "" Then
             TXTESTADO.Focus()
             MsgBox("*** Informe o Estado. ***")
             Exit Sub
         End If
-        If IsNothing(TXTCOMARCA.Text) Then
+        If TXTCOMARCA.Text = "" Then
             TXTCOMARCA.Focus()
             MsgBox("*** Informe a Gleba. ***")
             Exit Sub
         End If
-        If IsNothing(TXTMATRICULA.Text) Then
+        If TXTMATRICULA.Text = "" Then
             TXTMATRICULA.Focus()
             MsgBox("*** Informe a Matricula. ***")
             Exit Sub
         End If
-        If IsNothing(ComboBox4.Text) Then
+        If ComboBox4.Text = "" Then
             ComboBox4.Focus()
             MsgBox("*** Selecione um MERIDIANO. ***")
             Exit Sub
         End If
-        If IsNothing(ComboBox3.Text) Then
+        If ComboBox3.Text = "" Then
             ComboBox3.Focus()
             MsgBox("*** Selecione um HEMISFERIO. ***")
             Exit Sub
         End If
-        If IsNothing(ComboBox5.Text) Then
+        If ComboBox5.Text = "" Then
             ComboBox5.Focus()
             MsgBox("*** Selecione uma ESCALA. ***")
             Exit Sub
         End If
-        If IsNothing(ComboBox6.Text) Then
+        If ComboBox6.Text = "" Then
             ComboBox6.Focus()
             MsgBox("*** Selecione um FORMATO. ***")
             Exit Sub
         End If
-        If IsNothing(ComboBox7.Text) Then
+        If ComboBox7.Text = "" Then
             ComboBox7.Focus()
             MsgBox("*** Selecione um DATUM. ***")
             Exit Sub

@@ -219,8 +219,8 @@ Partial Public Class FormMEMORIALINCRA
 	Private Sub ComboBox7_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox7.SelectedIndexChanged
 		Dim I As Integer
 		I = ComboBox7.SelectedIndex
-		XDATUM = XLDATUM(IDATUM)
 		IDATUM = I
+		XDATUM = XLDATUM(IDATUM)
 	End Sub
 	Private Sub ComboBox11_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox11.SelectedIndexChanged
 		' The first combo entry maps to NCDA = -1. NCDA is also added to the azimuth column width,
@@ -350,5 +350,15 @@ Partial Public Class FormMEMORIALINCRA
 		' The list is rebuilt only when the editor reports confirmation.
 		If F.Confirmado Then LBPONTOS_ATUALIZA()
 		F.Dispose()
+	End Sub
+	Private Sub CMDATUALDES_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMDATUALDES.Click
+		If XNPT <= 0 Then
+			MessageBox.Show("Nao ha vertices para atualizar.", "ATUALIZAR DESENHO", MessageBoxButtons.OK, MessageBoxIcon.Information)
+			Exit Sub
+		End If
+		' The drawing side rewrites each point block (handle X39) from the saved vertex records.
+		XTIPO = 111
+		GR_VAR_REGX()
+		FECHARFORM()
 	End Sub
 End Class

@@ -4,8 +4,7 @@ Imports Microsoft.Win32
 Partial Public Class FormMEMORIALINCRA
     Inherits System.Windows.Forms.Form
 
-    Dim XTIPO As Integer, XNPT As Integer, XPONTO() As String, XDISTANCIA() As String, XAZIMUTE() As String, XCOORDX() As String, XCOORDY() As String,
-        XSITUACAO() As String, XCONFRONTA() As String, XRAIO() As String, XDATA As String, XAREAHA As String, XPERIMETRO As String, XDATUM As String
+    Dim XTIPO As Integer
 
     Private Sub CMDGERARMEMORIALTXT_Click(sender As Object, e As EventArgs)
         '        Abre o arquivo de texto com o mesmo nome do arquivo base com extensão *.TXT
@@ -170,10 +169,10 @@ Partial Public Class FormMEMORIALINCRA
         Dim DDD = Shell("notepad.exe " & XARQDOC, AppWinStyle.MaximizedFocus)
     End Sub
     Private Sub CMDBDIM_Click(sender As Object, e As EventArgs) Handles CMDBDIM.Click
-        ' CreateSubKey opens the key or creates it empty. If the value IDEV is absent, GetValue
-        ' returns Nothing and ToString fails.
+        ' CreateSubKey opens the key or creates it empty. An absent IDEV reads as "", which finds
+        ' no ITIPOPROT and so falls into the trial branch.
         Dim KEYMC As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\\VALNERO")
-        XIDEV = KEYMC.GetValue("IDEV").ToString()
+        XIDEV = KEYMC.GetValue("IDEV", "").ToString()
         KEYMC.Close()
 
         Dim KEYDEV As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\\Valnero\\" & XIDEV)
@@ -224,7 +223,7 @@ Partial Public Class FormMEMORIALINCRA
 
     Private Sub CMDBDPR_Click(sender As Object, e As EventArgs) Handles CMDBDPR.Click
         Dim KEYMC As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\\VALNERO")
-        XIDEV = KEYMC.GetValue("IDEV").ToString()
+        XIDEV = KEYMC.GetValue("IDEV", "").ToString()
         KEYMC.Close()
 
         Dim KEYDEV As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\\Valnero\\" & XIDEV)
@@ -302,7 +301,7 @@ Partial Public Class FormMEMORIALINCRA
         ' fields.
         FLAGBDEXP = False
         Dim KEYMC As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\\VALNERO")
-        XIDEV = KEYMC.GetValue("IDEV").ToString()
+        XIDEV = KEYMC.GetValue("IDEV", "").ToString()
         KEYMC.Close()
 
         Dim KEYDEV As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\\Valnero\\" & XIDEV)
@@ -363,7 +362,7 @@ Partial Public Class FormMEMORIALINCRA
 
     Private Sub CMDBDVT_Click(sender As Object, e As EventArgs) Handles CMDBDVT.Click
         Dim KEYMC As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\\VALNERO")
-        XIDEV = KEYMC.GetValue("IDEV").ToString()
+        XIDEV = KEYMC.GetValue("IDEV", "").ToString()
         KEYMC.Close()
 
         Dim KEYDEV As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\\Valnero\\" & XIDEV)

@@ -6,9 +6,8 @@ Partial Class FormMEMORIALINCRA
     Inherits System.Windows.Forms.Form
 
     Private Sub GR_VAR_REGX()
-        ' OpenSubKey returns Nothing when the key is absent, so MICREG and MEMREG must already
-        ' exist or the next line throws.
-        K_MICREG = Registry.CurrentUser.OpenSubKey(MICREG)
+        ' CreateSubKey opens MICREG and MEMREG, or creates them on a first run.
+        K_MICREG = Registry.CurrentUser.CreateSubKey(MICREG)
         XCADV = K_MICREG.GetValue("CADV", "").ToString
         K_MICREG.Close()
         ' Option Compare Text makes this match ignore case. Only this CADV value selects the
@@ -22,7 +21,7 @@ Partial Class FormMEMORIALINCRA
 
 
         ' The key is opened writable because SetValue on a read-only key throws.
-        K_MEMREG = Registry.CurrentUser.OpenSubKey(MEMREG, RegistryKeyPermissionCheck.ReadWriteSubTree)
+        K_MEMREG = Registry.CurrentUser.CreateSubKey(MEMREG, RegistryKeyPermissionCheck.ReadWriteSubTree)
         K_MEMREG.SetValue("VXTIPO", XTIPO, RegistryValueKind.DWord)
         K_MEMREG.SetValue("VXARQM", XARQM, RegistryValueKind.String)
         K_MEMREG.SetValue("VSXNFONTE", ComboBox8.Text, RegistryValueKind.String)
@@ -52,7 +51,7 @@ Partial Class FormMEMORIALINCRA
         If XTIPO = 4 Or XTIPO = 5 Or XTIPO = 6 Or XTIPO = 9 Or XTIPO = 31 Or XTIPO = 91 Or XTIPO = 92 Then
             If XNPT > 0 Then
                 Try
-                    Call CALCULA_LOCAL()
+                    Call CALCULA_LOCAL_SGL()
                     Call CALCULA_LOCAL_SGL_IA()
                 Catch
                 End Try

@@ -229,21 +229,21 @@ Partial Public Class FormMEMORIALINCRA
         ' "CFTA" must be tested before "CFT", since "CFT" is its prefix. Otherwise the "A" would
         ' be left on the registration number. Option Compare Text makes these tests
         ' case-insensitive.
-        If Mid(X73, 1, 4) = "CFTA" Then
-            ComboBox2.Text = Mid(X73, 1, 4)
-            X73 = Mid(X73, 5)
-        ElseIf Mid(X73, 1, 3) = "CFT" Then
-            ComboBox2.Text = Mid(X73, 1, 3)
-            X73 = Mid(X73, 4)
-        ElseIf Mid(X73, 1, 3) = "CRT" Then
-            ComboBox2.Text = Mid(X73, 1, 3)
-            X73 = Mid(X73, 4)
-        ElseIf Mid(X73, 1, 3) = "CAU" Then
-            ComboBox2.Text = Mid(X73, 1, 3)
-            X73 = Mid(X73, 4)
-        ElseIf Mid(X73, 1, 3) = "RRT" Then
-            ComboBox2.Text = Mid(X73, 1, 3)
-            X73 = Mid(X73, 4)
+        If Mid(X73, 4, 4) = "CFTA" Then
+            ComboBox2.Text = Mid(X73, 4, 4)
+            X73 = Mid(X73, 8)
+        ElseIf Mid(X73, 4, 3) = "CFT" Then
+            ComboBox2.Text = Mid(X73, 4, 3)
+            X73 = Mid(X73, 7)
+        ElseIf Mid(X73, 4, 3) = "CRT" Then
+            ComboBox2.Text = Mid(X73, 4, 3)
+            X73 = Mid(X73, 7)
+        ElseIf Mid(X73, 4, 3) = "CAU" Then
+            ComboBox2.Text = Mid(X73, 4, 3)
+            X73 = Mid(X73, 7)
+        ElseIf Mid(X73, 4, 3) = "RRT" Then
+            ComboBox2.Text = Mid(X73, 4, 3)
+            X73 = Mid(X73, 7)
         Else
             X73 = Mid(X73, 4)
             ComboBox2.Text = "CREA"

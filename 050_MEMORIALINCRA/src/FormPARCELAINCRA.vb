@@ -2,7 +2,7 @@ Option Compare Text
 Imports Microsoft.Win32
 Partial Public Class FormPARCELAINCRA
     Private Sub FormPARCELASIGEF_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        K_MICREG = Registry.CurrentUser.OpenSubKey(MICREG)
+        K_MICREG = Registry.CurrentUser.CreateSubKey(MICREG)
         XCODIGOI = K_MICREG.GetValue("XCODIGOI", "").ToString
         K_MICREG.Close()
         ' With no saved code, a fixed default code is shown.

@@ -8,7 +8,7 @@ Public Class FormPARCELASIGEF
 
     Private Sub FormPARCELASIGEF_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Reads the last code that found all three files from the current user's MICREG key.
-        K_MICREG = Registry.CurrentUser.OpenSubKey(MICREG)
+        K_MICREG = Registry.CurrentUser.CreateSubKey(MICREG)
         XCODIGO = K_MICREG.GetValue("XCODIGO", "").ToString
         K_MICREG.Close()
 

@@ -45,6 +45,7 @@ Module Program
       File.WriteAllText(outBase & ".prj", WktPorEpsg(epsg).TrimStart(ChrW(&HFEFF)), New UTF8Encoding(False))
 
       ' Compactação em .ZIP
+      If File.Exists(outBase & ".zip") Then File.Delete(outBase & ".zip")
       Using zip As ZipArchive = ZipFile.Open(outBase & ".zip", ZipArchiveMode.Create)
         For Each ext In {".shp", ".shx", ".dbf", ".prj", ".cpg"}
           Dim fileName = outBase & ext
@@ -69,7 +70,7 @@ Module Program
   ''' </summary>
   Private Function DetectEpsgFromHeader(ptsPath As String) As Integer
     Const EPSG_GEO_SIRGAS2000 As Integer = 4674
-    Const EPSG_UTM_N_BASE As Integer = 31970
+    Const EPSG_UTM_N_BASE As Integer = 31971
     Const EPSG_UTM_S_BASE As Integer = 31977
 
     Dim datumToken As String = Nothing
@@ -124,9 +125,11 @@ Module Program
             Return 5396 ' UTM 26S SIRGAS 2000
           End If
         ElseIf hemi = "N"c Then
-          If zoneNum >= 17 AndAlso zoneNum <= 24 Then
-            ' 22N gives 31970 + (22 - 17) = 31975.
-            Return EPSG_UTM_N_BASE + (zoneNum - 17)  ' 31970..31977
+          If zoneNum >= 17 AndAlso zoneNum <= 22 Then
+            ' 22N gives 31971 + (22 - 17) = 31976.
+            Return EPSG_UTM_N_BASE + (zoneNum - 17)  ' 31971..31976
+          ElseIf zoneNum = 23 OrElse zoneNum = 24 Then
+            Return 6210 + (zoneNum - 23) ' UTM 23N/24N SIRGAS 2000
           End If
         End If
       End If
@@ -299,7 +302,11 @@ Module Program
     If epsg = 4674 Then
       Return "GEOGCS[""SIRGAS 2000"",DATUM[""Sistema_de_Referencia_Geocentrico_para_las_Americas_2000"",SPHEROID[""GRS 1980"",6378137,298.257222101]],PRIMEM[""Greenwich"",0],UNIT[""degree"",0.0174532925199433]]"
     End If
-    Return "PROJCS[""SIRGAS 2000 / UTM zone"",GEOGCS[""SIRGAS 2000""],PROJECTION[""Transverse_Mercator""],PARAMETER[""scale_factor"",0.9996],PARAMETER[""central_meridian"",-45],PARAMETER[""false_easting"",500000],PARAMETER[""false_northing"",10000000],UNIT[""metre"",1]]"
+    ' The zone and hemisphere come from the code DetectEpsgFromHeader gave.
+    Dim zona As Integer = If(epsg >= 31977, epsg - 31960, If(epsg = 5396, 26, If(epsg >= 31971, epsg - 31954, epsg - 6187)))
+    Dim sul As Boolean = (epsg >= 31977 OrElse epsg = 5396)
+    Return String.Format(CultureInfo.InvariantCulture, "PROJCS[""SIRGAS 2000 / UTM zone {0}{1}"",GEOGCS[""SIRGAS 2000"",DATUM[""Sistema_de_Referencia_Geocentrico_para_las_Americas_2000"",SPHEROID[""GRS 1980"",6378137,298.257222101]],PRIMEM[""Greenwich"",0],UNIT[""degree"",0.0174532925199433]],PROJECTION[""Transverse_Mercator""],PARAMETER[""latitude_of_origin"",0],PARAMETER[""central_meridian"",{2}],PARAMETER[""scale_factor"",0.9996],PARAMETER[""false_easting"",500000],PARAMETER[""false_northing"",{3}],UNIT[""metre"",1]]",
+                         zona, If(sul, "S", "N"), 6 * zona - 183, If(sul, 10000000, 0))
   End Function
 
   Private Function TryParseDoubleAny(s As String, ByRef value As Double) As Boolean

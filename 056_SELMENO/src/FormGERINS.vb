@@ -124,7 +124,7 @@ Public Class FormGERINS
         If RESP = DialogResult.Yes Then
             ' Trim drops the spaces around each "*", so "123 * ana * PC1" gives "123", "ana",
             ' "PC1".
-            Dim ITEMDIV = ITEMSEL.Split("*", StringSplitOptions.None)
+            Dim ITEMDIV = ITEMSEL.Split("*"c)
             VNSERIE0 = ITEMDIV(0).Trim
             VUNAME = ITEMDIV(1).Trim
             VCNAME = ITEMDIV(2).Trim

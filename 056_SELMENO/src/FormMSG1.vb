@@ -14,4 +14,7 @@ e receba automaticamente em seu email cadastrado.
 "
     End Sub
 
+    Private Sub BTNOK1_Click(sender As Object, e As EventArgs) Handles BTNOK1.Click
+        Me.Close()
+    End Sub
 End Class

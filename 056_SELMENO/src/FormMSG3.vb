@@ -16,4 +16,8 @@ Public Class FormMSG3
             "LISTA DE ATUALIZAÇÃO - Abre um arquivo texto apresentando a lista de todas as atualizações de todas as versões do Topocad2000" & vbCrLf & vbCrLf &
             "Atualização na mesma versão são gratis, de outra versão são pagas e com desconto."
     End Sub
+
+    Private Sub BTN3_Click(sender As Object, e As EventArgs) Handles BTN3.Click
+        Me.Close()
+    End Sub
 End Class

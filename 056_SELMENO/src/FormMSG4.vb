@@ -109,4 +109,8 @@ Public Class FormMSG4
                         "Atualizações grátis enquanto versão atual" & vbCr &
                         "Licença vitalícia para versão adquirida."
     End Sub
+
+    Private Sub BTN5_Click(sender As Object, e As EventArgs) Handles BTN5.Click
+        Me.Close()
+    End Sub
 End Class

@@ -5,6 +5,9 @@
 // dialogs as real windows, and prints the returned value; editor messages go to standard output.
 // Lisp arguments: a whole number is Int16 (Int32 if larger), a decimal number is Double, nil and T
 // are atoms, "(x y z)" is a Point3d, anything else is Text; prefix "s:" forces Text.
+// A lone "(" or ")" is ListBegin or ListEnd (nested lists as the hosts pass them).
+// URLs started with UseShellExecute go to xdg-open (stubs/browser/ShellOpen.cs).
+// CreateObject(progId) finds the COM class stand-ins of stubs/office (ProgIds.Install).
 // --web starts the local web stand-in (stubs/web) and points http(s) requests at it.
 // --autoclose closes the open windows after SECONDS (for unattended runs).
 using System;
@@ -79,6 +82,8 @@ namespace HostRunner
 
         public static object Run(string pluginPath, string name, string[] lispArgs, IEnumerable<string> sysvars)
         {
+            ShellStandIn.ShellOpen.Install();
+            OfficeStandIn.ProgIds.Install();
             string dir = Path.GetDirectoryName(pluginPath);
             AppDomain.CurrentDomain.AssemblyResolve += (s, e) =>
             {
@@ -157,6 +162,8 @@ namespace HostRunner
                 if (arg.StartsWith("s:")) { code = 5005; value = arg.Substring(2); }
                 else if (arg.Equals("nil", StringComparison.OrdinalIgnoreCase)) { code = 5019; value = null; }
                 else if (arg == "T") { code = 5021; value = null; }
+                else if (arg == "(") { code = 5016; value = null; }
+                else if (arg == ")") { code = 5017; value = null; }
                 else if (short.TryParse(arg, NumberStyles.Integer, inv, out s)) { code = 5003; value = s; }
                 else if (int.TryParse(arg, NumberStyles.Integer, inv, out n)) { code = 5010; value = n; }
                 else if (double.TryParse(arg, NumberStyles.Float, inv, out d)) { code = 5001; value = d; }
