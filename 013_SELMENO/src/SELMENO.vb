@@ -618,7 +618,7 @@ Partial Public Class SELMENO
                     Module1.VSERIAL = XJS.Item("serial").ToString()
                     Module1.VNSEANT = XJS.Item("nseant").ToString()
                     Module1.VVERANT = XJS.Item("verant").ToString()
-                    Module1.VNDATA = XJS.Item("ndata").ToString()
+                    Module1.VNDATA = If(XJS.Item("nndata") Is Nothing, "", XJS.Item("nndata").ToString())
                     Module1.VNN = XJS.Item("nn").ToString()
                     Module1.VPP = XJS.Item("pp").ToString()
                     Module1.RETCOD = 1
@@ -1227,11 +1227,15 @@ Partial Public Class SELMENO
         XREG.SetValue("IDVE", XPIDVE)
         XREG.SetValue("UNAME", XPUNAME)
         XREG.SetValue("CNAME", XPCNAME)
+        ' Grava antes e relê depois do programa (o registro do Mono guarda a chave em memoria).
+        XREG.Flush()
         XPSI = New ProcessStartInfo("APIEXEINS000.EXE")
         XPSI.Verb = "runas"
         XPSI.CreateNoWindow = True
         XPSI.WindowStyle = ProcessWindowStyle.Hidden
         Process.Start(XPSI).WaitForExit()
+        XREG.Close()
+        XREG = Registry.CurrentUser.OpenSubKey("Software\\Valnero\\APIEXEINS000")
         XRETCOD = XREG.GetValue("XRETCOD")
         Module1.XIDVE = XREG.GetValue("XIDVE").ToString()
         Module1.XUNAME = XREG.GetValue("XUNAME").ToString()
@@ -1243,7 +1247,7 @@ Partial Public Class SELMENO
 
         XRET = New ResultBuffer(New TypedValue(5016),
                                 New TypedValue(5003, XRETCOD),
-                                New TypedValue(5005, Module1.XVXX),
+                                New TypedValue(5005, Module1.XIDVE),
                                 New TypedValue(5005, Module1.XUNAME),
                                 New TypedValue(5005, Module1.XCNAME),
                                 New TypedValue(5005, Module1.XNDATA),
@@ -1268,11 +1272,15 @@ Partial Public Class SELMENO
         XREG.SetValue("NSERIE0", Module1.XNSERIE0)
         XREG.SetValue("UNAME", Module1.XUNAME)
         XREG.SetValue("CNAME", Module1.XCNAME)
+        ' Grava antes e relê depois do programa (o registro do Mono guarda a chave em memoria).
+        XREG.Flush()
         XPSI = New ProcessStartInfo("APIEXEDTH.EXE")
         XPSI.Verb = "runas"
         XPSI.CreateNoWindow = True
         XPSI.WindowStyle = ProcessWindowStyle.Hidden
         Process.Start(XPSI).WaitForExit()
+        XREG.Close()
+        XREG = Registry.CurrentUser.OpenSubKey("Software\\Valnero\\APIEXEDTH")
         XRETCOD = XREG.GetValue("XRETCOD")
         Module1.VNSERIE0 = XREG.GetValue("XNSERIE0").ToString()
         Module1.VUNAME = XREG.GetValue("XUNAME").ToString()
@@ -1305,11 +1313,15 @@ Partial Public Class SELMENO
         XREG.SetValue("UNAME", Module1.XUNAME)
         XREG.SetValue("CNAME", Module1.XCNAME)
         XREG.SetValue("TIPO", Module1.XTIPO)
+        ' Grava antes e relê depois do programa (o registro do Mono guarda a chave em memoria).
+        XREG.Flush()
         XPSI = New ProcessStartInfo("APIEXEINS.EXE")
         XPSI.Verb = "runas"
         XPSI.CreateNoWindow = True
         XPSI.WindowStyle = ProcessWindowStyle.Hidden
         Process.Start(XPSI).WaitForExit()
+        XREG.Close()
+        XREG = Registry.CurrentUser.OpenSubKey("Software\\Valnero\\APIEXEINS")
         XRETCOD = XREG.GetValue("XRETCOD")
         Module1.VNSERIE0 = XREG.GetValue("XNSERIE0").ToString()
         Module1.VUNAME = XREG.GetValue("XUNAME").ToString()
@@ -1319,7 +1331,7 @@ Partial Public Class SELMENO
         XREG.Close()
 
         XRET = New ResultBuffer(New TypedValue(5016),
-                                New TypedValue(5003, Module1.RETCOD),
+                                New TypedValue(5003, XRETCOD),
                                 New TypedValue(5005, Module1.XNSERIE0),
                                 New TypedValue(5005, Module1.XUNAME),
                                 New TypedValue(5005, Module1.XCNAME),

@@ -57,10 +57,10 @@ Partial Public Class FormMEMORIAL
         For ResultIndex = 0 To _pointCount - 1
             ' Each length is rounded to _cddIndex decimals before adding, so the total matches the
             ' printed distances: 10.004 + 10.004 gives 20.00, not 20.01.
-            DISTANCIA = Val(FormatNumber(XCOMP(ResultIndex), _cddIndex))
+            DISTANCIA = Math.Round(Val(XCOMP(ResultIndex)), _cddIndex, MidpointRounding.AwayFromZero)
             ' A zero XCOMP falls back to XDISTANCIA.
             If DISTANCIA = 0 Then
-                DISTANCIA = Val(FormatNumber(XDISTANCIA(ResultIndex), _cddIndex)) 'CALCULO DO PERIMETRO DO ARCO
+                DISTANCIA = Math.Round(Val(XDISTANCIA(ResultIndex)), _cddIndex, MidpointRounding.AwayFromZero) 'CALCULO DO PERIMETRO DO ARCO
             End If
             PERIMETRO = PERIMETRO + DISTANCIA
         Next

@@ -438,6 +438,7 @@ Public Class FormCHAVEVIRTUAL
                         Case "IT"
                             MsgBox("NON ABILITATO!", MsgBoxStyle.Critical, "CHIAVE VIRTUALE")
                     End Select
+                    VNSERIE = ""
                     VNSERIE0 = ""
                     VTIPO = ""
                     VVERSAO = ""

@@ -107,16 +107,19 @@ Public Class MemorialGeralTests
                     Catch
                         Continue Do
                     End Try
+                    Console.WriteLine("DBG " & typeName & " f=" & (f IsNot Nothing) & " same=" & (f Is done) & " forms=" & String.Join(",", Application.OpenForms.Cast(Of Form)().Select(Function(x) x.GetType().Name & ":" & x.Visible)))
                     If done IsNot Nothing AndAlso f IsNot done Then Return
                     If f IsNot Nothing Then
                         f.BeginInvoke(New MethodInvoker(
                             Sub()
                                 Try
+                                    Console.WriteLine("DBG act " & typeName)
                                     act(f)
                                 Catch ex As Exception
                                     SyncLock Errors
                                         Errors.Add(ex)
                                     End SyncLock
+                                    Console.WriteLine("DBG err " & ex.ToString())
                                     CloseAll()
                                 End Try
                             End Sub))

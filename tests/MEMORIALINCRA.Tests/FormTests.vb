@@ -250,7 +250,7 @@ Public Class FormTests
                   OnUi(f, Sub() Ctl(Of TextBox)(f, "TXTCODSIGEF").Text = " 0163e50d-40bb-449c " & vbCrLf)
                   Click(f, "BTCONSULTAR2")
               End Sub,
-              Sub() result = New ClassMEMORIALINCRA().FCRIDIGITAL(Args("C:\TOPO"))
+              Sub() result = New ClassMEMORIALINCRA().FCRIDIGITAL(Args("C:\\TOPO")))
         Assert.Equal(New Object() {2, "0163e50d-40bb-449c"}, Values(result))
     End Sub
 

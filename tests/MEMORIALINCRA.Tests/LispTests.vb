@@ -27,11 +27,11 @@ Public Class LispTests
     Public Sub XmlSpreadsheetToCsv()
         Dim dir = TempDir()
         Dim ss As XNamespace = "urn:schemas-microsoft-com:office:spreadsheet"
-        Dim row = Function(ParamArray cells() As String) New XElement(ss + "Row", cells.Select(Function(v) New XElement(ss + "Cell", New XElement(ss + "Data", v))))
+        Dim row = Function(cells As String()) New XElement(ss + "Row", cells.Select(Function(v) New XElement(ss + "Cell", New XElement(ss + "Data", v))))
         Dim doc As New XDocument(New XElement(ss + "Workbook",
             New XElement(ss + "DocumentProperties"), New XElement(ss + "OfficeDocumentSettings"), New XElement(ss + "ExcelWorkbook"), New XElement(ss + "Styles"),
             New XElement(ss + "Worksheet", New XElement(ss + "Table", New XElement(ss + "Column"),
-                row("PONTO", "E", "N", ""), row("M-0001", "500000.00", "7000000.00", "")))))
+                row({"PONTO", "E", "N", ""}), row({"M-0001", "500000.00", "7000000.00", ""})))))
         doc.Save(Path.Combine(dir, "pontos.xml"))
         Assert.Equal(New Object() {1}, Values(New ClassMEMORIALINCRA().FCMEMOMOXML(Args(Path.Combine(dir, "pontos.xml")))))
         Assert.Equal({"PONTO,E,N", "M-0001,500000.00,7000000.00"}, File.ReadAllLines(Path.Combine(dir, "pontos.csv")))

@@ -46,8 +46,7 @@ Friend Module Ui
                     Thread.Sleep(100)
                     Dim f As Form = Nothing
                     Try
-                        ' Waits while a message box is up: the form answers only once it is gone.
-                        If Not Application.OpenForms.Cast(Of Form)().Any(Function(x) x.GetType().Name = "MessageBoxForm") Then f = find()
+                        f = find()
                     Catch ex As Exception
                     End Try
                     If f Is Nothing Then Continue Do

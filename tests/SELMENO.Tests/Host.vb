@@ -9,11 +9,15 @@ Public Module Host
     Public ReadOnly ProgramData As String = Path.Combine(Path.GetTempPath(), "selmeno-" & Guid.NewGuid().ToString("N"))
     Public ReadOnly Bin As String = Path.GetDirectoryName(New Uri(GetType(Host).Assembly.CodeBase).LocalPath)
     Public ReadOnly Sel As SELMENO.SELMENO
+    Public ReadOnly Web As String
 
     Sub New()
         Directory.CreateDirectory(ProgramData)
         Environment.SetEnvironmentVariable("ProgramData", ProgramData)
         Environment.SetEnvironmentVariable("PATH", Bin & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
+        Environment.SetEnvironmentVariable("BROWSER_LOG", Path.Combine(ProgramData, "browser.log"))
+        Web = WebStandIn.Server.Start()
+        WebStandIn.Redirect.Install(Web)
         Dialogs.Start()
         Sel = New SELMENO.SELMENO()
     End Sub
@@ -48,6 +52,22 @@ Public Module Host
         Dim result = call_()
         w.Join()
         Return result
+    End Function
+
+    Public Sub Limpa()
+        SyncLock Dialogs.Seen
+            Dialogs.Seen.Clear()
+        End SyncLock
+        SyncLock WebStandIn.Server.Log
+            WebStandIn.Server.Log.Clear()
+        End SyncLock
+    End Sub
+
+    ' The requests that reached the licence API stand-in since Limpa: "METHOD host/path?query body".
+    Public Function Pedidos() As String()
+        SyncLock WebStandIn.Server.Log
+            Return WebStandIn.Server.Log.Select(Function(r) (r.Method & " " & r.Host & Uri.UnescapeDataString(r.Path) & If(r.Query.Count > 0, "?" & r.Query.ToString(), "") & " " & r.Body).Trim()).ToArray()
+        End SyncLock
     End Function
 
     Public Sub SetValnero(ParamArray pares() As String)

@@ -15,6 +15,8 @@ Public Class SondagemTests
 
     Public Sub New()
         Directory.CreateDirectory(Dir)
+        ' Mono's file dialog opens on the desktop folder and stops on a message when it is missing.
+        Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", Dir)
         Dialogs.Start()
         Dialogs.Answer = "Yes"
         SyncLock Dialogs.Seen
@@ -161,6 +163,13 @@ Public Class SondagemTests
                                 GetType(FileDialog).GetMethod("OnClickOpenSaveButton", flags).Invoke(owner, {Nothing, EventArgs.Empty})
                             End Sub))
                         answered = True
+                    Catch ex As Exception
+                    End Try
+                Next
+                ' Still open: cancel it, so that the test fails instead of waiting.
+                For Each d In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "DialogForm").ToList()
+                    Try
+                        d.Invoke(New MethodInvoker(AddressOf d.Close))
                     Catch ex As Exception
                     End Try
                 Next

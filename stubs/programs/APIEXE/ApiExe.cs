@@ -1,6 +1,8 @@
-// Stand-in for the elevated helper programs that SELMENO starts with verb "runas" and that are not in
-// this repo: GRHKEYLM.EXE (command APIGRHKEYLM), APIEXE.EXE <par> (SELMENOEXE when the server is not
-// reachable), and APIEXEINS000.EXE, APIEXEDTH.EXE, APIEXEINS.EXE (VALNEROEXEINS000/DTH/INS).
+// Stand-in for the programs that SELMENO starts and that are not in this repo: the elevated helpers
+// GRHKEYLM.EXE (command APIGRHKEYLM), APIEXE.EXE <par> (SELMENOEXE when the server is not reachable),
+// APIEXEINS000.EXE, APIEXEDTH.EXE, APIEXEINS.EXE (VALNEROEXEINS000/DTH/INS), and what SELMENOEXE runs
+// next: the firewall console WF.MSC and "netsh advfirewall firewall show rule ..." (through cmd).
+// netsh: this machine has no Windows firewall rules, so it prints netsh's pt-BR "no rule" line.
 // Not those programs: each appends its arguments (tab separated) to "<program name>.log" next to its
 // own .exe. The APIEXEINS000/DTH/INS ones also answer through the registry as their callers read it:
 // they take the values the caller left in HKCU\Software\Valnero\<program name> and write back, for
@@ -20,6 +22,7 @@ namespace StandIn
             string exe = Assembly.GetEntryAssembly().Location;
             string name = Path.GetFileNameWithoutExtension(exe).ToUpperInvariant();
             File.AppendAllText(Path.Combine(Path.GetDirectoryName(exe), name + ".log"), string.Join("\t", args) + Environment.NewLine);
+            if (name == "NETSH") Console.WriteLine("Nenhuma regra corresponde aos critérios especificados.");
             string[] given, granted;
             switch (name)
             {
