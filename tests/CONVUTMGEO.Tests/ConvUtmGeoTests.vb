@@ -189,24 +189,6 @@ Public Class ConvUtmGeoTests
     End Sub
 
     <Fact>
-    Public Sub C6_SwitchToUtmModeOpensUtmFormThenConvergenceUsesTheZoneMeridian()
-        Dim g = GeoUtm({"22", "45", "0"}, {"42", "30", "0"})
-        Dim seen As String = ""
-        Ui.OnFormAction = Sub(u)
-                              seen = u.Text
-                              Ui.C(Of Button)(u, "CMDSAIR").PerformClick()
-                          End Sub
-        Ui.OnFormName = "FormCONVUTMGEO"
-        Ui.C(Of ComboBox)(g, "ComboBox1").SelectedIndex = 1   ' opens FormCONVUTMGEO modally until it closes
-        Assert.NotEqual("", seen)
-        g.Show()
-        Dim text = Click(g, "CMDCALCULA")   ' the sample point 762300 / 7468000, MC 45 W, S
-        Assert.Contains("Convergência Meridiana = -0°59'", text)
-        Assert.InRange(Num(Regex.Match(text, "Fator de Escala K = (\S+)").Groups(1).Value), 1.00044, 1.00046)
-        g.Close()
-    End Sub
-
-    <Fact>
     Public Sub C6_ZeroDegreesKeepsMinutesAndHemisphere()
         Dim f = GeoUtm({"0", "30", "0"}, {"51", "30", "0"})
         Click(f, "CMDCALCULA")

@@ -5,9 +5,6 @@ Imports System.Threading
 
 Public NotInheritable Class Ui
     Public Shared FileToOpen As String = ""
-    ' A form of this type, when it shows, is handed once to OnFormAction (on its own thread).
-    Public Shared OnFormName As String = ""
-    Public Shared OnFormAction As Action(Of Form)
     Private Shared _watcher As Thread
 
     Public Shared Function C(Of T As Control)(f As Form, name As String) As T
@@ -30,11 +27,6 @@ Public NotInheritable Class Ui
                 For Each f In Application.OpenForms.Cast(Of Form)().ToList()
                     If f.GetType().Name = "DialogForm" AndAlso f.IsHandleCreated AndAlso f.Visible Then
                         f.Invoke(New MethodInvoker(Sub() Answer(f)))
-                    End If
-                    If f.GetType().Name = OnFormName AndAlso f.IsHandleCreated AndAlso f.Visible Then
-                        Dim act = OnFormAction
-                        OnFormName = ""
-                        f.Invoke(New MethodInvoker(Sub() act(f)))
                     End If
                 Next
             Catch ex As Exception

@@ -90,41 +90,36 @@ Public Class MemorialGeralTests
     End Function
 
     ''' <summary>
-    ''' Runs act on the first visible form of that type (a modal window the code opens); with again,
-    ''' repeats it every half second while that window stays open (a file dialog may still be
-    ''' setting itself up). If none shows within 30 s, closes every open form so no test waits.
+    ''' Runs act on the first visible form of that type (a modal window the code opens), after
+    ''' settle ms (a file dialog sets itself up after it shows). If none shows within 30 s, closes
+    ''' every open form so no test waits for a person.
     ''' </summary>
-    Private Shared Sub OnForm(typeName As String, act As Action(Of Form), Optional again As Boolean = False)
+    Private Shared Sub OnForm(typeName As String, act As Action(Of Form), Optional settle As Integer = 0)
         Dim t As New Thread(
             Sub()
                 Dim limit = DateTime.Now.AddSeconds(30)
-                Dim done As Form = Nothing
                 Do While DateTime.Now < limit
-                    Thread.Sleep(If(done Is Nothing, 100, 500))
+                    Thread.Sleep(100)
                     Dim f As Form = Nothing
                     Try
                         f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = typeName AndAlso x.IsHandleCreated AndAlso x.Visible)
                     Catch
                         Continue Do
                     End Try
-                    Console.WriteLine("DBG " & typeName & " f=" & (f IsNot Nothing) & " same=" & (f Is done) & " forms=" & String.Join(",", Application.OpenForms.Cast(Of Form)().Select(Function(x) x.GetType().Name & ":" & x.Visible)))
-                    If done IsNot Nothing AndAlso f IsNot done Then Return
                     If f IsNot Nothing Then
+                        Thread.Sleep(settle)
                         f.BeginInvoke(New MethodInvoker(
                             Sub()
                                 Try
-                                    Console.WriteLine("DBG act " & typeName)
                                     act(f)
                                 Catch ex As Exception
                                     SyncLock Errors
                                         Errors.Add(ex)
                                     End SyncLock
-                                    Console.WriteLine("DBG err " & ex.ToString())
                                     CloseAll()
                                 End Try
                             End Sub))
-                        If Not again Then Return
-                        done = f
+                        Return
                     End If
                 Loop
                 CloseAll()
@@ -144,7 +139,7 @@ Public Class MemorialGeralTests
                     CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = file
                     CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dlg), Button).PerformClick()
                 End If
-            End Sub, True)
+            End Sub, 1000)
     End Sub
 
     Private Shared Function FindAll(Of T As Control)(root As Control) As List(Of T)

@@ -80,6 +80,23 @@ Friend Module Ui
         Return DirectCast(f.Controls.Find(name, True)(0), T)
     End Function
 
+    ''' <summary>Runs a test body that opens windows on a thread of its own (no window state is
+    ''' left on the runner's reused threads), and rethrows what it threw.</summary>
+    Public Sub OnOwnThread(body As Action)
+        Dim err As Exception = Nothing
+        Dim th As New Thread(Sub()
+                                 Try
+                                     body()
+                                 Catch ex As Exception
+                                     err = ex
+                                 End Try
+                             End Sub)
+        th.SetApartmentState(ApartmentState.STA)
+        th.Start()
+        th.Join()
+        If err IsNot Nothing Then Throw New Exception(err.Message, err)
+    End Sub
+
     Public Sub RethrowFailure()
         If Failure IsNot Nothing Then Throw New Exception("watcher: " & Failure.Message, Failure)
     End Sub

@@ -55,12 +55,18 @@ Public Class ServerTests
     Public Sub E6_SelmenoExe_WithTheServerUnreachable_RunsApiExeAndOpensTheFirewallHelp()
         Dim log = Path.Combine(Host.Bin, "APIEXE.log")
         Dim antes = If(File.Exists(log), File.ReadAllLines(log).Length, 0)
-        WebStandIn.Redirect.Install("http://127.0.0.1:1")
+        ' the stand-in stops listening while the call runs, then serves again
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+        Dim escuta = CType(GetType(WebStandIn.Server).GetField("_listener", flags).GetValue(Nothing), Net.HttpListener)
+        escuta.Stop()
         Try
             Dim r = HostRunner.Program.Run(GetType(SELMENO.SELMENO).Assembly.Location, "SELMENOEXE", {"s:P9"}, New String() {})
             Assert.Equal("((5005,OK))", HostRunner.Program.Format(r))
         Finally
-            WebStandIn.Redirect.Install(Host.Web)
+            escuta.Start()
+            Dim serve = GetType(WebStandIn.Server).GetMethod("Serve", flags)
+            Dim t As New Threading.Thread(Sub() serve.Invoke(Nothing, Nothing)) With {.IsBackground = True}
+            t.Start()
         End Try
         Assert.Equal({"P9"}, File.ReadAllLines(log).Skip(antes).ToArray())
         Dim msg = Dialogs.Seen.Single()
@@ -87,7 +93,7 @@ Public Class ServerTests
                 f.BTHABILITAR.PerformClick()
                 f.BTSAIR.PerformClick()
             End Sub, Function() Sel.SELMENOCHAVEVIRTUAL(RB("T01", "V19", "BR")))
-        Assert.Equal(Enumerable.Repeat("", 7), Values(r))
+        Assert.Equal(Enumerable.Repeat(CObj(""), 7).ToArray(), Values(r))
         Assert.Equal({"GET servidor-licencas.example/apitotins/T191234A", "GET servidor-licencas.example/apiconregistro/T191234",
                       "GET servidor-api.example/apiconregistrova/T191234"}, Pedidos())
         Assert.Equal("NUMERO DE SERIE NÃO ENCONTRADO!", Dialogs.Seen.First())
@@ -97,7 +103,7 @@ Public Class ServerTests
         Limpa()
         Dim v = Values(Sel.SELMENOVERINSE(RB("T191234")))
         Assert.Equal(2, v(0))
-        Assert.Equal(Enumerable.Repeat("", 11), v.Skip(1))
+        Assert.Equal(Enumerable.Repeat(CObj(""), 11).ToArray(), v.Skip(1).ToArray())
         Assert.Equal({"GET servidor-api.example/apiconregistro/T191234", "GET servidor-api.example/apiconregistrova/T191234"}, Pedidos())
     End Sub
 
