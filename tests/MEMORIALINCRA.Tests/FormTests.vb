@@ -224,7 +224,7 @@ Public Class FormTests
 
     ' I5: ATUALIZAR DESENHO with no vertices says so and keeps the form open; with vertices it
     ' stores its request code with the vertex records (block handles included) and closes.
-    <Fact(Skip:="hangs when run after another form test under Mono here; see readme-MEMORIALINCRA.md")>
+    <Fact>
     Public Sub AtualizarDesenhoWithAndWithoutVertices()
         NewKey().Close()
         Dialogs.Seen.Clear()
