@@ -15,7 +15,7 @@ Public Class FormTests
 
     ' I1: on a new machine the command opens the form; a request button
     ' stores its code and the form data, and closes the form.
-    <Fact(Skip:="hangs when run after another form test under Mono here; see readme-MEMORIALINCRA.md")>
+    <Fact(Skip:="hangs under Mono here (second modal form not driven); see readme-MEMORIALINCRA.md")>
     Public Sub CommandOpensFormAndButtonSavesRequest()
         NewMachine()
         Dim title As String = Nothing
