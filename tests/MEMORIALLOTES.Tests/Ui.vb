@@ -101,12 +101,14 @@ Friend Module Ui
         If Failure IsNot Nothing Then Throw New Exception("watcher: " & Failure.Message, Failure)
     End Sub
 
+    ''' <summary>The key path spelled as the programs spell it (MLOREG, MLUREG): Mono caches one handle,
+    ''' with its values, per spelling of a path.</summary>
+    Private Const Valnero As String = "Software\\Valnero\\\\"
+
     ''' <summary>Empties and recreates HKCU\Software\Valnero\name, as the CAD-side program leaves it.</summary>
     Public Function NewKey(name As String) As RegistryKey
-        Using parent = Registry.CurrentUser.CreateSubKey("Software\Valnero")
-            parent.DeleteSubKeyTree(name, False)
-        End Using
-        Dim k = Registry.CurrentUser.CreateSubKey("Software\Valnero\" & name)
+        Registry.CurrentUser.DeleteSubKeyTree(Valnero & name, False)
+        Dim k = Registry.CurrentUser.CreateSubKey(Valnero & name)
         k.SetValue("VSXIDE", "CAD")
         k.SetValue("VSXIDEV", "2024")
         k.SetValue("VSXDRV", TempDir() & "/")
@@ -115,7 +117,7 @@ Friend Module Ui
     End Function
 
     Public Function RegValue(key As String, name As String) As Object
-        Using k = Registry.CurrentUser.OpenSubKey("Software\Valnero\" & key)
+        Using k = Registry.CurrentUser.OpenSubKey(Valnero & key)
             Return k.GetValue(name)
         End Using
     End Function
