@@ -13,26 +13,26 @@ Public Class FormTests
         Return GetType(ClassMEMORIALINCRA).Assembly.Location
     End Function
 
-    ' I1: on a new machine the command opens the form; a request button
-    ' stores its code and the form data, and closes the form.
-    <Fact(Skip:="hangs under Mono here (second modal form not driven); see readme-MEMORIALINCRA.md")>
+    ' I1: on a new machine the command opens the form and SAIR creates the key with code 0; at the
+    ' next opening a request button stores its code and the form data, and closes the form.
+    <Fact>
     Public Sub CommandOpensFormAndButtonSavesRequest()
         NewMachine()
         Dim title As String = Nothing
         Drive(Sub()
-                  Dim f As Form = Nothing
-                  WaitUntil(Function()
-                                f = Forms().FirstOrDefault(Function(x) x.GetType().Name = "FormMEMORIALINCRA" AndAlso x.Visible)
-                                Return f IsNot Nothing
-                            End Function, "form shown")
-                  OnUi(f, Sub()
-                              title = f.Text
-                              Ctl(Of TextBox)(f, "TXTIMOVEL").Text = "Sitio Palmeiras"
-                          End Sub)
-                  Click(f, "CMDNOVOSPONTOS")
+                  Dim f = Shown(Of FormMEMORIALINCRA)()
+                  title = Read(f, Function() f.Text)
+                  Click(f, "CMDSAIR")
               End Sub,
               Sub() Call New ClassMEMORIALINCRA().NewCmd1())
         Assert.Contains("MEMORIAL", title)
+        Assert.Equal(0, RegValue("VXTIPO"))
+        Drive(Sub()
+                  Dim f = Shown(Of FormMEMORIALINCRA)()
+                  OnUi(f, Sub() Ctl(Of TextBox)(f, "TXTIMOVEL").Text = "Sitio Palmeiras")
+                  Click(f, "CMDNOVOSPONTOS")
+              End Sub,
+              Sub() Call New ClassMEMORIALINCRA().NewCmd1())
         Assert.Equal(3, RegValue("VXTIPO"))
         Assert.Equal("Sitio Palmeiras", RegValue("X02"))
     End Sub
@@ -258,29 +258,36 @@ Public Class FormTests
         Assert.Equal(New Object() {2, "0163e50d-40bb-449c"}, Values(result))
     End Sub
 
-    ' I11: FCPARCELAINCRA starts the INCRA lookup program with the code typed; with no parcel file
-    ' it reports the parcel as not found, and once the parcel's .csv is there it returns the code.
-    <Fact(Skip:="lookup message not seen under Mono here; see readme-MEMORIALINCRA.md")>
-    Public Sub ParcelaIncraStartsLookupAndReturnsCode()
+    ' I11: FCPARCELA starts the SIGEF lookup program with the code, CPF and password, each quoted;
+    ' with no parcel files it reports the parcel as not found, and once the three .csv files are
+    ' there it offers the import and returns the code.
+    <Fact>
+    Public Sub ParcelaSigefStartsLookupAndReturnsCode()
         Dim drv = TempDir() & "/"
-        CopyProgram(drv & "INCRA", "CONSULTAINCRA.EXE")
+        CopyProgram(drv & "SIGEF", "CONSULTASIGEF.EXE")
         Dialogs.Seen.Clear()
-        Dim result As Object = Nothing
+        Dim code = "0163e50d-40bb", result As Object = Nothing
         Drive(Sub()
-                  Dim f = Shown(Of FormPARCELAINCRA)()
-                  OnUi(f, Sub() Ctl(Of TextBox)(f, "TXTCODIGO").Text = "0810080001-77")
+                  Dim f = Shown(Of FormPARCELASIGEF)()
+                  OnUi(f, Sub()
+                              Ctl(Of TextBox)(f, "TXTCODIGO").Text = code
+                              Ctl(Of TextBox)(f, "TXTCPF").Text = "123"
+                              Ctl(Of TextBox)(f, "TXTSENHA").Text = "a b""c"
+                          End Sub)
                   Click(f, "BTCONSULTAR")
                   WaitUntil(Function() Dialogs.Seen.Any(Function(m) m.Contains("NÃO ENCONTARADA")), "not found message")
-                  File.WriteAllText(drv & "INCRA/0810080001-77.csv", String.Join(vbCrLf, Enumerable.Repeat("vertice;longitude;latitude;altitude", 6)))
+                  For Each part In {"-informa", "-vertices", "-limites"}
+                      File.WriteAllText(drv & "SIGEF/" & code & part & ".csv", "x")
+                  Next
                   OnUi(f, Sub()
                               Ctl(Of TextBox)(f, "TXTCODIGO").Text = ""
-                              Ctl(Of TextBox)(f, "TXTCODIGO").Text = "0810080001-77"
+                              Ctl(Of TextBox)(f, "TXTCODIGO").Text = code
                           End Sub)
                   Click(f, "BTIMPORTAR")
               End Sub,
-              Sub() result = New ClassMEMORIALINCRA().FCPARCELAINCRA(Args(drv)))
-        Assert.Equal({"0810080001-77"}, Logged(drv & "INCRA", "CONSULTAINCRA"))
-        Assert.Equal(New Object() {1, "0810080001-77"}, Values(result))
+              Sub() result = New ClassMEMORIALINCRA().FCPARCELA(Args(drv)))
+        Assert.Equal({code & vbTab & "123" & vbTab & "a b""c"}, Logged(drv & "SIGEF", "CONSULTASIGEF"))
+        Assert.Equal(New Object() {1, code}, Values(result))
     End Sub
 
     ' Types text into a cell as the user does (the editor keeps a cell in edit mode).

@@ -18,6 +18,7 @@ Friend Module Ui
         Dim th As New Thread(Sub()
                                  Try
                                      script()
+                                     WaitUntil(Function() Not Forms().Any(Function(f) f.Visible), "forms closed")
                                  Catch ex As Exception
                                      Fail(ex)
                                  End Try
@@ -54,7 +55,7 @@ Friend Module Ui
     Public Sub WaitUntil(cond As Func(Of Boolean), what As String)
         Dim deadline = Date.Now.AddSeconds(20)
         Do Until cond()
-            If Date.Now > deadline Then Throw New TimeoutException(what)
+            If Date.Now > deadline Then Throw New TimeoutException(what & "; messages: " & String.Join(" | ", Dialogs.Seen))
             Thread.Sleep(50)
         Loop
     End Sub
