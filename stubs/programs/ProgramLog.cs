@@ -19,6 +19,9 @@ namespace StandIn
         public static int Main(string[] args)
         {
             string exe = Assembly.GetEntryAssembly().Location;
+            // A Windows drive path (D:\DIR\X.EXE) that Mono found as /DIR/X.EXE keeps "D:" here.
+            int drive = exe.Replace('\\', '/').IndexOf(":/");
+            if (drive > 0) exe = exe.Substring(drive + 1).Replace('\\', '/');
             string log = Path.Combine(Path.GetDirectoryName(exe), Path.GetFileNameWithoutExtension(exe) + ".log");
             File.AppendAllText(log, string.Join("\t", args) + Environment.NewLine);
             return 0;

@@ -86,7 +86,7 @@ Public Class FormTests
     ' I3: a .MEM file of each format (one line per vertex, one line per field, the old format) is
     ' opened through the file dialog and saved back in the current format; the council prefix
     ' stored with the registration number goes back to its own box.
-    <Theory(Skip:="file dialog not yet answered under Mono here; see readme-MEMORIALINCRA.md")>
+    <Theory>
     <InlineData("00**INCRA")>
     <InlineData("00**")>
     <InlineData("01-")>
@@ -94,7 +94,7 @@ Public Class FormTests
         NewKey().Close()
         Dim dir = TempDir()
         Dim input = Path.Combine(dir, "in.MEM"), output = Path.Combine(dir, "out.MEM")
-        File.WriteAllLines(input, MemLines(format), Encoding.Default)
+        File.WriteAllLines(input, MemLines(format))
         Dim imovel As String = Nothing, council As String = Nothing, number As String = Nothing, count As Integer
         Drive(Sub()
                   Dim f = Shown(Of FormMEMORIALINCRA)()
@@ -117,7 +117,7 @@ Public Class FormTests
         Assert.Equal("CFTA", council)
         Assert.Equal("12345", number)
         Assert.Equal(2, count)
-        Dim saved = File.ReadAllLines(output, Encoding.Default)
+        Dim saved = File.ReadAllLines(output)
         Assert.Equal("00**INCRA", saved(0))
         Assert.Contains("02-Fazenda Alfa", saved)
         Assert.Contains("73-CFTA12345", saved)
@@ -165,7 +165,7 @@ Public Class FormTests
 
     ' I4: a record saved, listed, loaded, exported to the form and deleted through FORMBD against
     ' the cloud records stand-in; without a licence the records go to the shared trial partition.
-    <Fact(Skip:="hangs when run after another form test under Mono here; see readme-MEMORIALINCRA.md")>
+    <Fact>
     Public Sub CloudRecordThroughFormBD()
         NewKey().Close()
         Using k = Registry.CurrentUser.CreateSubKey("Software\VALNERO")
@@ -197,7 +197,7 @@ Public Class FormTests
                   WaitUntil(Function() Read(f, Function() Ctl(Of TextBox)(f, "TXTIMOVEL").Text) = "Fazenda Beta", "record exported")
                   exported = Read(f, Function() Ctl(Of TextBox)(f, "TXTMUNICIPIO").Text)
                   Click(f, "CMDBDIM")
-                  WaitUntil(Function() Forms().OfType(Of FORMBD)().Any(Function(x) x IsNot bd AndAlso x.Visible), "second dialog")
+                  WaitUntil(Function() Forms().OfType(Of FORMBD)().Any(Function(x) x IsNot bd AndAlso x.Visible AndAlso x.InvokeRequired), "second dialog")
                   bd = Forms().OfType(Of FORMBD)().First(Function(x) x IsNot bd AndAlso x.Visible)
                   list = Ctl(Of ListBox)(bd, "LBXIM")
                   WaitUntil(Function() Read(bd, Function() list.Items.Count) = 1, "record listed again")

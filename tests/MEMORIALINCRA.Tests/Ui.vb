@@ -64,7 +64,7 @@ Friend Module Ui
     Public Function Shown(Of T As Form)() As T
         Dim found As T = Nothing
         WaitUntil(Function()
-                      found = Forms().OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso x.IsHandleCreated)
+                      found = Forms().OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso x.IsHandleCreated AndAlso x.InvokeRequired)
                       Return found IsNot Nothing
                   End Function, GetType(T).Name & " shown")
         Return found
@@ -90,7 +90,9 @@ Friend Module Ui
         Return DirectCast(f.Controls.Find(name, True)(0), T)
     End Function
 
+    ''' <summary>Clicks a button of f once no message box is open (a click posted under a box runs in its loop).</summary>
     Public Sub Click(f As Form, button As String)
+        WaitUntil(Function() Not Forms().Any(Function(x) x.GetType().Name = "MessageBoxForm"), "message box answered")
         Post(f, Sub() Ctl(Of Button)(f, button).PerformClick())
     End Sub
 
@@ -102,7 +104,7 @@ Friend Module Ui
         Dim box As Form = Nothing
         WaitUntil(Function()
                       box = TryCast(field("form"), Form)
-                      Return box IsNot Nothing AndAlso box.Visible AndAlso box.IsHandleCreated
+                      Return box IsNot Nothing AndAlso box.Visible AndAlso box.IsHandleCreated AndAlso box.InvokeRequired
                   End Function, dialogName & " shown")
         OnUi(box, Sub()
                       DirectCast(field("fileNameComboBox"), ComboBox).Text = path

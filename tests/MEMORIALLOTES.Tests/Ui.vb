@@ -10,7 +10,7 @@ Friend Module Ui
     ''' <summary>Runs act on the UI thread once a form of type T is shown (for ShowDialog callers).</summary>
     Public Sub WhenShown(Of T As Form)(act As Action(Of T))
         Failure = Nothing
-        Watch(Function() Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso x.IsHandleCreated),
+        Watch(Function() Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso x.IsHandleCreated AndAlso x.InvokeRequired),
               Sub(f) act(DirectCast(f, T)))
     End Sub
 
@@ -30,7 +30,7 @@ Friend Module Ui
         Failure = Nothing
         Watch(Function()
                   Dim f = TryCast(field(dlg, "form"), Form)
-                  Return If(f IsNot Nothing AndAlso f.Visible AndAlso f.IsHandleCreated, f, Nothing)
+                  Return If(f IsNot Nothing AndAlso f.Visible AndAlso f.IsHandleCreated AndAlso f.InvokeRequired, f, Nothing)
               End Function,
               Sub(f)
                   DirectCast(field(dlg, "fileNameComboBox"), ComboBox).Text = path
@@ -105,10 +105,13 @@ Friend Module Ui
     ''' with its values, per spelling of a path.</summary>
     Private Const Valnero As String = "Software\\Valnero\\\\"
 
-    ''' <summary>Empties and recreates HKCU\Software\Valnero\name, as the CAD-side program leaves it.</summary>
+    ''' <summary>Empties HKCU\Software\Valnero\name and fills it as the CAD-side program leaves it. The values
+    ''' are deleted, not the key, so the handles the programs keep open stay valid.</summary>
     Public Function NewKey(name As String) As RegistryKey
-        Registry.CurrentUser.DeleteSubKeyTree(Valnero & name, False)
         Dim k = Registry.CurrentUser.CreateSubKey(Valnero & name)
+        For Each v In k.GetValueNames()
+            k.DeleteValue(v)
+        Next
         k.SetValue("VSXIDE", "CAD")
         k.SetValue("VSXIDEV", "2024")
         k.SetValue("VSXDRV", TempDir() & "/")

@@ -28,7 +28,7 @@ Public NotInheritable Class Dialogs
                 Continue Do
             End Try
             For Each f In forms
-                If f.GetType().Name <> "MessageBoxForm" OrElse Not f.IsHandleCreated Then Continue For
+                If f.GetType().Name <> "MessageBoxForm" OrElse Not f.IsHandleCreated OrElse Not f.InvokeRequired Then Continue For
                 Try
                     f.Invoke(New MethodInvoker(Sub() Reply(f)))
                 Catch ex As Exception
