@@ -54,7 +54,7 @@ Public Module Host
                     Thread.Sleep(50)
                     Dim f As Form = Nothing
                     Try
-                        f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = formName AndAlso x.Visible AndAlso x.InvokeRequired)
+                        f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = formName AndAlso Dialogs.Drivable(x))
                     Catch
                     End Try
                     If f IsNot Nothing Then

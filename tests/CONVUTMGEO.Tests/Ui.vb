@@ -25,7 +25,7 @@ Public NotInheritable Class Ui
             Thread.Sleep(100)
             Try
                 For Each f In Application.OpenForms.Cast(Of Form)().ToList()
-                    If f.GetType().Name = "DialogForm" AndAlso f.IsHandleCreated AndAlso f.Visible AndAlso f.InvokeRequired Then
+                    If f.GetType().Name = "DialogForm" AndAlso Dialogs.Drivable(f) Then
                         f.Invoke(New MethodInvoker(Sub() Answer(f)))
                     End If
                 Next

@@ -48,7 +48,7 @@ Public Class EltanexTests
             Sub()
                 For i = 1 To 200
                     Thread.Sleep(50)
-                    Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Name = formName AndAlso x.Visible AndAlso x.IsHandleCreated AndAlso x.InvokeRequired)
+                    Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Name = formName AndAlso Dialogs.Drivable(x))
                     If f IsNot Nothing Then
                         f.Invoke(New MethodInvoker(Sub() drive(f)))
                         Return

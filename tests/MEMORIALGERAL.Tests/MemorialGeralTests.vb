@@ -102,7 +102,7 @@ Public Class MemorialGeralTests
                     Thread.Sleep(100)
                     Dim f As Form = Nothing
                     Try
-                        f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = typeName AndAlso x.IsHandleCreated AndAlso x.Visible AndAlso x.InvokeRequired)
+                        f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = typeName AndAlso Dialogs.Drivable(x))
                     Catch
                         Continue Do
                     End Try

@@ -64,7 +64,7 @@ Friend Module Ui
     Public Function Shown(Of T As Form)() As T
         Dim found As T = Nothing
         WaitUntil(Function()
-                      found = Forms().OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso x.IsHandleCreated AndAlso x.InvokeRequired)
+                      found = Forms().OfType(Of T)().FirstOrDefault(AddressOf Dialogs.Drivable)
                       Return found IsNot Nothing
                   End Function, GetType(T).Name & " shown")
         Return found
@@ -104,7 +104,7 @@ Friend Module Ui
         Dim box As Form = Nothing
         WaitUntil(Function()
                       box = TryCast(field("form"), Form)
-                      Return box IsNot Nothing AndAlso box.Visible AndAlso box.IsHandleCreated AndAlso box.InvokeRequired
+                      Return box IsNot Nothing AndAlso Dialogs.Drivable(box)
                   End Function, dialogName & " shown")
         OnUi(box, Sub()
                       DirectCast(field("fileNameComboBox"), ComboBox).Text = path

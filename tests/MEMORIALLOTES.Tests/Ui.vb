@@ -10,7 +10,7 @@ Friend Module Ui
     ''' <summary>Runs act on the UI thread once a form of type T is shown (for ShowDialog callers).</summary>
     Public Sub WhenShown(Of T As Form)(act As Action(Of T))
         Failure = Nothing
-        Watch(Function() Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso x.IsHandleCreated AndAlso x.InvokeRequired),
+        Watch(Function() Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) Dialogs.Drivable(x)),
               Sub(f) act(DirectCast(f, T)))
     End Sub
 
@@ -30,7 +30,7 @@ Friend Module Ui
         Failure = Nothing
         Watch(Function()
                   Dim f = TryCast(field(dlg, "form"), Form)
-                  Return If(f IsNot Nothing AndAlso f.Visible AndAlso f.IsHandleCreated AndAlso f.InvokeRequired, f, Nothing)
+                  Return If(f IsNot Nothing AndAlso Dialogs.Drivable(f), f, Nothing)
               End Function,
               Sub(f)
                   DirectCast(field(dlg, "fileNameComboBox"), ComboBox).Text = path

@@ -43,7 +43,7 @@ Public Module Host
                 Dim f As T = Nothing
                 For n = 1 To 100
                     Thread.Sleep(100)
-                    f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.IsHandleCreated AndAlso x.Visible AndAlso x.InvokeRequired)
+                    f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) Dialogs.Drivable(x))
                     If f IsNot Nothing Then Exit For
                 Next
                 If f IsNot Nothing Then f.Invoke(New MethodInvoker(Sub() act(f)))

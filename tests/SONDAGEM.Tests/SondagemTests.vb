@@ -82,7 +82,7 @@ Public Class SondagemTests
                 Dim f As Form = Nothing
                 For n = 1 To 300
                     Thread.Sleep(100)
-                    f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Name = "FormSONDAGEM" AndAlso x.Visible AndAlso x.InvokeRequired)
+                    f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Name = "FormSONDAGEM" AndAlso Dialogs.Drivable(x))
                     If f IsNot Nothing Then Exit For
                 Next
                 If f Is Nothing Then Return
@@ -152,7 +152,7 @@ Public Class SondagemTests
                 Dim answered = False
                 For n = 1 To 100
                     Thread.Sleep(200)
-                    Dim d = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = "DialogForm" AndAlso x.Visible AndAlso x.InvokeRequired)
+                    Dim d = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = "DialogForm" AndAlso Dialogs.Drivable(x))
                     If d Is Nothing AndAlso answered Then Return
                     If d Is Nothing Then Continue For
                     Try

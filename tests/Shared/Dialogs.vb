@@ -28,7 +28,7 @@ Public NotInheritable Class Dialogs
                 Continue Do
             End Try
             For Each f In forms
-                If f.GetType().Name <> "MessageBoxForm" OrElse Not f.IsHandleCreated OrElse Not f.InvokeRequired Then Continue For
+                If f.GetType().Name <> "MessageBoxForm" OrElse Not Drivable(f) Then Continue For
                 Try
                     f.Invoke(New MethodInvoker(Sub() Reply(f)))
                 Catch ex As Exception
@@ -36,6 +36,12 @@ Public NotInheritable Class Dialogs
             Next
         Loop
     End Sub
+
+    ''' <summary>Whether a watcher thread may drive f: shown, and owned by its UI thread. Until Mono sets the
+    ''' owner, InvokeRequired is False and Invoke runs the action on the watcher, beside the form's Load.</summary>
+    Public Shared Function Drivable(f As Form) As Boolean
+        Return f.Visible AndAlso f.IsHandleCreated AndAlso f.InvokeRequired
+    End Function
 
     Private Shared Sub Reply(f As Form)
         If f.IsDisposed OrElse Not f.Visible Then Return
