@@ -206,17 +206,17 @@ Partial Friend Class FormSONDAGEM
 
     End Sub
     Private Sub LBMATERIAL_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LBMATERIAL.SelectedIndexChanged
-        ' Same as LBGOLPES: ILBM is 0-based, MATERIAL rows 1-based. The combo index comes back
+        ' Same as LBGOLPES: ILBM is 0-based, MATERIAL rows 1-based. The combo text comes back
         ' from the short name in columns 3-6.
         ILBM = LBMATERIAL.SelectedIndex
         I = ILBM + 1
         If ILBM > -1 Then
             TXTPROF1S.Text = MATERIAL(I, 1)
             TXTPROF2S.Text = MATERIAL(I, 2)
-            ComboBox1.SelectedIndex = SUBIMATERIAL(MATERIAL(I, 3))
-            ComboBox2.SelectedIndex = SUBIMATERIAL(MATERIAL(I, 4))
-            ComboBox3.SelectedIndex = SUBIMATERIAL(MATERIAL(I, 5))
-            ComboBox4.SelectedIndex = SUBIMATERIAL(MATERIAL(I, 6))
+            ComboBox1.Text = LMC(SUBIMATERIAL(MATERIAL(I, 3)))
+            ComboBox2.Text = LMC(SUBIMATERIAL(MATERIAL(I, 4)))
+            ComboBox3.Text = LMC(SUBIMATERIAL(MATERIAL(I, 5)))
+            ComboBox4.Text = LMC(SUBIMATERIAL(MATERIAL(I, 6)))
             If FLAGGEO = True Then
                 TXTTEXTO1.Text = MATERIAL(I, 7)
                 TXTTEXTO2.Text = MATERIAL(I, 8)

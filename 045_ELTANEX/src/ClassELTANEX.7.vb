@@ -214,7 +214,7 @@ Partial Public Class ClassELTANEX
         MsgBox("AR4 = " & AR4.ToString("F0"))
         MsgBox("AS4 = " & AS4.ToString("F4"))
 
-        VVLONDEC = 123456.789
-        VVLATDEC = 123456.789
+        VVLONDEC = AP4
+        VVLATDEC = AL4
     End Sub
 End Class

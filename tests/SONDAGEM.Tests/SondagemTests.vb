@@ -128,18 +128,19 @@ Public Class SondagemTests
         f.CMDFR3.PerformClick()
         Layer(f, "00.00", "01.50", "ATERRO ARENOSO", 1, 3)
         Layer(f, "01.50", "04.00", "ARGILA MOLE", 2)
+        Layer(f, "04.00", "05.00", "ATERRO", 1, 3)
         Dim lista = Items(f.LBMATERIAL)
-        Assert.Equal(2, lista.Length)
+        Assert.Equal(3, lista.Length)
         Assert.Contains("  ARGILA   NENHUM", lista(1))
+        ' The last add emptied the boxes, which held the materials of the layer selected now.
         f.LBMATERIAL.SelectedIndex = 0
         Assert.Equal("00.00", f.TXTPROF1S.Text)
         Assert.Equal("01.50", f.TXTPROF2S.Text)
-        Assert.Equal("ATERRO", f.ComboBox1.Text)
-        Assert.Equal("AREIA1", f.ComboBox2.Text)
+        Assert.Equal({"ATERRO", "AREIA1", "NENHUM", "NENHUM"}, {f.ComboBox1.Text, f.ComboBox2.Text, f.ComboBox3.Text, f.ComboBox4.Text})
         Assert.Equal("ATERRO ARENOSO", f.TXTTEXTO.Text)
         f.CMDDELM.PerformClick()
         lista = Items(f.LBMATERIAL)
-        Assert.Equal(1, lista.Length)
+        Assert.Equal(2, lista.Length)
         Assert.StartsWith("01.50 04.00", lista(0))
     End Sub
 
