@@ -543,7 +543,7 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
 
         MsgBox("PARCELA CONSULTADA COM SUCESSO!")
 
-        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(5003, 0))
+        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(5003, XRETCOD))
 
         Return Resval
 

@@ -45,9 +45,8 @@ Partial Public Class FormMEMORIALINCRA
     End Sub
 
     Private Sub LE_VAR_REGXI()
-        ' Opened read-only. OpenSubKey returns Nothing when MEMREG does not exist, and every read
-        ' below then fails, so the key must exist before this runs.
-        K_MEMREG = Registry.CurrentUser.OpenSubKey(MEMREG)
+        ' CreateSubKey opens MEMREG, or creates it empty on a first run, as GR_VAR_REGX does.
+        K_MEMREG = Registry.CurrentUser.CreateSubKey(MEMREG, RegistryKeyPermissionCheck.ReadWriteSubTree)
         ' No default is given; a missing value comes back as Nothing, which becomes 0 in the
         ' Integer.
         XTIPO = K_MEMREG.GetValue("VXTIPO")

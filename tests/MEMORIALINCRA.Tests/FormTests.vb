@@ -13,28 +13,30 @@ Public Class FormTests
         Return GetType(ClassMEMORIALINCRA).Assembly.Location
     End Function
 
-    ' I1: on a new machine the command opens the form and SAIR creates the key with code 0; at the
-    ' next opening a request button stores its code and the form data, and closes the form.
+    ' I1: on a new machine (no key) the command opens the form and a request button stores its code
+    ' and the form data, and closes the form; the next opening shows the data and SAIR writes code 0.
     <Fact>
     Public Sub CommandOpensFormAndButtonSavesRequest()
         NewMachine()
-        Dim title As String = Nothing
+        Dim title As String = Nothing, imovel As String = Nothing
         Drive(Sub()
                   Dim f = Shown(Of FormMEMORIALINCRA)()
                   title = Read(f, Function() f.Text)
-                  Click(f, "CMDSAIR")
+                  OnUi(f, Sub() Ctl(Of TextBox)(f, "TXTIMOVEL").Text = "Sitio Palmeiras")
+                  Click(f, "CMDIMPORTARPONTOS")
               End Sub,
               Sub() Call New ClassMEMORIALINCRA().NewCmd1())
         Assert.Contains("MEMORIAL", title)
-        Assert.Equal(0, RegValue("VXTIPO"))
+        Assert.Equal(21, RegValue("VXTIPO"))
+        Assert.Equal("Sitio Palmeiras", RegValue("X02"))
         Drive(Sub()
                   Dim f = Shown(Of FormMEMORIALINCRA)()
-                  OnUi(f, Sub() Ctl(Of TextBox)(f, "TXTIMOVEL").Text = "Sitio Palmeiras")
-                  Click(f, "CMDNOVOSPONTOS")
+                  imovel = Read(f, Function() Ctl(Of TextBox)(f, "TXTIMOVEL").Text)
+                  Click(f, "CMDSAIR")
               End Sub,
               Sub() Call New ClassMEMORIALINCRA().NewCmd1())
-        Assert.Equal(3, RegValue("VXTIPO"))
-        Assert.Equal("Sitio Palmeiras", RegValue("X02"))
+        Assert.Equal("Sitio Palmeiras", imovel)
+        Assert.Equal(0, RegValue("VXTIPO"))
     End Sub
 
     ' I2: the vertex grid edits go back to the form (first vertex copied to the closing one, an

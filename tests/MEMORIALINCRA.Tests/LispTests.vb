@@ -6,8 +6,8 @@ Imports System.Xml.Linq
 
 Public Class LispTests
 
-    ' I6: the template functions start their program with the arguments the Lisp side gives and
-    ' return 1; a program that is not there returns 0.
+    ' I6: the template functions and XHEADERWRITER start their program with the arguments the Lisp side
+    ' gives and return 1; a program that is not there returns 0.
     <Fact>
     Public Sub TemplateFunctionsStartTheirPrograms()
         Dim drv = TempDir()
@@ -19,6 +19,17 @@ Public Class LispTests
         Assert.Equal(New Object() {1}, Values(c.FCMEMOMODELOI(Args(drv, "/m/memorial.doc", "/m/dados.xls"))))
         Assert.Equal({"/m/memorial.doc" & vbTab & "/m/dados.xls"}, Logged(drv, "5MEMORIAL-MODELO-DOC"))
         Assert.Equal(New Object() {0}, Values(c.FCMEMODELODOCXRTF(Args(drv, "/m/a.docx", "/m/a.rtf"))))
+        ' XHEADERWRITER starts D:\PERFIS2000QMDXLS\HEADERWRITER.EXE (/PERFIS2000QMDXLS under MONO_IOMAP=all) and returns 1.
+        Dim hw = "/PERFIS2000QMDXLS"
+        If Directory.Exists(hw) Then Directory.Delete(hw, True)
+        CopyProgram(hw, "HEADERWRITER.EXE")
+        Dialogs.Start()
+        Try
+            Assert.Equal(New Object() {1}, Values(c.XHEADERWRITER(Args())))
+            Assert.Equal({String.Join(vbTab, "RELATO_LISTAS.XLSX", "AAA", "BBB", "CCC", "1")}, Logged(hw, "HEADERWRITER"))
+        Finally
+            Directory.Delete(hw, True)
+        End Try
     End Sub
 
     ' I7: FCMEMOXML writes the rows of a spreadsheet-XML file to a .csv of the same name (trailing
