@@ -8,7 +8,7 @@ Imports System.Net
 Public Class FormFireWall
     Inherits Form
 
-    Friend WithEvents LBLRESULTADO As New Label With {.Left = 10, .Top = 10, .Width = 400, .Height = 90}
+    Friend WithEvents LBLRESULTADO As New Label With {.Left = 10, .Top = 10, .Width = 400, .Height = 90, .UseMnemonic = False}
     Friend WithEvents BTOK As New Button With {.Left = 330, .Top = 105, .Width = 80, .Text = "OK"}
 
     Public Sub New()

@@ -35,8 +35,8 @@ Partial Public Class SELMENO
     ' ============================================================
     '   Arquivo local de controle TC2K
     ' ============================================================
-    ' Pasta do arquivo: %ProgramData%\Valnero (C:\ProgramData\Valnero no Windows).
-    Private Shared ReadOnly XPASTATC2K As String = Path.Combine(If(Environment.GetEnvironmentVariable("ProgramData"), "C:\ProgramData"), "Valnero")
+    ' Pasta do arquivo: C:\ProgramData\Valnero no Windows (pasta comum de dados, que nenhuma variavel muda).
+    Private Shared ReadOnly XPASTATC2K As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Valnero")
     <LispFunction("VALNEROTC2KGRAVA")>
     Public Function VALNEROTC2KGRAVA(ByVal rbfArgs As ResultBuffer) As ResultBuffer
         Dim arglist As Array = rbfArgs.AsArray()

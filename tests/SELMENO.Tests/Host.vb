@@ -2,20 +2,21 @@ Imports System.IO
 Imports System.Threading
 Imports Gssoft.Gscad.DatabaseServices
 
-' What the tests share: the trial folder (%ProgramData%) and the programs' folder on PATH, set once
+' What the tests share: a temp folder, ProgramData pointed at it (a setting that must not move the trial
+' file) and the programs' folder on PATH, set once
 ' before SELMENO is first touched; Lisp arguments as a ResultBuffer; a watcher that drives the modal
 ' window a call opens.
 Public Module Host
-    Public ReadOnly ProgramData As String = Path.Combine(Path.GetTempPath(), "selmeno-" & Guid.NewGuid().ToString("N"))
+    Public ReadOnly Temp As String = Path.Combine(Path.GetTempPath(), "selmeno-" & Guid.NewGuid().ToString("N"))
     Public ReadOnly Bin As String = Path.GetDirectoryName(New Uri(GetType(Host).Assembly.CodeBase).LocalPath)
     Public ReadOnly Sel As SELMENO.SELMENO
     Public ReadOnly Web As String
 
     Sub New()
-        Directory.CreateDirectory(ProgramData)
-        Environment.SetEnvironmentVariable("ProgramData", ProgramData)
+        Directory.CreateDirectory(Temp)
+        Environment.SetEnvironmentVariable("ProgramData", Temp)
         Environment.SetEnvironmentVariable("PATH", Bin & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
-        Environment.SetEnvironmentVariable("BROWSER_LOG", Path.Combine(ProgramData, "browser.log"))
+        Environment.SetEnvironmentVariable("BROWSER_LOG", Path.Combine(Temp, "browser.log"))
         Web = WebStandIn.Server.Start()
         WebStandIn.Redirect.Install(Web)
         Dialogs.Start()

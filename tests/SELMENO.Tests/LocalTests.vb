@@ -5,9 +5,27 @@ Imports Xunit
 ' Issue 9 (jobs E1-E4, E10): the trial file, help windows, pendrive key, utilities, captcha and
 ' progress bar, called as the host calls them (Lisp functions with a ResultBuffer, or the runner).
 Public Class LocalTests
+    Implements IDisposable
+    Private ReadOnly Feitos As New List(Of String)
+
+    ' The trial file of id: in the machine's common data folder (/usr/share/Valnero under Mono), not in ProgramData.
     Private Shared Function Arq(id As String) As String
-        Return Path.Combine(Host.ProgramData, "Valnero", "TC2K-" & id & ".DAT")
+        Return Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Valnero", "TC2K-" & id & ".DAT")
     End Function
+
+    ' A new trial id; its file is removed after the test.
+    Private Function NovoId() As String
+        Dim id = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Feitos.Add(Arq(id))
+        Return id
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each arquivo In Feitos
+            If File.Exists(arquivo) Then File.SetAttributes(arquivo, FileAttributes.Normal) : File.Delete(arquivo)
+            If Directory.Exists(arquivo) Then Directory.Delete(arquivo)
+        Next
+    End Sub
 
     Private Shared Sub Troca(id As String, chave As String, valor As String)
         Dim arquivo = Arq(id)
@@ -17,7 +35,7 @@ Public Class LocalTests
 
     <Fact>
     Public Sub E1_TrialFile_CreatedCountedOnANewDayAndPastItsDays()
-        Dim id = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim id = NovoId()
         Dim hoje = Date.Now.ToString("yyMMdd")
         Assert.Equal(New Object() {1, "CRIADO"}, Values(Sel.VALNEROTC2KGRAVA(RB(id))))
         Assert.Equal(New Object() {2, "JA-EXISTE"}, Values(Sel.VALNEROTC2KGRAVA(RB(id))))
@@ -34,7 +52,7 @@ Public Class LocalTests
 
     <Fact>
     Public Sub E1_TrialFile_TamperedOrFromAnotherMachineIsRefused()
-        Dim id = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim id = NovoId()
         Sel.VALNEROTC2KGRAVA(RB(id))
         Troca(id, "TOTD", "0")
         Assert.Equal(New Object() {9, "INVALIDO-HASH"}, Values(Sel.VALNEROTC2K(RB(id))).Where(Function(v, i) i = 0 OrElse i = 4).ToArray())
@@ -46,7 +64,7 @@ Public Class LocalTests
 
     <Fact>
     Public Sub E1_TrialFile_AnIOErrorComesBackAsCode0()
-        Dim id = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim id = NovoId()
         Directory.CreateDirectory(Arq(id))
         Dim r = Values(Sel.VALNEROTC2KGRAVA(RB(id)))
         Assert.Equal(0, r(0))
@@ -117,7 +135,7 @@ Public Class LocalTests
 
     <Fact>
     Public Sub E4_Captcha_ShowsTheImageAndReturnsWhatWasTyped()
-        Dim img = Path.Combine(Host.ProgramData, "captcha.png")
+        Dim img = Path.Combine(Host.Temp, "captcha.png")
         Using b As New Bitmap(40, 20)
             b.Save(img, Imaging.ImageFormat.Png)
         End Using

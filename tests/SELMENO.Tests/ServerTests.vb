@@ -35,15 +35,17 @@ Public Class ServerTests
         Sel.NewCmdAPI()
         Assert.Equal(2, SELMENO.Module1.RETCOD)
         Sel.NewCmdATESTEAPI()
-        Dim texto As String = Nothing
+        Dim texto As String = Nothing, mnemonico As Boolean
         WithForm(Of SELMENO.FormFireWall, Object)(
             Sub(f)
                 texto = f.LBLRESULTADO.Text
+                mnemonico = f.LBLRESULTADO.UseMnemonic
                 f.BTOK.PerformClick()
             End Sub, Function()
                          Sel.NewfirewallAPI()
                          Return Nothing
                      End Function)
+        Assert.False(mnemonico) ' the label shows "&" as typed, not as a mnemonic mark
         Assert.StartsWith("T191234&ana&PC-ANA" & vbCrLf & vbCrLf & "O SERVIDOR RESPONDEU: ""nao registrado: T191234&ana&PC-ANA""", texto)
         Assert.Equal({"OK"}, Values(Sel.SELMENOEXE(RB("PAR1"))))
         Assert.Equal({"GET servidor-api.example/apivalnero/T191234&ana&PC-ANA", "GET servidor-api.example/",
@@ -72,10 +74,10 @@ Public Class ServerTests
         Dim msg = Dialogs.Seen.Single()
         Assert.StartsWith("NÃO FOI POSSIVEL CONECTAR AO SERVIDOR." & vbCrLf & "COMANDO PODE NÃO FUNCIONAR CORRETAMENTE." & vbCrLf & "T191234 * ana * PC-ANA * P9", msg)
         For n = 1 To 50
-            If File.Exists(Path.Combine(Host.Bin, "WF.log")) AndAlso File.Exists(Path.Combine(Host.ProgramData, "browser.log")) Then Exit For
+            If File.Exists(Path.Combine(Host.Bin, "WF.log")) AndAlso File.Exists(Path.Combine(Host.Temp, "browser.log")) Then Exit For
             Threading.Thread.Sleep(100)
         Next
-        Assert.Contains("https://youtu.be/LBevKeeV-6o", File.ReadAllLines(Path.Combine(Host.ProgramData, "browser.log")))
+        Assert.Contains("https://youtu.be/LBevKeeV-6o", File.ReadAllLines(Path.Combine(Host.Temp, "browser.log")))
         Assert.True(File.Exists(Path.Combine(Host.Bin, "WF.log")))
     End Sub
 
