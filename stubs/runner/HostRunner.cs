@@ -1,8 +1,12 @@
 // Stand-in for the CAD host's loader. It does the host's part and no more:
-//   HostRunner.exe <plugin.dll> <COMMAND | LISPFUNCTION> [arg ...] [--sysvar NAME=VALUE ...] [--web] [--autoclose SECONDS]
-// loads the plug-in, calls Initialize of its IExtensionApplication classes, runs the named
+//   HostRunner.exe <plugin.dll> <COMMAND | LISPFUNCTION> [arg ...] [--then <COMMAND | LISPFUNCTION> [arg ...]] ...
+//                  [--sysvar NAME=VALUE ...] [--web] [--autoclose SECONDS] [--reg KEY NAME=VALUE ...]
+// loads the plug-in, calls Initialize of its IExtensionApplication classes once, runs the named
 // CommandMethod or LispFunction (arguments passed as Lisp values in a ResultBuffer), shows modal
 // dialogs as real windows, and prints the returned value; editor messages go to standard output.
+// Each --then runs one more call in the same session, as the host runs calls one after another.
+// --reg leaves text values in HKCU\KEY before the calls, as the CAD side's Lisp does (the NAME=VALUE
+// pairs run up to the next --option); give it after the calls' arguments.
 // Lisp arguments: a whole number is Int16 (Int32 if larger), a decimal number is Double, nil and T
 // are atoms, "(x y z)" is a Point3d, anything else is Text; prefix "s:" forces Text.
 // A lone "(" or ")" is ListBegin or ListEnd (nested lists as the hosts pass them).
@@ -17,6 +21,7 @@ using System.Globalization;
 using System.IO;
 using System.Linq;
 using System.Reflection;
+using System.Runtime.InteropServices;
 using System.Threading;
 using System.Windows.Forms;
 
@@ -33,29 +38,60 @@ namespace HostRunner
             for (int i = 0; i < args.Length; i++)
             {
                 if (args[i] == "--sysvar" && i + 1 < args.Length) sysvars.Add(args[++i]);
+                else if (args[i] == "--reg" && i + 1 < args.Length)
+                {
+                    string key = args[++i];
+                    using (var reg = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(key))
+                    {
+                        for (; i + 1 < args.Length && !args[i + 1].StartsWith("--"); i++)
+                        {
+                            int eq = args[i + 1].IndexOf('=');
+                            reg.SetValue(args[i + 1].Substring(0, eq), args[i + 1].Substring(eq + 1));
+                        }
+                        reg.Flush();
+                    }
+                }
                 else if (args[i] == "--web") Console.WriteLine("web stand-in: " + StartWeb());
                 else if (args[i] == "--autoclose" && i + 1 < args.Length) autoclose = int.Parse(args[++i]);
                 else positional.Add(args[i]);
             }
             if (positional.Count < 2)
             {
-                Console.WriteLine("usage: HostRunner.exe <plugin.dll> <COMMAND|LISPFUNCTION> [arg ...] [--sysvar NAME=VALUE ...] [--web] [--autoclose SECONDS]");
+                Console.WriteLine("usage: HostRunner.exe <plugin.dll> <COMMAND|LISPFUNCTION> [arg ...] [--then <COMMAND|LISPFUNCTION> [arg ...]] ... [--sysvar NAME=VALUE ...] [--web] [--autoclose SECONDS] [--reg KEY NAME=VALUE ...]");
                 return 2;
             }
             if (autoclose > 0) StartAutoClose(autoclose);
-            try
+            var call = new List<string>();
+            foreach (string arg in positional.Skip(1).Concat(new[] { "--then" }))
             {
-                object result = Run(Path.GetFullPath(positional[0]), positional[1], positional.Skip(2).ToArray(), sysvars);
-                Console.WriteLine();
-                Console.WriteLine("RESULT: " + Format(result));
-                return 0;
+                if (arg != "--then") { call.Add(arg); continue; }
+                try
+                {
+                    object result = Run(Path.GetFullPath(positional[0]), call[0], call.Skip(1).ToArray(), sysvars);
+                    Console.WriteLine();
+                    Console.WriteLine("RESULT: " + Format(result));
+                }
+                catch (Exception ex)
+                {
+                    Console.WriteLine();
+                    Console.WriteLine("ERROR: " + (ex is TargetInvocationException && ex.InnerException != null ? ex.InnerException : ex));
+                    return End(1);
+                }
+                call.Clear();
             }
-            catch (Exception ex)
-            {
-                Console.WriteLine();
-                Console.WriteLine("ERROR: " + (ex is TargetInvocationException && ex.InnerException != null ? ex.InnerException : ex));
-                return 1;
-            }
+            return End(0);
+        }
+
+        [DllImport("libc", EntryPoint = "_exit")]
+        private static extern void ExitNow(int code);
+
+        // The result is printed: end the process with this code. Under Mono, finalizers that run at
+        // shutdown (windows, images) could still crash it and turn a good run into exit code 255.
+        private static int End(int code)
+        {
+            Console.Out.Flush();
+            if (Environment.OSVersion.Platform == PlatformID.Unix) ExitNow(code);
+            return code;
         }
 
         private static string StartWeb()
@@ -80,16 +116,25 @@ namespace HostRunner
             thread.Start();
         }
 
+        // The plug-ins loaded in this session and their class instances (the host initializes each once).
+        private static readonly Dictionary<string, Dictionary<Type, object>> Loaded = new Dictionary<string, Dictionary<Type, object>>();
+
         public static object Run(string pluginPath, string name, string[] lispArgs, IEnumerable<string> sysvars)
         {
             ShellStandIn.ShellOpen.Install();
             OfficeStandIn.ProgIds.Install();
             string dir = Path.GetDirectoryName(pluginPath);
-            AppDomain.CurrentDomain.AssemblyResolve += (s, e) =>
+            Dictionary<Type, object> instances;
+            bool first = !Loaded.TryGetValue(pluginPath, out instances);
+            if (first)
             {
-                string file = Path.Combine(dir, new AssemblyName(e.Name).Name + ".dll");
-                return File.Exists(file) ? Assembly.LoadFrom(file) : null;
-            };
+                Loaded[pluginPath] = instances = new Dictionary<Type, object>();
+                AppDomain.CurrentDomain.AssemblyResolve += (s, e) =>
+                {
+                    string file = Path.Combine(dir, new AssemblyName(e.Name).Name + ".dll");
+                    return File.Exists(file) ? Assembly.LoadFrom(file) : null;
+                };
+            }
             Assembly plugin = Assembly.LoadFrom(pluginPath);
             Type[] types;
             try { types = plugin.GetTypes(); }
@@ -102,13 +147,13 @@ namespace HostRunner
                 foreach (var host in hosts) SetSystemVariable(host, sysvar.Substring(0, eq), sysvar.Substring(eq + 1));
             }
 
-            var instances = new Dictionary<Type, object>();
-            foreach (var type in types.Where(t => !t.IsAbstract && t.GetInterfaces().Any(i => i.Name == "IExtensionApplication")))
-            {
-                object app = Activator.CreateInstance(type, true);
-                instances[type] = app;
-                type.GetInterfaces().First(i => i.Name == "IExtensionApplication").GetMethod("Initialize").Invoke(app, null);
-            }
+            if (first)
+                foreach (var type in types.Where(t => !t.IsAbstract && t.GetInterfaces().Any(i => i.Name == "IExtensionApplication")))
+                {
+                    object app = Activator.CreateInstance(type, true);
+                    instances[type] = app;
+                    type.GetInterfaces().First(i => i.Name == "IExtensionApplication").GetMethod("Initialize").Invoke(app, null);
+                }
 
             foreach (var type in types)
                 foreach (var method in type.GetMethods(BindingFlags.Instance | BindingFlags.Static | BindingFlags.Public | BindingFlags.NonPublic))
