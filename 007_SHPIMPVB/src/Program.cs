@@ -171,8 +171,9 @@ namespace SHPIMPVB
                     int shapeType = br.ReadInt32();
 
                     var feat = new ShpFeatureImp();
-                    // DBF rows are paired with shapes by position. Deleted DBF rows are never in
-                    // dbfRows, and a shape with no matching row gets an empty attribute set.
+                    // DBF rows are paired with shapes by position. Deleted DBF rows keep their
+                    // place in dbfRows with no attributes, and a shape with no matching row gets
+                    // an empty attribute set.
                     feat.Attributes = (recordIndex < dbfRows.Count) ? dbfRows[recordIndex] : new Dictionary<string, object>();
 
                     switch (shapeType)
@@ -382,8 +383,8 @@ namespace SHPIMPVB
                             row[f.Name] = val;
                     }
 
-                    if (delFlag != 0x2A)
-                        rows.Add(row);
+                    // A deleted record keeps its place, with no attributes.
+                    rows.Add(row);
                 }
             }
 

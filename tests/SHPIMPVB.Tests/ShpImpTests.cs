@@ -77,6 +77,25 @@ public class ShpImpTests
         Assert.Contains("** NOME;Área São João\n", File.ReadAllText(Path.Combine(dir, "lote.TXT"), Encoding.UTF8).Replace("\r\n", "\n"));
     }
 
+    // A deleted DBF record keeps its place, so the next shape keeps its own attributes.
+    [Fact]
+    public void DeletedDbfRecordKeepsShapePairing()
+    {
+        string dir = NewTemp();
+        string shp = Path.Combine(dir, "marcos.shp");
+        Shapefile.WriteAllFeatures(new[] {
+            F(Gf.CreatePoint(new Coordinate(1, 2)), "M1", 1),
+            F(Gf.CreatePoint(new Coordinate(3, 4)), "M2", 2) }, shp);
+        string dbf = Path.ChangeExtension(shp, ".dbf");
+        byte[] b = File.ReadAllBytes(dbf);
+        b[BitConverter.ToInt16(b, 8)] = (byte)'*';
+        File.WriteAllBytes(dbf, b);
+        RunMain(shp);
+        string text = File.ReadAllText(Path.Combine(dir, "marcos.TXT")).Replace("\r\n", "\n");
+        Assert.DoesNotContain("** NOME;M1\n", text);
+        Assert.Contains("** REGISTRO;2\n** NOME;M2\n** VALOR;2\n", text);
+    }
+
     [Fact]
     public void MissingFilesAreReported()
     {
