@@ -24,6 +24,9 @@ namespace GPKGEXP
         [DllImport("sqlite3.dll", EntryPoint = "sqlite3_open", CallingConvention = CallingConvention.Cdecl)]
         public static extern int sqlite3_open(string filename, ref IntPtr ppDb);
 
+        [DllImport("sqlite3.dll", EntryPoint = "sqlite3_open", CallingConvention = CallingConvention.Cdecl)]
+        private static extern int sqlite3_open(byte[] filename, ref IntPtr ppDb);
+
         [DllImport("sqlite3.dll", EntryPoint = "sqlite3_close", CallingConvention = CallingConvention.Cdecl)]
         public static extern int sqlite3_close(IntPtr pDb);
 
@@ -87,7 +90,7 @@ namespace GPKGEXP
             // statements never merge with old data.
             if (System.IO.File.Exists(gpkgPath)) System.IO.File.Delete(gpkgPath);
             IntPtr db = System.IntPtr.Zero;
-            if (Module1.sqlite3_open(gpkgPath, ref db) != 0)
+            if (Module1.sqlite3_open(Encoding.UTF8.GetBytes(gpkgPath + "\0"), ref db) != 0)
             {
                 System.Console.Error.WriteLine("ERRO: nao foi possivel criar o arquivo GPKG");
                 System.Environment.Exit(1);
