@@ -25,9 +25,11 @@ namespace MEMORIALLOTES
 			{
 				SaveFileDialog1.FileName = ModMEMORIAL.NOMEARQ;
 			}
-			// The dialog result is not checked, so after Cancel, FileName keeps the suggested name
-			// and SUB_GRAVARDADOSX still saves to it.
-			SaveFileDialog1.ShowDialog();
+			// Nothing is saved unless the user confirms the dialog.
+			if (SaveFileDialog1.ShowDialog() != System.Windows.Forms.DialogResult.OK)
+			{
+				return;
+			}
 			ModMEMORIAL.NOMEARQ = SaveFileDialog1.FileName;
 			this.Text = ModMEMORIAL.NOMEARQ;
 			ModMEMORIAL.VSXMEARQ = ModMEMORIAL.NOMEARQ;
