@@ -601,7 +601,7 @@ Partial Public Class FormMEMORIAL
     Else
       SaveFileDialog1.FileName = NOMEARQ
     End If
-    SaveFileDialog1.ShowDialog()
+    If SaveFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 
     NOMEARQ = SaveFileDialog1.FileName
     Me.Text = NOMEARQ

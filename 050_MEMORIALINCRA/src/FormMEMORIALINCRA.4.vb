@@ -131,7 +131,7 @@ Partial Public Class FormMEMORIALINCRA
 		SaveFileDialog1.Title = "Selecione Arquivo de Memorial..."
 		SaveFileDialog1.Filter = "Arquivo de Memorial (*.MEM) |*.MEM"
 		SaveFileDialog1.FileName = XARQM
-		SaveFileDialog1.ShowDialog()
+		If SaveFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 		XARQM = SaveFileDialog1.FileName
 		Text = "MEMORIAL INCRA * " & XARQM
 		GRAVAR_DADOSX()

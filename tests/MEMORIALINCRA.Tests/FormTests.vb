@@ -87,7 +87,7 @@ Public Class FormTests
 
     ' I3: a .MEM file of each format (one line per vertex, one line per field, the old format) is
     ' opened through the file dialog and saved back in the current format; the council prefix
-    ' stored with the registration number goes back to its own box.
+    ' stored with the registration number goes back to its own box. A cancelled save writes nothing.
     <Theory>
     <InlineData("00**INCRA")>
     <InlineData("00**")>
@@ -110,6 +110,8 @@ Public Class FormTests
                               count = Ctl(Of ListBox)(f, "LBPONTOS").Items.Count
                           End Sub)
                   Click(f, "CMDSALVARDADOS")
+                  AnswerFileDialog(f, "SaveFileDialog1", Nothing)
+                  Click(f, "CMDSALVARDADOS")
                   AnswerFileDialog(f, "SaveFileDialog1", output)
                   WaitUntil(Function() File.Exists(output) AndAlso Dialogs.Seen.Any(Function(m) m.Contains("GRAVADADOS")), "file saved")
                   Click(f, "CMDSAIR")
@@ -119,6 +121,7 @@ Public Class FormTests
         Assert.Equal("CFTA", council)
         Assert.Equal("12345", number)
         Assert.Equal(2, count)
+        Assert.Equal(MemLines(format), File.ReadAllLines(input))
         Dim saved = File.ReadAllLines(output)
         Assert.Equal("00**INCRA", saved(0))
         Assert.Contains("02-Fazenda Alfa", saved)

@@ -96,7 +96,7 @@ Friend Module Ui
         Post(f, Sub() Ctl(Of Button)(f, button).PerformClick())
     End Sub
 
-    ''' <summary>Answers the owner's file dialog (field e.g. "OpenFileDialog1") with path, once it shows.</summary>
+    ''' <summary>Answers the owner's file dialog (field e.g. "OpenFileDialog1") with path, or cancels it when path is Nothing, once it shows.</summary>
     Public Sub AnswerFileDialog(owner As Form, dialogName As String, path As String)
         Dim flags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
         Dim dlg = DirectCast(owner.GetType().GetProperty(dialogName, flags).GetValue(owner, Nothing), FileDialog)
@@ -107,6 +107,10 @@ Friend Module Ui
                       Return box IsNot Nothing AndAlso Dialogs.Drivable(box)
                   End Function, dialogName & " shown")
         OnUi(box, Sub()
+                      If path Is Nothing Then
+                          DirectCast(field("cancelButton"), Button).PerformClick()
+                          Return
+                      End If
                       DirectCast(field("fileNameComboBox"), ComboBox).Text = path
                       DirectCast(field("openSaveButton"), Button).PerformClick()
                   End Sub)
