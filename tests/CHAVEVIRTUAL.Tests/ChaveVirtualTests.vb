@@ -1,7 +1,7 @@
 Imports Microsoft.Win32
 Imports Xunit
 
-' K2: the virtual-key activation program (053 FormCHAVEVIRTUAL) against the licence API stand-in
+' The virtual-key activation program (053 FormCHAVEVIRTUAL) against the licence API stand-in
 ' (stubs/web/RoutesSelmeno.cs), which holds no licence: activation is refused and nothing marks the
 ' program as licensed (ITIPOPROT stays unset).
 Public Class ChaveVirtualTests
@@ -49,7 +49,7 @@ Public Class ChaveVirtualTests
     End Function
 
     <Fact>
-    Public Sub K2_Activation_IsRefusedAndLeavesItipoprotUnset()
+    Public Sub Activation_IsRefusedAndLeavesItipoprotUnset()
         Assert.Equal("V19", Form.TXTVERSAO.Text)
         Assert.Equal("T191234", Form.TXTNSE.Text)
         Form.BTHABILITAR.PerformClick()
@@ -64,7 +64,7 @@ Public Class ChaveVirtualTests
     End Sub
 
     <Fact>
-    Public Sub K2_MissingEmailOrCpf_StopsBeforeAsking()
+    Public Sub MissingEmailOrCpf_StopsBeforeAsking()
         Dim antes = Pedidos().Length
         Form.TXTEMAIL.Text = "a"
         Form.BTHABILITAR.PerformClick()

@@ -1,4 +1,4 @@
-' CONFRO2000SIC (AutoCAD): jobs F1-F6 through ClassCONFRO as the host calls it.
+' CONFRO2000SIC (AutoCAD): each job through ClassCONFRO as the host calls it.
 Imports System.IO
 Imports System.IO.Compression
 Imports Xunit

@@ -1,4 +1,4 @@
-' CONFRO2000SIG (GstarCAD): jobs F1-F5 through ClassCONFRO as the host calls it.
+' CONFRO2000SIG (GstarCAD): each job through ClassCONFRO as the host calls it.
 Imports System.IO
 Imports Xunit
 Imports GDB = Gssoft.Gscad.DatabaseServices

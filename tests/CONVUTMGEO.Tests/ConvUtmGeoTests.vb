@@ -49,7 +49,7 @@ Public Class ConvUtmGeoTests
     End Function
 
     <Fact>
-    Public Sub C1_CommandThroughRunnerOpensFormOnMachineWithoutValneroKey()
+    Public Sub CommandThroughRunnerOpensFormOnMachineWithoutValneroKey()
         Dim home = NewTemp()
         Dim bin = AppDomain.CurrentDomain.BaseDirectory
         Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(bin, "HostRunner.exe") & """ """ & Path.Combine(bin, "CONVUTMGEO.dll") & """ CONVUTMGEO --autoclose 2")
@@ -68,7 +68,7 @@ Public Class ConvUtmGeoTests
     End Sub
 
     <Fact>
-    Public Sub C2_UtmToGeographicOnePoint()
+    Public Sub UtmToGeographicOnePoint()
         Dim f = OpenUtmGeo()
         Ui.C(Of TextBox)(f, "TXTUTMX").Text = "762300"
         Ui.C(Of TextBox)(f, "TXTUTMY").Text = "7468000"
@@ -83,7 +83,7 @@ Public Class ConvUtmGeoTests
     End Sub
 
     <Fact>
-    Public Sub C3_UtmToGeographicFile_SkipsStarredAndShortLines()
+    Public Sub UtmToGeographicFile_SkipsStarredAndShortLines()
         Dim dir = NewTemp()
         Dim arq = Path.Combine(dir, "PTS.TXT")
         File.WriteAllLines(arq, {"P1,762300,7468000,850.5", "P2,  763300,7468500", "*P3,762300,7468000", "P4,762300"})
@@ -112,7 +112,7 @@ Public Class ConvUtmGeoTests
     End Function
 
     <Fact>
-    Public Sub C4_UtmToStlFileWithMunicipalityTable()
+    Public Sub UtmToStlFileWithMunicipalityTable()
         Dim dll = GetType(FormCONVUTMGEO).Assembly.Location
         Dim tabela = Path.Combine(Path.GetDirectoryName(dll), "MUNICIPIOS_STL.TXT")
         File.WriteAllLines(tabela, {"MUNICIPIO;UF;LAT_ORIGEM;LON_ORIGEM;HT;X0;Y0;FONTE;DATA", "São Teste;RJ;-22.875377134;-42.443451990;0;150000;250000;teste;01/01/2026"}, Latin1)
@@ -143,7 +143,7 @@ Public Class ConvUtmGeoTests
     End Sub
 
     <Fact>
-    Public Sub C5_UtmToPtlFile()
+    Public Sub UtmToPtlFile()
         Dim dir = NewTemp()
         Dim arq = Path.Combine(dir, "lev.txt")
         File.WriteAllLines(arq, {"P1,762300,7468000", "P2,763300,7468000"})
@@ -179,7 +179,7 @@ Public Class ConvUtmGeoTests
     End Function
 
     <Fact>
-    Public Sub C6_GeographicToUtmOnePoint()
+    Public Sub GeographicToUtmOnePoint()
         Dim f = GeoUtm({"22", "45", "0"}, {"42", "30", "0"})
         Dim text = Click(f, "CMDCALCULA")
         Assert.Equal(756730.702, Num(Ui.C(Of TextBox)(f, "TXTUTMX").Text), 2)
@@ -189,7 +189,7 @@ Public Class ConvUtmGeoTests
     End Sub
 
     <Fact>
-    Public Sub C6_ZeroDegreesKeepsMinutesAndHemisphere()
+    Public Sub ZeroDegreesKeepsMinutesAndHemisphere()
         Dim f = GeoUtm({"0", "30", "0"}, {"51", "30", "0"})
         Click(f, "CMDCALCULA")
         Assert.Equal(444363.912, Num(Ui.C(Of TextBox)(f, "TXTUTMX").Text), 2)
@@ -198,14 +198,14 @@ Public Class ConvUtmGeoTests
     End Sub
 
     <Fact>
-    Public Sub C6_BlankDegreesGiveNoUtm()
+    Public Sub BlankDegreesGiveNoUtm()
         Dim f = GeoUtm({"", "45", "0"}, {"42", "30", "0"})
         Assert.Throws(Of InvalidCastException)(Sub() Click(f, "CMDCALCULA"))
         f.Close()
     End Sub
 
     <Fact>
-    Public Sub C7_HandOffButtonsRecordExitCodeAndSettings()
+    Public Sub HandOffButtonsRecordExitCodeAndSettings()
         Dim f = OpenUtmGeo()
         Ui.C(Of ComboBox)(f, "ComboBox5").SelectedIndex = 1
         Click(f, "BTINDIPT")
@@ -232,7 +232,7 @@ Public Class ConvUtmGeoTests
     End Sub
 
     <Fact>
-    Public Sub C4_NonNumericCoordinateIsRejected()
+    Public Sub NonNumericCoordinateIsRejected()
         ' Bad input in the file: a non-numeric coordinate gives 0 and the point is rejected.
         Dim dir = NewTemp()
         Dim arq = Path.Combine(dir, "bad.txt")

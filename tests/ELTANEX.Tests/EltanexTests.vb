@@ -1,4 +1,4 @@
-' Tests of the ELTANEX Lisp functions (jobs X1-X9), called as the host calls them: a ResultBuffer in,
+' Tests of the ELTANEX Lisp functions, called as the host calls them: a ResultBuffer in,
 ' the returned ResultBuffer (or value) read back. Files are made in a temp folder per test.
 Imports ELTANEX
 
@@ -63,10 +63,10 @@ Public Class EltanexTests
         Assert.InRange(CDbl(actual), expected - tolerance, expected + tolerance)
     End Sub
 
-    ' X1: a SIRGAS 2000 point (-23.5, -46.6) in UTM 23S is N 7400218.8603, E 336625.1319 (GDAL/PROJ);
+    ' A SIRGAS 2000 point (-23.5, -46.6) in UTM 23S is N 7400218.8603, E 336625.1319 (GDAL/PROJ);
     ' in RTM (k0 0.999995, FE 400000, FN 5000000, MC -45) N 2399191.5358, E 236560.5730.
     <Fact>
-    Public Sub X1_UtmAndTransverseMercatorForwardAndInverse()
+    Public Sub UtmAndTransverseMercatorForwardAndInverse()
         Dim fwd = Vals(Cad.FCGEOUTM2(Rb(CShort(3), -23.5, -46.6, CShort(0))))
         Near(7400218.8603, fwd(0), 0.001) : Near(336625.1319, fwd(1), 0.001) : Assert.Equal(45.0, CDbl(fwd(2)))
         Dim fwd1 = Vals(Cad.FCGEOUTM(Rb(CShort(3), -23.5, -46.6)))
@@ -88,10 +88,10 @@ Public Class EltanexTests
         Assert.Equal("23°30'00.000""S", Cad.FCDEGGMS2(Rb(-23.5, "LAT", CShort(3))))
     End Sub
 
-    ' X2: SAD-69 (-23.5, -46.6, 800 m) to SIRGAS 2000 with the IBGE shift (-67.35, 3.88, -38.22) is
+    ' SAD-69 (-23.5, -46.6, 800 m) to SIRGAS 2000 with the IBGE shift (-67.35, 3.88, -38.22) is
     ' (-23.5004892538, -46.6004529357, 793.1237 m).
     <Fact>
-    Public Sub X2_DatumShiftOfAKnownPoint()
+    Public Sub DatumShiftOfAKnownPoint()
         Dim geo = Vals(Cad.FCADTUM2(Rb(CShort(0), CShort(3), -23.5, -46.6, 800.0)))
         Near(-23.5004892538, geo(0), 0.000000001) : Near(-46.6004529357, geo(1), 0.000000001)
         Near(793.1237, geo(2), 0.001)
@@ -100,9 +100,9 @@ Public Class EltanexTests
         Near(793.1237, molodensky(2), 0.01)
     End Sub
 
-    ' X3: the GDAL scripts (stand-ins in stubs/gdal handing on to gdaltransform), through cmd /c and started directly.
+    ' The GDAL scripts (stand-ins in stubs/gdal handing on to gdaltransform), through cmd /c and started directly.
     <Fact>
-    Public Sub X3_GdalScriptConversions()
+    Public Sub GdalScriptConversions()
         For Each f In Directory.GetFiles(Repo("stubs", "gdal"))
             File.Copy(f, Path.Combine(Temp, Path.GetFileName(f)))
         Next
@@ -138,9 +138,9 @@ Public Class EltanexTests
         Assert.Equal(0S, CShort(bad(2)))
     End Sub
 
-    ' X4: the elevation lookup, answered by the web stand-in's grid (at -23.6, -46.6: 790.2 m).
+    ' The elevation lookup, answered by the web stand-in's grid (at -23.6, -46.6: 790.2 m).
     <Fact>
-    Public Sub X4_ElevationLookup()
+    Public Sub ElevationLookup()
         WebStandIn.Redirect.Install(WebStandIn.Server.Start())
         Dim answer = Vals(Cad.IMPALTGH(Rb("-23.6", "-46.6", "KEY")))
         Assert.Equal({"OK", "790.2000000", Nothing}, answer.Select(Function(v) CStr(v)).ToArray())
@@ -149,9 +149,9 @@ Public Class EltanexTests
         Assert.Equal("The provided API key is invalid.", CStr(denied(2)))
     End Sub
 
-    ' X5: a single-line KML gets a well-formed _FIX.KML with one coordinate tuple a line and a named placemark.
+    ' A single-line KML gets a well-formed _FIX.KML with one coordinate tuple a line and a named placemark.
     <Fact>
-    Public Sub X5_SingleLineKmlFixed()
+    Public Sub SingleLineKmlFixed()
         Dim kml = Path.Combine(Temp, "lote.kml")
         File.WriteAllText(kml, "<?xml version=""1.0"" encoding=""UTF-8""?><kml xmlns=""http://www.opengis.net/kml/2.2""><Document><Placemark><Polygon><outerBoundaryIs><LinearRing><coordinates>-46.6,-23.5,0 -46.7,-23.5,0 -46.7,-23.6,0 -46.6,-23.5,0</coordinates></LinearRing></outerBoundaryIs></Polygon></Placemark></Document></kml>")
         Dim fix = CStr(Cad.VALNEROKMLFIX(Rb(kml)))
@@ -168,9 +168,9 @@ Public Class EltanexTests
         Assert.Equal(multi, CStr(Cad.VALNEROKMLFIX(Rb(multi))))
     End Sub
 
-    ' X6: image info and conversion on a GeoTIFF the test makes (deflate, EPSG:31983, 2 m pixels), and a rotation.
+    ' Image info and conversion on a GeoTIFF the test makes (deflate, EPSG:31983, 2 m pixels), and a rotation.
     <Fact>
-    Public Sub X6_ImageInfoConversionAndRotation()
+    Public Sub ImageInfoConversionAndRotation()
         Dim png = Path.Combine(Temp, "foto.png")
         Using bmp As New Bitmap(40, 30)
             bmp.SetResolution(96, 96)
@@ -206,9 +206,9 @@ Public Class EltanexTests
         End Using
     End Sub
 
-    ' X7: NTS-330 records written here (types 1 and 5 kept, 2 skipped) read back; a non-NTS file refused.
+    ' NTS-330 records written here (types 1 and 5 kept, 2 skipped) read back; a non-NTS file refused.
     <Fact>
-    Public Sub X7_Nts330RecordsReadBack()
+    Public Sub Nts330RecordsReadBack()
         Dim nts = Path.Combine(Temp, "campo.nts")
         Using w As New BinaryWriter(File.Create(nts))
             For Each r In {Tuple.Create(CByte(1), "P1", CByte(65), 7400000.5, 333000.25, 801.125),
@@ -234,9 +234,9 @@ Public Class EltanexTests
         Assert.Null(Cad.VALNERONTS330CHECK(Rb(other)))
     End Sub
 
-    ' X8: each dialog returns what was entered.
+    ' Each dialog returns what was entered.
     <Fact>
-    Public Sub X8_DialogsReturnWhatWasEntered()
+    Public Sub DialogsReturnWhatWasEntered()
         Dim sicar = Vals(WithDialog("FormRIDIGITALX",
             Sub(f)
                 f.Controls.Find("TXTCODSICAR", True)(0).Text = "  SP-3550308-ABC123  "
@@ -254,9 +254,9 @@ Public Class EltanexTests
         Assert.Equal("RJ-3300000-0123456789ABCDEF0123456789ABCDEF", code)
     End Sub
 
-    ' X9: SIGCAR.ZIP is deleted in the folder given; the registry lookup module is started with "x, y" and the type.
+    ' SIGCAR.ZIP is deleted in the folder given; the registry lookup module is started with "x, y" and the type.
     <Fact>
-    Public Sub X9_DeleteZipAndStartRegistryLookup()
+    Public Sub DeleteZipAndStartRegistryLookup()
         Dim zip = Path.Combine(Temp, "SIGCAR.ZIP")
         File.WriteAllText(zip, "zip")
         Assert.Equal(0S, CShort(Vals(Cad.FCDELDIR(Rb(Temp)))(0)))

@@ -5,7 +5,7 @@ Imports System.Threading
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Jobs G1-G4 of MEMORIALGERAL: the plug-in command, the form and 006's vertex editor driven through
+''' MEMORIALGERAL: the plug-in command, the form and 006's vertex editor driven through
 ''' their own buttons, with the registry key HKCU\Software\Valnero\MEMORIALGERAL and .MEM files.
 ''' </summary>
 Public Class MemorialGeralTests
@@ -156,7 +156,7 @@ Public Class MemorialGeralTests
     End Function
 
     <Fact>
-    Public Sub G1_Command_opens_the_form_on_a_machine_without_the_key()
+    Public Sub Command_opens_the_form_on_a_machine_without_the_key()
         Registry.CurrentUser.DeleteSubKeyTree(KEY, False)
         Dim title As String = Nothing
         OnForm("FormMEMORIALGERAL", Sub(f)
@@ -175,7 +175,7 @@ Public Class MemorialGeralTests
     End Sub
 
     <Fact>
-    Public Sub G2_Vertices_edited_and_scale_factor_and_convergence_saved()
+    Public Sub Vertices_edited_and_scale_factor_and_convergence_saved()
         Seed(4)
         Dim mem = Path.Combine(Dir, "edit.MEM")
         Dim f = Open()
@@ -208,7 +208,7 @@ Public Class MemorialGeralTests
     End Sub
 
     <Fact>
-    Public Sub G3_Mem_saved_and_opened_back_is_identical()
+    Public Sub Mem_saved_and_opened_back_is_identical()
         Seed(0)
         Dim a = Path.Combine(Dir, "a.MEM"), b = Path.Combine(Dir, "b.MEM")
         Dim f = Open()
@@ -253,7 +253,7 @@ Public Class MemorialGeralTests
     End Sub
 
     <Fact>
-    Public Sub G4_Action_button_writes_its_code_and_the_data_to_the_registry()
+    Public Sub Action_button_writes_its_code_and_the_data_to_the_registry()
         Seed(0)
         Dim f = Open()
         f.TXT04.Text = "Goiania"

@@ -1,4 +1,4 @@
-' Jobs I1-I5, I10, I11: the command 5MEMORIALINCRA and its form, the vertex editor, .MEM files,
+' The command 5MEMORIALINCRA and its form, the vertex editor, .MEM files,
 ' the cloud records (FORMBD) and the dialogs the Lisp functions open.
 Imports System.Globalization
 Imports System.Text
@@ -13,7 +13,7 @@ Public Class FormTests
         Return GetType(ClassMEMORIALINCRA).Assembly.Location
     End Function
 
-    ' I1: on a new machine (no key) the command opens the form and a request button stores its code
+    ' On a new machine (no key) the command opens the form and a request button stores its code
     ' and the form data, and closes the form; the next opening shows the data and SAIR writes code 0.
     <Fact>
     Public Sub CommandOpensFormAndButtonSavesRequest()
@@ -39,7 +39,7 @@ Public Class FormTests
         Assert.Equal(0, RegValue("VXTIPO"))
     End Sub
 
-    ' I2: the vertex grid edits go back to the form (first vertex copied to the closing one, an
+    ' The vertex grid edits go back to the form (first vertex copied to the closing one, an
     ' invalid point code refused); QUADROS ANALITICOS converts UTM to geographic and computes the
     ' local-plane (SGL) area and perimeter of a 100 m square, stored with the vertex records.
     <Fact>
@@ -85,7 +85,7 @@ Public Class FormTests
         Assert.Equal(400.17, Double.Parse(CStr(RegValue("X87")), CultureInfo.InvariantCulture), 1)
     End Sub
 
-    ' I3: a .MEM file of each format (one line per vertex, one line per field, the old format) is
+    ' A .MEM file of each format (one line per vertex, one line per field, the old format) is
     ' opened through the file dialog and saved back in the current format; the council prefix
     ' stored with the registration number goes back to its own box. A cancelled save writes nothing.
     <Theory>
@@ -168,7 +168,7 @@ Public Class FormTests
         Return l
     End Function
 
-    ' I4: a record saved, listed, loaded, exported to the form and deleted through FORMBD against
+    ' A record saved, listed, loaded, exported to the form and deleted through FORMBD against
     ' the cloud records stand-in; without a licence the records go to the shared trial partition.
     <Fact>
     Public Sub CloudRecordThroughFormBD()
@@ -227,7 +227,7 @@ Public Class FormTests
         End Using
     End Sub
 
-    ' I5: ATUALIZAR DESENHO with no vertices says so and keeps the form open; with vertices it
+    ' ATUALIZAR DESENHO with no vertices says so and keeps the form open; with vertices it
     ' stores its request code with the vertex records (block handles included) and closes.
     <Fact>
     Public Sub AtualizarDesenhoWithAndWithoutVertices()
@@ -250,7 +250,7 @@ Public Class FormTests
         Assert.Equal("1F3", CStr(RegValue("X203")).Split(";"c)(20))
     End Sub
 
-    ' I10: FCRIDIGITAL returns the kind of code typed (2 = SIGEF) and the code, trimmed.
+    ' FCRIDIGITAL returns the kind of code typed (2 = SIGEF) and the code, trimmed.
     <Fact>
     Public Sub RiDigitalReturnsCodeTyped()
         Dim result As Object = Nothing
@@ -263,7 +263,7 @@ Public Class FormTests
         Assert.Equal(New Object() {2, "0163e50d-40bb-449c"}, Values(result))
     End Sub
 
-    ' I11: FCPARCELA starts the SIGEF lookup program with the code, CPF and password, each quoted;
+    ' FCPARCELA starts the SIGEF lookup program with the code, CPF and password, each quoted;
     ' with no parcel files it reports the parcel as not found, and once the three .csv files are
     ' there it offers the import and returns the code.
     <Fact>

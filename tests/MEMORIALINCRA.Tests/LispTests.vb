@@ -1,4 +1,4 @@
-' Jobs I6-I9, I12: the Lisp functions of ClassMEMORIALINCRA that start programs, convert files,
+' The Lisp functions of ClassMEMORIALINCRA that start programs, convert files,
 ' open the map, fill an .ods sheet and read GNSS raw files.
 Imports System.IO.Compression
 Imports System.Text
@@ -6,7 +6,7 @@ Imports System.Xml.Linq
 
 Public Class LispTests
 
-    ' I6: the template functions and XHEADERWRITER start their program with the arguments the Lisp side
+    ' The template functions and XHEADERWRITER start their program with the arguments the Lisp side
     ' gives and return 1; a program that is not there returns 0.
     <Fact>
     Public Sub TemplateFunctionsStartTheirPrograms()
@@ -32,7 +32,7 @@ Public Class LispTests
         End Try
     End Sub
 
-    ' I7: FCMEMOXML writes the rows of a spreadsheet-XML file to a .csv of the same name (trailing
+    ' FCMEMOXML writes the rows of a spreadsheet-XML file to a .csv of the same name (trailing
     ' empty cells dropped).
     <Fact>
     Public Sub XmlSpreadsheetToCsv()
@@ -48,7 +48,7 @@ Public Class LispTests
         Assert.Equal({"PONTO,E,N", "M-0001,500000.00,7000000.00"}, File.ReadAllLines(Path.Combine(dir, "pontos.csv")))
     End Sub
 
-    ' I8: FCMEMOUMAP opens the map in the browser with a marker at the point given.
+    ' FCMEMOUMAP opens the map in the browser with a marker at the point given.
     <Fact>
     Public Sub MapOpensAtPoint()
         Dim log = Path.Combine(TempDir(), "browser.log")
@@ -62,7 +62,7 @@ Public Class LispTests
         Assert.Contains("&marker=-50.123;-27.456;", url)
     End Sub
 
-    ' I9: FCODSVB fills the header cells of the first sheet and the vertex rows (from row 12) of the
+    ' FCODSVB fills the header cells of the first sheet and the vertex rows (from row 12) of the
     ' sheet named in the text file, and stores the .ods.
     <Fact>
     Public Sub OdsSheetFilledAndReadBack()
@@ -109,7 +109,7 @@ Public Class LispTests
         End Using
     End Function
 
-    ' I12: a Hi-Target raw file is checked (serial, product, base) and its position records read
+    ' A Hi-Target raw file is checked (serial, product, base) and its position records read
     ' (big-endian radians to degrees, the base named BASE, the others numbered); a file without the
     ' GPS signature is refused.
     <Fact>

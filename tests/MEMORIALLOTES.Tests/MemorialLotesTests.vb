@@ -1,4 +1,4 @@
-' Jobs L1-L5 of ../../shared JOBS (MEMORIALLOTES 020; MEMORIALLOTEURB 005 start class + 030 form).
+' MEMORIALLOTES (020) and MEMORIALLOTEURB (005 start class + 030 form).
 Imports System.Globalization
 Imports System.Threading
 
@@ -28,10 +28,10 @@ Public Class MemorialLotesTests
         Return CInt(v.Value)
     End Function
 
-    ' L1: 5MEMORIALLOTES opens the form; a button writes its code and the fields (a datum change
+    ' 5MEMORIALLOTES opens the form; a button writes its code and the fields (a datum change
     ' included) and the next opening shows them.
     <Fact>
-    Public Sub L1_Command5MemorialLotes_ButtonSavesFieldsAndDatum_ReopensWithThem()
+    Public Sub Command5MemorialLotes_ButtonSavesFieldsAndDatum_ReopensWithThem()
         OnOwnThread(
             Sub()
             Using k = NewKey("MEMORIALLOTES")
@@ -72,9 +72,9 @@ Public Class MemorialLotesTests
             End Sub)
     End Sub
 
-    ' L2: FCMLTMODELOUSU / FCMLTMODELODOC / FCMLTMODELODOCXRTF start their program and return 1.
+    ' FCMLTMODELOUSU / FCMLTMODELODOC / FCMLTMODELODOCXRTF start their program and return 1.
     <Fact>
-    Public Sub L2_LotesTemplateFunctions_StartTheirProgramWithTheArguments()
+    Public Sub LotesTemplateFunctions_StartTheirProgramWithTheArguments()
         OnOwnThread(
             Sub()
             Dim drv = ProgramsDir()
@@ -91,9 +91,9 @@ Public Class MemorialLotesTests
             End Sub)
     End Sub
 
-    ' L2/L5: a drive folder without the program gives status 0 (both products).
+    ' A drive folder without the program gives status 0 (both products).
     <Fact>
-    Public Sub L2L5_TemplateFunctions_ProgramMissing_ReturnZero()
+    Public Sub TemplateFunctions_ProgramMissing_ReturnZero()
         Dim drv = TempDir()
         Assert.Equal(0, Status(New MEMORIALLOTES.MEMORIALLOTES.ClassMEMORIALLOTES().FCMLTMODELODOC(Zw(drv, "a.docx", "b.xls"))))
         Assert.Equal(0, Status(New MEMORIALLOTES.ClassMEMORIAL().FCMLUMODELOUSU(Acad(drv, "a.docx"))))
@@ -116,10 +116,10 @@ Public Class MemorialLotesTests
         Next
     End Sub
 
-    ' L3: 5MEMORIALLOTEURB opens the urban-lot form; a hand-off button writes its code, the fields
+    ' 5MEMORIALLOTEURB opens the urban-lot form; a hand-off button writes its code, the fields
     ' and each vertex's latitude/longitude; the next opening shows the fields; SAIR writes 0.
     <Fact>
-    Public Sub L3_Command5MemorialLoteUrb_ButtonSavesLotAndGeographicCoordinates()
+    Public Sub Command5MemorialLoteUrb_ButtonSavesLotAndGeographicCoordinates()
         OnOwnThread(
             Sub()
             Dim saved = Thread.CurrentThread.CurrentCulture
@@ -159,11 +159,11 @@ Public Class MemorialLotesTests
             End Sub)
     End Sub
 
-    ' L4: a lot with several vertices (one an arc, the others with blank arc length) saved to .MEM
+    ' A lot with several vertices (one an arc, the others with blank arc length) saved to .MEM
     ' and opened back gives the same file; the perimeter rounds each side and takes the arc
     ' length, also under a decimal-comma culture.
     <Fact>
-    Public Sub L4_MemFile_SavedAndOpenedBack_Identical_PerimeterRight()
+    Public Sub MemFile_SavedAndOpenedBack_Identical_PerimeterRight()
         OnOwnThread(
             Sub()
             Dim saved = Thread.CurrentThread.CurrentCulture
@@ -205,9 +205,9 @@ Public Class MemorialLotesTests
             End Sub)
     End Sub
 
-    ' L5: FCMLUMODELOUSU / FCMLUMODELODOC / FCMLUMODELODOCXRTF start their program and return 1.
+    ' FCMLUMODELOUSU / FCMLUMODELODOC / FCMLUMODELODOCXRTF start their program and return 1.
     <Fact>
-    Public Sub L5_LoteUrbTemplateFunctions_StartTheirProgramWithTheArguments()
+    Public Sub LoteUrbTemplateFunctions_StartTheirProgramWithTheArguments()
         Dim drv = ProgramsDir()
         Dim cls As New MEMORIALLOTES.ClassMEMORIAL
         Assert.Equal(1, Status(cls.FCMLUMODELOUSU(Acad(drv, "lote urb.docx"))))

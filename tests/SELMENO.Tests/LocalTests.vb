@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Threading
 Imports Xunit
 
-' Issue 9 (jobs E1-E4, E10): the trial file, help windows, pendrive key, utilities, captcha and
+' The trial file, help windows, pendrive key, utilities, captcha and
 ' progress bar, called as the host calls them (Lisp functions with a ResultBuffer, or the runner).
 Public Class LocalTests
     Implements IDisposable
@@ -34,7 +34,7 @@ Public Class LocalTests
     End Sub
 
     <Fact>
-    Public Sub E1_TrialFile_CreatedCountedOnANewDayAndPastItsDays()
+    Public Sub TrialFile_CreatedCountedOnANewDayAndPastItsDays()
         Dim id = NovoId()
         Dim hoje = Date.Now.ToString("yyMMdd")
         Assert.Equal(New Object() {1, "CRIADO"}, Values(Sel.VALNEROTC2KGRAVA(RB(id))))
@@ -51,7 +51,7 @@ Public Class LocalTests
     End Sub
 
     <Fact>
-    Public Sub E1_TrialFile_TamperedOrFromAnotherMachineIsRefused()
+    Public Sub TrialFile_TamperedOrFromAnotherMachineIsRefused()
         Dim id = NovoId()
         Sel.VALNEROTC2KGRAVA(RB(id))
         Troca(id, "TOTD", "0")
@@ -63,7 +63,7 @@ Public Class LocalTests
     End Sub
 
     <Fact>
-    Public Sub E1_TrialFile_AnIOErrorComesBackAsCode0()
+    Public Sub TrialFile_AnIOErrorComesBackAsCode0()
         Dim id = NovoId()
         Directory.CreateDirectory(Arq(id))
         Dim r = Values(Sel.VALNEROTC2KGRAVA(RB(id)))
@@ -72,7 +72,7 @@ Public Class LocalTests
     End Sub
 
     <Fact>
-    Public Sub E2_TopocadMsg_OpensTheHelpWindowOfItsNumber()
+    Public Sub TopocadMsg_OpensTheHelpWindowOfItsNumber()
         SetValnero("IDEV", "TOPOCAD2000", "IDE", "TOPOCAD2000V19")
         Dim texto As String = Nothing
         Dim r = WithForm(Of SELMENO.FormMSG11, Object)(
@@ -93,7 +93,7 @@ Public Class LocalTests
     End Sub
 
     <Fact>
-    Public Sub E3_PendriveKey_FormatIsEightHexDigits()
+    Public Sub PendriveKey_FormatIsEightHexDigits()
         SyncLock Dialogs.Seen
             Dialogs.Seen.Clear()
         End SyncLock
@@ -103,19 +103,19 @@ Public Class LocalTests
     End Sub
 
     <Fact>
-    Public Sub E4_LfTeste1_ThroughTheRunner()
+    Public Sub LfTeste1_ThroughTheRunner()
         Dim r = HostRunner.Program.Run(GetType(SELMENO.SELMENO).Assembly.Location, "LFTESTE1", {"s:ABC 1"}, New String() {})
         Assert.Equal("((5016,) (5003,1) (5005,ABC 1) (5005,OK) (5017,))", HostRunner.Program.Format(r))
     End Sub
 
     <Fact>
-    Public Sub E4_ExecutaExe_RunsAProgramAndGivesItsCodeAndOutput()
+    Public Sub ExecutaExe_RunsAProgramAndGivesItsCodeAndOutput()
         Dim r = Sel.FC_EXECUTA_EXE(RB("/bin/sh", "-c ""echo saida; echo erro 1>&2; exit 3""", "10", "0"))
         Assert.Equal(New Object() {"3", "saida", "erro"}, Values(r))
     End Sub
 
     <Fact>
-    Public Sub E4_ExecutaExe_TimesOutAndReportsMissingPrograms()
+    Public Sub ExecutaExe_TimesOutAndReportsMissingPrograms()
         Dim t = Stopwatch.StartNew()
         Dim r = Values(Sel.FC_EXECUTA_EXE(RB("/bin/sleep", "20", "1", "0")))
         Assert.True(t.Elapsed.TotalSeconds < 10)
@@ -126,7 +126,7 @@ Public Class LocalTests
     End Sub
 
     <Fact>
-    Public Sub E4_GrhKeyLm_StartsTheProgramAndWaits()
+    Public Sub GrhKeyLm_StartsTheProgramAndWaits()
         Dim log = Path.Combine(Host.Bin, "GRHKEYLM.log")
         Dim antes = If(File.Exists(log), File.ReadAllLines(log).Length, 0)
         Sel.NewCmdAPIGRHKEYLM()
@@ -134,7 +134,7 @@ Public Class LocalTests
     End Sub
 
     <Fact>
-    Public Sub E4_Captcha_ShowsTheImageAndReturnsWhatWasTyped()
+    Public Sub Captcha_ShowsTheImageAndReturnsWhatWasTyped()
         Dim img = Path.Combine(Host.Temp, "captcha.png")
         Using b As New Bitmap(40, 20)
             b.Save(img, Imaging.ImageFormat.Png)
@@ -151,7 +151,7 @@ Public Class LocalTests
     End Sub
 
     <Fact>
-    Public Sub E10_ProgressBar_InitUpdateMessageClose()
+    Public Sub ProgressBar_InitUpdateMessageClose()
         Assert.Equal(New Object() {CShort(1)}, Values(Sel.BarProgInit(RB("GERANDO", CShort(8), "TL"))))
         Dim f = Application.OpenForms.Cast(Of Form)().Single(Function(x) x.GetType().Name = "FrmBarProg")
         Dim campo = Function(n As String) f.GetType().GetField(n).GetValue(f)

@@ -3,7 +3,7 @@ Imports Gssoft.Gscad.DatabaseServices
 Imports Microsoft.Win32
 Imports Xunit
 
-' Issue 10 (jobs E5-E9): every call to the licence and installation API reaches the stand-in
+' Every call to the licence and installation API reaches the stand-in
 ' (stubs/web/RoutesSelmeno.cs) with the arguments given, and its refusal comes back as the
 ' function's own refused result. Nothing is activated or registered.
 Public Class ServerTests
@@ -14,7 +14,7 @@ Public Class ServerTests
     End Sub
 
     <Fact>
-    Public Sub E5_Solicita_SendsTheCpfAndIsRefused()
+    Public Sub Solicita_SendsTheCpfAndIsRefused()
         WithForm(Of SOLICITACHAVE.FormSOLICITA, Object)(
             Sub(f)
                 f.TXTCGC.Text = "01234567890"
@@ -30,7 +30,7 @@ Public Class ServerTests
     End Sub
 
     <Fact>
-    Public Sub E6_ServerChecks_SelmenoTesteApiFirewallAndSelmenoExe()
+    Public Sub ServerChecks_SelmenoTesteApiFirewallAndSelmenoExe()
         SELMENO.Module1.RETCOD = 9
         Sel.NewCmdAPI()
         Assert.Equal(2, SELMENO.Module1.RETCOD)
@@ -54,7 +54,7 @@ Public Class ServerTests
     End Sub
 
     <Fact>
-    Public Sub E6_SelmenoExe_WithTheServerUnreachable_RunsApiExeAndOpensTheFirewallHelp()
+    Public Sub SelmenoExe_WithTheServerUnreachable_RunsApiExeAndOpensTheFirewallHelp()
         Dim log = Path.Combine(Host.Bin, "APIEXE.log")
         Dim antes = If(File.Exists(log), File.ReadAllLines(log).Length, 0)
         ' the stand-in stops listening while the call runs, then serves again
@@ -82,7 +82,7 @@ Public Class ServerTests
     End Sub
 
     <Fact>
-    Public Sub E7_ChaveVirtual_ActivationRefusedLeavesNothingActivated()
+    Public Sub ChaveVirtual_ActivationRefusedLeavesNothingActivated()
         Using k = Registry.CurrentUser.CreateSubKey("Software\Valnero\TOPOCAD2000")
             k.SetValue("NSERIE", "T191234")
             k.SetValue("NTIPO", "A")
@@ -110,7 +110,7 @@ Public Class ServerTests
     End Sub
 
     <Fact>
-    Public Sub E8_InstallationRegistry_EveryCallIsRefused()
+    Public Sub InstallationRegistry_EveryCallIsRefused()
         Assert.Equal({2, "NAO REGISTRADO: T191234A * ana * PC-ANA"}, Values(Sel.SELMENOUSU(RB("T191234A", "ana", "PC-ANA"))))
         Assert.Equal(2, Values(Sel.SELMENODTH(RB("T191234A", "ana", "PC-ANA")))(0))
         Assert.Equal({2, "T191234A", "ana", "PC-ANA", "", Nothing, Nothing}, Values(Sel.SELMENOINS(RB("T191234A", "ana", "PC-ANA", "A", "NV1", "CAD1"))))
@@ -138,7 +138,7 @@ Public Class ServerTests
     End Sub
 
     <Fact>
-    Public Sub E8_GerIns_ListsNoInstallationAndCannotRemove()
+    Public Sub GerIns_ListsNoInstallationAndCannotRemove()
         Dim lista As Integer = -1, remover As Boolean = True
         Dim r = WithForm(Of SELMENO.FormGERINS, ResultBuffer)(
             Sub(f)
@@ -154,7 +154,7 @@ Public Class ServerTests
     End Sub
 
     <Fact>
-    Public Sub E9_ElevatedPrograms_HandTheRefusalBackThroughTheRegistry()
+    Public Sub ElevatedPrograms_HandTheRefusalBackThroughTheRegistry()
         SELMENO.Module1.RETCOD = 1
         Assert.Equal({2, "ID77", "ana", "PC-ANA", "", "", ""}, Values(Sel.VALNEROEXEINS000(RB("ID77", "ana", "PC-ANA"))))
         Assert.Equal({2, "T191234A", "ana", "PC-ANA"}, Values(Sel.VALNEROEXEDTH(RB("T191234A", "ana", "PC-ANA"))))

@@ -1,6 +1,6 @@
 Imports Xunit
 
-' K1: APISOLICITACHAVE.EXE's form (016 FormSOLICITA) as the user drives it, against the licence API
+' APISOLICITACHAVE.EXE's form (016 FormSOLICITA) as the user drives it, against the licence API
 ' stand-in (stubs/web/RoutesSelmeno.cs), which holds no registration and so finds none.
 Public Class SolicitaTests
     Implements IDisposable
@@ -42,7 +42,7 @@ Public Class SolicitaTests
     End Function
 
     <Fact>
-    Public Sub K1_WellFormedCpf_IsMaskedSentAsDigitsAndRefused()
+    Public Sub WellFormedCpf_IsMaskedSentAsDigitsAndRefused()
         Assert.Equal("/apilisregistro/01234567890", Solicita("01234567890", "cliente@exemplo.example"))
         Assert.Equal("012.345.678-90", Form.TXTCGC.Text)
         Assert.Equal(2, CHAVEVIRTUAL.Module1.RETCOD)
@@ -50,7 +50,7 @@ Public Class SolicitaTests
     End Sub
 
     <Fact>
-    Public Sub K1_CnpjEmptyOrMalformedInput_AreRefusedWithoutAnyMail()
+    Public Sub CnpjEmptyOrMalformedInput_AreRefusedWithoutAnyMail()
         Assert.Equal("/apilisregistro/12345678000190", Solicita("12.345.678/0001-90", "empresa@exemplo.example"))
         Assert.Equal("12.345.678/0001-90", Form.TXTCGC.Text)
         Assert.Equal("/apilisregistro/12345", Solicita("12345", "sem-arroba"))

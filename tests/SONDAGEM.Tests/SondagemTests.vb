@@ -74,7 +74,7 @@ Public Class SondagemTests
     End Function
 
     <Fact>
-    Public Sub S1_CommandOpensTheFormFromTheDatFile_AndSairWrites9()
+    Public Sub CommandOpensTheFormFromTheDatFile_AndSairWrites9()
         File.WriteAllText(Dat, "EMPRESA" & vbCrLf & "1" & vbCrLf)
         Dim caption As String = Nothing, modelo As String = Nothing
         Dim watcher As New Thread(
@@ -105,7 +105,7 @@ Public Class SondagemTests
     End Sub
 
     <Fact>
-    Public Sub S2_BlowRowsAreSortedUpdatedAndDeleted()
+    Public Sub BlowRowsAreSortedUpdatedAndDeleted()
         Dim f = OpenForm("EMPRESA", "")
         f.CMDFR2.PerformClick()
         Row(f, "02.00", "3", "15", "4", "15")
@@ -123,7 +123,7 @@ Public Class SondagemTests
     End Sub
 
     <Fact>
-    Public Sub S3_LayersAdd_SelectLoadsTheBoxes_DelRemovesTheSelectedOne()
+    Public Sub LayersAdd_SelectLoadsTheBoxes_DelRemovesTheSelectedOne()
         Dim f = OpenForm("EMPRESA", "")
         f.CMDFR3.PerformClick()
         Layer(f, "00.00", "01.50", "ATERRO ARENOSO", 1, 3)
@@ -201,7 +201,7 @@ Public Class SondagemTests
     End Function
 
     <Fact>
-    Public Sub S4_S5_SaveThenAbrirReadsBackTheSameLog()
+    Public Sub SaveThenAbrirReadsBackTheSameLog()
         Dim log = Path.Combine(Dir, "0012-SP-01.txt")
         File.WriteAllText(Path.Combine(Dir, "ref.txt"), "0001" & vbCrLf & "OUTRO" & vbCrLf & "RUA B" & vbCrLf & "SANTOS/SP" & vbCrLf)
         Dim f = OpenForm("EMPRESA", log)
@@ -233,7 +233,7 @@ Public Class SondagemTests
     End Sub
 
     <Fact>
-    Public Sub S4_S5_Belsanex_KeepsTheThreeDescriptionLinesOfALayer()
+    Public Sub Belsanex_KeepsTheThreeDescriptionLinesOfALayer()
         Dim log = Path.Combine(Dir, "geo.txt")
         Dim f = OpenForm("BELSANEX", log)
         f.CMDFR3.PerformClick()
@@ -253,7 +253,7 @@ Public Class SondagemTests
     End Sub
 
     <Fact>
-    Public Sub S6_DesenharRefusesAnIncompleteLog_ThenSavesAndWrites1()
+    Public Sub DesenharRefusesAnIncompleteLog_ThenSavesAndWrites1()
         Dim log = Path.Combine(Dir, "des.txt")
         Dim f = OpenForm("EMPRESA", log)
         FillHeader(f)
@@ -274,7 +274,7 @@ Public Class SondagemTests
     End Sub
 
     <Fact>
-    Public Sub S6_VideoWrites8()
+    Public Sub VideoWrites8()
         Dim f = OpenForm("EMPRESA", "")
         f.CMDVIDEO.PerformClick()
         Assert.Equal("EMPRESA" & vbCrLf & "8" & vbCrLf, File.ReadAllText(Dat))
