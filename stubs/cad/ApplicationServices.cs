@@ -61,16 +61,6 @@ namespace Bricscad.ApplicationServices
         {
             return formToShow.ShowDialog();
         }
-
-        public static DialogResult ShowModalDialog(IWin32Window owner, Form formToShow)
-        {
-            return formToShow.ShowDialog(owner);
-        }
-
-        public static void ShowAlertDialog(string message)
-        {
-            MessageBox.Show(message);
-        }
     }
 
     public class DocumentCollection
@@ -101,11 +91,6 @@ namespace Bricscad.EditorInput
         public void WriteMessage(string message)
         {
             Console.Write(message);
-        }
-
-        public void WriteMessage(string message, params object[] parameter)
-        {
-            Console.Write(parameter == null || parameter.Length == 0 ? message : string.Format(message, parameter));
         }
     }
 }

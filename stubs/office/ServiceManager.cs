@@ -3,7 +3,7 @@
 // content.xml) and reads and writes the cells of its sheets, with only the members MEMORIALINCRA's
 // FCODSVB calls late-bound: ServiceManager.createInstance("com.sun.star.frame.Desktop"),
 // Desktop.loadComponentFromURL(url, target, flags, args), Document.getSheets().getByIndex(i),
-// Sheet.getCellByPosition(column, row).SetString(text) / getString(), Sheet.IsVisible / IsActive, and
+// Sheet.getCellByPosition(column, row).SetString(text), Sheet.IsVisible / IsActive, and
 // Document.store(), which writes content.xml back into the same file.
 // ProgIds.Install() plays the machine's COM class registry: Mono has no unmanaged activation, so
 // CreateObject(progId) finds the classes of this assembly marked with that [ProgId].
@@ -105,7 +105,6 @@ namespace OfficeStandIn
     {
         private readonly List<XElement> _tables;
         internal Sheets(List<XElement> tables) { _tables = tables; }
-        public int getCount() { return _tables.Count; }
         public Sheet getByIndex(int index) { return new Sheet(_tables[index]); }
     }
 
@@ -131,7 +130,6 @@ namespace OfficeStandIn
         private static XElement Split(IEnumerable<XElement> items, XName repeat, int index, Func<XElement> make, Action<XElement> append)
         {
             int at = 0;
-            XElement last = null;
             foreach (var item in items.ToList())
             {
                 int count = (int?)item.Attribute(repeat) ?? 1;
@@ -144,7 +142,6 @@ namespace OfficeStandIn
                     return item;
                 }
                 at += count;
-                last = item;
             }
             for (; at < index; at++) append(make());
             var added = make();
@@ -172,11 +169,6 @@ namespace OfficeStandIn
             _cell.SetAttributeValue(SpreadsheetDocument.Office + "value-type", "string");
             _cell.RemoveNodes();
             _cell.Add(new XElement(SpreadsheetDocument.Text + "p", value));
-        }
-
-        public string getString()
-        {
-            return string.Join("\n", _cell.Elements(SpreadsheetDocument.Text + "p").Select(p => p.Value));
         }
     }
 }

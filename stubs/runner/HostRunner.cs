@@ -108,8 +108,7 @@ namespace HostRunner
                 while (true)
                 {
                     Thread.Sleep(seconds * 1000);
-                    var forms = Application.OpenForms.Cast<Form>().ToList();
-                    foreach (var form in forms)
+                    foreach (var form in Application.OpenForms.Cast<Form>().ToList())
                         try { form.BeginInvoke((MethodInvoker)form.Close); } catch (Exception) { }
                 }
             }) { IsBackground = true };

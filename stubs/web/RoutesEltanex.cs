@@ -5,7 +5,7 @@
 //   whose pixels are shaded from that same grid;
 // - the magnetic declination calculator (FCDECLINA): the declination of the dipole part of the
 //   WMM2025 model (its degree-1 coefficients and their yearly change), at the requested point and date.
-// A request without a key is refused as the real service refuses it.
+// A Google Maps request (elevation, static map) without a key is refused as the real service refuses it.
 using System;
 using System.Drawing;
 using System.Drawing.Imaging;

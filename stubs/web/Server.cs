@@ -32,9 +32,7 @@ namespace WebStandIn
         public string Host;
         public string Path;
         public NameValueCollection Query;
-        public NameValueCollection Headers;
         public string Body;
-        public NameValueCollection Form { get { return HttpUtility.ParseQueryString(Body ?? ""); } }
     }
 
     public sealed class Response
@@ -105,7 +103,6 @@ namespace WebStandIn
                     Host = (slash < 0 ? raw : raw.Substring(0, slash)).ToLowerInvariant(),
                     Path = slash < 0 ? "/" : raw.Substring(slash),
                     Query = HttpUtility.ParseQueryString(context.Request.Url.Query),
-                    Headers = context.Request.Headers,
                     Body = new StreamReader(context.Request.InputStream, Encoding.UTF8).ReadToEnd()
                 };
                 lock (Log) Log.Add(request);
