@@ -55,8 +55,8 @@ Public Class ClassMEMORIAL
         End Try
 
         'Retorno da função para o AutoLisp
-        Dim LISPReturnBuffer As New ResultBuffer(New TypedValue(5003, XRETCOD))
-        ' 5003 is the short-integer type code, so Lisp receives 1 or 0.
+        Dim LISPReturnBuffer As New ResultBuffer(New TypedValue(LispDataType.Int16, XRETCOD))
+        ' A short integer, so Lisp receives 1 or 0.
         Return LISPReturnBuffer
     End Function
 
@@ -88,7 +88,7 @@ Public Class ClassMEMORIAL
         End Try
 
         'Retorno da função para o AutoLisp
-        Dim LISPReturnBuffer As New ResultBuffer(New TypedValue(5003, XRETCOD))
+        Dim LISPReturnBuffer As New ResultBuffer(New TypedValue(LispDataType.Int16, XRETCOD))
         Return LISPReturnBuffer
     End Function
 
@@ -119,7 +119,7 @@ Public Class ClassMEMORIAL
         End Try
 
         'Retorno da função para o AutoLisp
-        Dim LISPReturnBuffer As New ResultBuffer(New TypedValue(5003, XRETCOD))
+        Dim LISPReturnBuffer As New ResultBuffer(New TypedValue(LispDataType.Int16, XRETCOD))
         Return LISPReturnBuffer
     End Function
 

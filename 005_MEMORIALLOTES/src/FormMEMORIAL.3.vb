@@ -248,7 +248,7 @@ Partial Public Class FormMEMORIAL
     ' Assigning the text fires TXTSITUACAO_TextChanged, which stores it into XSITUACAO(ILBP).
     TXTSITUACAO.Text = (XLSITUAX(i))
   End Sub
-  Private Sub ComboBox3_TextChanged(eventSender As System.Object, eventArgs As System.EventArgs) Handles ComboBox33.TextChanged
+  Private Sub ComboBox33_TextChanged(eventSender As System.Object, eventArgs As System.EventArgs) Handles ComboBox33.TextChanged
     Dim i As Int16
     i = ComboBox33.SelectedIndex
     TXTCONFRONTANTE.Text = (XLCONFROX(i))

@@ -192,7 +192,7 @@ Partial Public Class FormEDITARVERTICES
                 ' ever grows.
                 Dim sobra As Integer = clipW - usado - 4
                 If sobra > 0 Then
-                    grd.Columns(7).Width = grd.Columns(7).Width + sobra
+                    grd.Columns(C_CONF).Width = grd.Columns(C_CONF).Width + sobra
                     MedirConteudo()
                 End If
             Catch
@@ -284,7 +284,7 @@ Partial Public Class FormEDITARVERTICES
         ' Run at Shown, when panel sizes are final, then start editing the first editable cell.
         If grd.Rows.Count > 0 Then
             Try
-                grd.CurrentCell = grd.Rows(0).Cells(1)
+                grd.CurrentCell = grd.Rows(0).Cells(C_PONTO)
                 grd.BeginEdit(True)
             Catch
             End Try

@@ -14,7 +14,7 @@ Partial Public Class FormMEMORIAL
 
     Dim _utmX, _utmY As String
     Dim _latitudeCm, _longitudeCm As Double
-    Dim _coordinateText, VFATORESCALA As String
+    Dim _convergenceText, VFATORESCALA As String
     Dim IDATUM As Integer
     Dim _centralMeridian As String
 
@@ -58,9 +58,9 @@ Partial Public Class FormMEMORIAL
         Dim XC3 As Double
         Dim XFC1 As Double
 
-        ' _pi is assigned only here, but CALCULA_CONVERGENCIA also reads it. This method must run
-        ' first; otherwise _pi is still 0 there, and XARCGRAU and every Sin(... * _pi / 180) term
-        ' become 0.
+        ' _pi is set here and in CONVERTE (FormMEMORIAL.6.vb). CALCULA_CONVERGENCIA reads it
+        ' without setting it, so one of the two must run first; otherwise _pi is still 0 there,
+        ' and XARCGRAU and every Sin(... * _pi / 180) term become 0.
         _pi = 3.14159265358979
         MRAIO = 0.0
         ' Only the radius depends on IDATUM; the flattening below is shared by all datums. Any
@@ -333,11 +333,11 @@ Partial Public Class FormMEMORIAL
         XGMS = -(XMIN / 100 + XGRAUS + XSEGD)
         XCONV = XGMS
 
-        _coordinateText = Format(XCONV, "#00.000000")
+        _convergenceText = Format(XCONV, "#00.000000")
         ' XGMS is never positive, so the text starts with "-" and two degree digits, and the
         ' decimal separator sits at position 4. For -0.3045 the result is -00°30'45.00" with a
         ' trailing space.
-        _coordinateText = Mid(_coordinateText, 1, 3) & "°" & Mid(_coordinateText, 5, 2) & "'" & Format(XSEGD * 10000, "00.00") & """ "
+        _convergenceText = Mid(_convergenceText, 1, 3) & "°" & Mid(_convergenceText, 5, 2) & "'" & Format(XSEGD * 10000, "00.00") & """ "
     End Sub
     Private Function RADIANOS(ByRef ANGG As Double) As Double
         RADIANOS = ANGG * (4 * Atan(1) / 180)
@@ -360,19 +360,19 @@ Module ModMEMORIAL
 
     Public MICREG As String = "Software\\Valnero"
     Public MLUREG As String = "Software\\Valnero\\\\MEMORIALLOTEURB"
-    Public ResultIndex As Short
+    Public I As Short
     Public K_MICREG As Microsoft.Win32.RegistryKey
     Public K_MLUREG As Microsoft.Win32.RegistryKey
 
     Public FLAGOK As Boolean
     Public IdeName As String
     Public IdeVersion As String
-    Public DriverName As String
-    Public DriverType As String
+    Public VSXDRV As String
+    Public VSXDRVT As String
     Public IdeLicense As String
     Public VIXTIPO As Short
     Public DataFileName As String
-    Public MeasureFileName As String
+    Public VSXMEARQ As String
     Public NOMEARQ As String
     Public Drive As String
     Public XMODDOC As String

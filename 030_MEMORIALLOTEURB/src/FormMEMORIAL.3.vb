@@ -259,7 +259,7 @@ Partial Public Class FormMEMORIAL
         ' TXTSITUACAO_TextChanged then stores it for the current point.
         TXTSITUACAO.Text = _situationLabelsExtra(IPONTO)
     End Sub
-    Private Sub ComboBox3_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ComboBox33.TextChanged
+    Private Sub ComboBox33_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ComboBox33.TextChanged
         Dim IPONTO As Short
         IPONTO = ComboBox33.SelectedIndex
         TXTCONFRONTANTE.Text = XLCONFROX(IPONTO)
@@ -594,7 +594,7 @@ FIMX:
             LBPONTOS.Items.Add(IXP)
         Next
         ' The test is on a nonzero ILBP, so index 0 is not reselected after the rebuild.
-        If Val(ILBP) Then LBPONTOS.SelectedIndex = ILBP
+        If ILBP <> 0 Then LBPONTOS.SelectedIndex = ILBP
     End Sub
 
     ''' <summary>
@@ -620,16 +620,16 @@ FIMX:
         ' are written back from memory. After the wipe only these values and an empty file name
         ' remain.
         SUB_MEMORIAL_GR_VAR()
-        MeasureFileName = ""
-        NOMEARQ = MeasureFileName
+        VSXMEARQ = ""
+        NOMEARQ = VSXMEARQ
         My.Computer.Registry.CurrentUser.DeleteSubKeyTree(MLUREG)
         My.Computer.Registry.CurrentUser.CreateSubKey(MLUREG)
         K_MLUREG = Registry.CurrentUser.OpenSubKey(MLUREG, RegistryKeyPermissionCheck.ReadWriteSubTree)
-        K_MLUREG.SetValue("VSXMEARQ", MeasureFileName, RegistryValueKind.String)
+        K_MLUREG.SetValue("VSXMEARQ", VSXMEARQ, RegistryValueKind.String)
         K_MLUREG.SetValue("VSXIDE", IdeName, RegistryValueKind.String)
         K_MLUREG.SetValue("VSXIDEV", IdeVersion, RegistryValueKind.String)
-        K_MLUREG.SetValue("VSXDRV", DriverName, RegistryValueKind.String)
-        K_MLUREG.SetValue("VSXDRVT", DriverType, RegistryValueKind.String)
+        K_MLUREG.SetValue("VSXDRV", VSXDRV, RegistryValueKind.String)
+        K_MLUREG.SetValue("VSXDRVT", VSXDRVT, RegistryValueKind.String)
         K_MLUREG.Close()
         ' Reloading after the wipe gives defaults for everything not written above.
         SUB_MEMORIAL_LE_VAR()
@@ -644,11 +644,11 @@ FIMX:
         OpenFileDialog1.DefaultExt = "MEM"
         OpenFileDialog1.Filter = "Arquivo de Memorial (*.MEM) |*.MEM"
         If OpenFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
-        ' NOMEARQ and MeasureFileName must stay equal. Save dialogs and the registry record both
+        ' NOMEARQ and VSXMEARQ must stay equal. Save dialogs and the registry record both
         ' use them.
         NOMEARQ = OpenFileDialog1.FileName
         Me.Text = NOMEARQ
-        MeasureFileName = NOMEARQ
+        VSXMEARQ = NOMEARQ
         SUB_LERDADOSX()
     End Sub
 
@@ -677,7 +677,7 @@ FIMX:
         If SaveFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         NOMEARQ = SaveFileDialog1.FileName
         Me.Text = NOMEARQ
-        MeasureFileName = NOMEARQ
+        VSXMEARQ = NOMEARQ
         SUB_GRAVARDADOSX()
     End Sub
 

@@ -199,7 +199,7 @@ Partial Public Class FormMEMORIAL
 
                 ' The point arrays must already hold at least _pointCount entries. An index past
                 ' their end throws into the Catch, which leaves the points read so far in place.
-                For ResultIndex = 0 To _pointCount - 1
+                For I = 0 To _pointCount - 1
 
                     If ORIGEM = "INCRA" Then
 
@@ -209,19 +209,19 @@ Partial Public Class FormMEMORIAL
                         L = MEMLINHA()
                         X = L.Split(";")
 
-                        XVERTICE(ResultIndex) = MEMITEM(X, 1, 4)
-                        XPONTO(ResultIndex) = MEMITEM(X, 2, 4)
-                        XDISTANCIA(ResultIndex) = MEMITEM(X, 3, 4)
-                        XRAIO(ResultIndex) = MEMITEM(X, 4, 5)
-                        XCOMP(ResultIndex) = MEMITEM(X, 5, 5)
-                        XAZIMUTE(ResultIndex) = MEMITEM(X, 6, 4)
-                        XCOORDX(ResultIndex) = MEMITEM(X, 7, 4)
-                        XCOORDY(ResultIndex) = MEMITEM(X, 8, 4)
-                        XSITUACAO(ResultIndex) = MEMITEM(X, 9, 4)
-                        XCONFRONTA(ResultIndex) = MEMITEM(X, 10, 4)
-                        XFESCALA(ResultIndex) = MEMITEM(X, 11, 4)
-                        XLATITUDE(ResultIndex) = MEMITEM(X, 12, 4)
-                        XLONGITUDE(ResultIndex) = MEMITEM(X, 13, 4)
+                        XVERTICE(I) = MEMITEM(X, 1, 4)
+                        XPONTO(I) = MEMITEM(X, 2, 4)
+                        XDISTANCIA(I) = MEMITEM(X, 3, 4)
+                        XRAIO(I) = MEMITEM(X, 4, 5)
+                        XCOMP(I) = MEMITEM(X, 5, 5)
+                        XAZIMUTE(I) = MEMITEM(X, 6, 4)
+                        XCOORDX(I) = MEMITEM(X, 7, 4)
+                        XCOORDY(I) = MEMITEM(X, 8, 4)
+                        XSITUACAO(I) = MEMITEM(X, 9, 4)
+                        XCONFRONTA(I) = MEMITEM(X, 10, 4)
+                        XFESCALA(I) = MEMITEM(X, 11, 4)
+                        XLATITUDE(I) = MEMITEM(X, 12, 4)
+                        XLONGITUDE(I) = MEMITEM(X, 13, 4)
 
                     Else
 
@@ -239,29 +239,29 @@ Partial Public Class FormMEMORIAL
                         PT10 = MEMLINHA()
                         PT11 = MEMLINHA()
 
-                        XVERTICE(ResultIndex) = MEMCAMPO(PT01, 4)
-                        XPONTO(ResultIndex) = MEMCAMPO(PT02, 4)
+                        XVERTICE(I) = MEMCAMPO(PT01, 4)
+                        XPONTO(I) = MEMCAMPO(PT02, 4)
 
-                        XDISTANCIA(ResultIndex) = ""
-                        XRAIO(ResultIndex) = ""
-                        XCOMP(ResultIndex) = ""
+                        XDISTANCIA(I) = ""
+                        XRAIO(I) = ""
+                        XCOMP(I) = ""
 
                         ' Distance, radius and length share one line, separated by spaces. Any
                         ' that are missing stay "" from the lines above.
                         XRC = MEMCAMPO(PT03, 4).Split(New Char() {" "c},
                                                    StringSplitOptions.RemoveEmptyEntries)
-                        If XRC.Length > 0 Then XDISTANCIA(ResultIndex) = XRC(0)
-                        If XRC.Length > 1 Then XRAIO(ResultIndex) = XRC(1)
-                        If XRC.Length > 2 Then XCOMP(ResultIndex) = XRC(2)
+                        If XRC.Length > 0 Then XDISTANCIA(I) = XRC(0)
+                        If XRC.Length > 1 Then XRAIO(I) = XRC(1)
+                        If XRC.Length > 2 Then XCOMP(I) = XRC(2)
 
-                        XAZIMUTE(ResultIndex) = MEMCAMPO(PT04, 4)
-                        XCOORDX(ResultIndex) = MEMCAMPO(PT05, 4)
-                        XCOORDY(ResultIndex) = MEMCAMPO(PT06, 4)
-                        XSITUACAO(ResultIndex) = MEMCAMPO(PT07, 4)
-                        XCONFRONTA(ResultIndex) = MEMCAMPO(PT08, 4)
-                        XFESCALA(ResultIndex) = MEMCAMPO(PT09, 4)
-                        XLATITUDE(ResultIndex) = MEMCAMPO(PT10, 4)
-                        XLONGITUDE(ResultIndex) = MEMCAMPO(PT11, 4)
+                        XAZIMUTE(I) = MEMCAMPO(PT04, 4)
+                        XCOORDX(I) = MEMCAMPO(PT05, 4)
+                        XCOORDY(I) = MEMCAMPO(PT06, 4)
+                        XSITUACAO(I) = MEMCAMPO(PT07, 4)
+                        XCONFRONTA(I) = MEMCAMPO(PT08, 4)
+                        XFESCALA(I) = MEMCAMPO(PT09, 4)
+                        XLATITUDE(I) = MEMCAMPO(PT10, 4)
+                        XLONGITUDE(I) = MEMCAMPO(PT11, 4)
                         '--------------------------------------------------
                         For IK = 1 To 19
                             L = MEMLINHA()
@@ -269,7 +269,7 @@ Partial Public Class FormMEMORIAL
 
                     End If
 
-                Next ResultIndex
+                Next I
 
                 ' A failure while refreshing the list is ignored, so the footer fields still get
                 ' read.

@@ -107,7 +107,7 @@ Partial Public Class FormMEMORIAL
                     If _pointCount > 0 Then
                         ' The point arrays must already hold at least _pointCount entries, or
                         ' indexing throws.
-                        For ResultIndex = 0 To _pointCount - 1 Step 1
+                        For I = 0 To _pointCount - 1 Step 1
 
                             ' The next 11 lines per point are taken by position and their tags are
                             ' not checked. They must come in the order 21 to 31, exactly as
@@ -125,21 +125,21 @@ Partial Public Class FormMEMORIAL
                             W29 = LineInput(2) '29-
                             W30 = LineInput(2) '30-
                             W31 = LineInput(2) '31-
-                            XVERTICE(ResultIndex) = Mid$(W21, 4)
-                            XPONTO(ResultIndex) = Mid$(W22, 4)
+                            XVERTICE(I) = Mid$(W21, 4)
+                            XPONTO(I) = Mid$(W22, 4)
                             ' Tag 23 is fixed-width. The distance sits in columns 4-20 and the
                             ' radius in columns 21-40, matching the padding applied when saving.
-                            XDISTANCIA(ResultIndex) = Mid$(W23, 4, 17)
-                            XRAIO(ResultIndex) = Mid$(W23, 21, 20)
-                            XCOMP(ResultIndex) = Mid$(W23, 41)
-                            XAZIMUTE(ResultIndex) = Mid$(W24, 4)
-                            XCOORDX(ResultIndex) = Mid$(W25, 4)
-                            XCOORDY(ResultIndex) = Mid$(W26, 4)
-                            XSITUACAO(ResultIndex) = Mid$(W27, 4)
-                            XCONFRONTA(ResultIndex) = Mid$(W28, 4)
-                            XFESCALA(ResultIndex) = Mid$(W29, 4)
-                            XLATITUDE(ResultIndex) = Mid$(W30, 4)
-                            XLONGITUDE(ResultIndex) = Mid$(W31, 4)
+                            XDISTANCIA(I) = Mid$(W23, 4, 17)
+                            XRAIO(I) = Mid$(W23, 21, 20)
+                            XCOMP(I) = Mid$(W23, 41)
+                            XAZIMUTE(I) = Mid$(W24, 4)
+                            XCOORDX(I) = Mid$(W25, 4)
+                            XCOORDY(I) = Mid$(W26, 4)
+                            XSITUACAO(I) = Mid$(W27, 4)
+                            XCONFRONTA(I) = Mid$(W28, 4)
+                            XFESCALA(I) = Mid$(W29, 4)
+                            XLATITUDE(I) = Mid$(W30, 4)
+                            XLONGITUDE(I) = Mid$(W31, 4)
                         Next
                         Call LBPONTOS_ATUALIZA()
                     End If

@@ -54,13 +54,13 @@ Partial Public Class FormMEMORIAL
         If _pointCount <= 0 Then Exit Sub
         Dim DISTANCIA As Double
         Dim PERIMETRO As Double = 0
-        For ResultIndex = 0 To _pointCount - 1
+        For I = 0 To _pointCount - 1
             ' Each length is rounded to _cddIndex decimals before adding, so the total matches the
             ' printed distances: 10.004 + 10.004 gives 20.00, not 20.01.
-            DISTANCIA = Math.Round(Val(XCOMP(ResultIndex)), _cddIndex, MidpointRounding.AwayFromZero)
+            DISTANCIA = Math.Round(Val(XCOMP(I)), _cddIndex, MidpointRounding.AwayFromZero)
             ' A zero XCOMP falls back to XDISTANCIA.
             If DISTANCIA = 0 Then
-                DISTANCIA = Math.Round(Val(XDISTANCIA(ResultIndex)), _cddIndex, MidpointRounding.AwayFromZero) 'CALCULO DO PERIMETRO DO ARCO
+                DISTANCIA = Math.Round(Val(XDISTANCIA(I)), _cddIndex, MidpointRounding.AwayFromZero) 'CALCULO DO PERIMETRO DO ARCO
             End If
             PERIMETRO = PERIMETRO + DISTANCIA
         Next
@@ -77,12 +77,12 @@ Partial Public Class FormMEMORIAL
         K_MLUREG = Registry.CurrentUser.OpenSubKey(MLUREG)
         IdeName = K_MLUREG.GetValue("VSXIDE").ToString
         IdeVersion = K_MLUREG.GetValue("VSXIDEV").ToString
-        DriverName = K_MLUREG.GetValue("VSXDRV").ToString
-        DriverType = K_MLUREG.GetValue("VSXDRVT").ToString
+        VSXDRV = K_MLUREG.GetValue("VSXDRV").ToString
+        VSXDRVT = K_MLUREG.GetValue("VSXDRVT").ToString
         IdeLicense = K_MLUREG.GetValue("VSXIDELIC", "").ToString
         If IdeLicense <> "" Then LicenseLabel.Text = IdeLicense
         DataFileName = K_MLUREG.GetValue("VSXARQD", "").ToString
-        MeasureFileName = K_MLUREG.GetValue("VSXMEARQ", "").ToString
+        VSXMEARQ = K_MLUREG.GetValue("VSXMEARQ", "").ToString
         VIXTIPO = K_MLUREG.GetValue("VIXTIPO")
         TXT02.Text = K_MLUREG.GetValue("VSXIMOVEL", "").ToString
         TXT03.Text = K_MLUREG.GetValue("VSXPROPRIETARIO", "").ToString
@@ -111,20 +111,20 @@ Partial Public Class FormMEMORIAL
         _pointCount = K_MLUREG.GetValue("VSXNPT", 0)
         LBPONTOS.Items.Clear()
         If _pointCount > 0 Then
-            For ResultIndex = 0 To _pointCount - 1
-                XVERTICE(ResultIndex) = K_MLUREG.GetValue("VSXVERTICE" & ResultIndex, "").ToString
-                XPONTO(ResultIndex) = K_MLUREG.GetValue("VSXPONTO" & ResultIndex, "").ToString
-                XDISTANCIA(ResultIndex) = K_MLUREG.GetValue("VSXDISTANCIA" & ResultIndex, "").ToString
-                XRAIO(ResultIndex) = K_MLUREG.GetValue("VSXRAIO" & ResultIndex, "").ToString
-                XCOMP(ResultIndex) = K_MLUREG.GetValue("VSXCOMP" & ResultIndex, "").ToString
-                XAZIMUTE(ResultIndex) = K_MLUREG.GetValue("VSXAZIMUTE" & ResultIndex, "").ToString
-                XCOORDX(ResultIndex) = K_MLUREG.GetValue("VSXCOORDX" & ResultIndex, "").ToString
-                XCOORDY(ResultIndex) = K_MLUREG.GetValue("VSXCOORDY" & ResultIndex, "").ToString
-                XSITUACAO(ResultIndex) = K_MLUREG.GetValue("VSXSITUACAO" & ResultIndex, "").ToString
-                XCONFRONTA(ResultIndex) = K_MLUREG.GetValue("VSXCONFRONTA" & ResultIndex, "").ToString
-                XFESCALA(ResultIndex) = K_MLUREG.GetValue("VSXFESCALA" & ResultIndex, "").ToString
-                XLATITUDE(ResultIndex) = K_MLUREG.GetValue("VSXLATITUDE" & ResultIndex, "").ToString
-                XLONGITUDE(ResultIndex) = K_MLUREG.GetValue("VSXLONGITUDE" & ResultIndex, "").ToString
+            For I = 0 To _pointCount - 1
+                XVERTICE(I) = K_MLUREG.GetValue("VSXVERTICE" & I, "").ToString
+                XPONTO(I) = K_MLUREG.GetValue("VSXPONTO" & I, "").ToString
+                XDISTANCIA(I) = K_MLUREG.GetValue("VSXDISTANCIA" & I, "").ToString
+                XRAIO(I) = K_MLUREG.GetValue("VSXRAIO" & I, "").ToString
+                XCOMP(I) = K_MLUREG.GetValue("VSXCOMP" & I, "").ToString
+                XAZIMUTE(I) = K_MLUREG.GetValue("VSXAZIMUTE" & I, "").ToString
+                XCOORDX(I) = K_MLUREG.GetValue("VSXCOORDX" & I, "").ToString
+                XCOORDY(I) = K_MLUREG.GetValue("VSXCOORDY" & I, "").ToString
+                XSITUACAO(I) = K_MLUREG.GetValue("VSXSITUACAO" & I, "").ToString
+                XCONFRONTA(I) = K_MLUREG.GetValue("VSXCONFRONTA" & I, "").ToString
+                XFESCALA(I) = K_MLUREG.GetValue("VSXFESCALA" & I, "").ToString
+                XLATITUDE(I) = K_MLUREG.GetValue("VSXLATITUDE" & I, "").ToString
+                XLONGITUDE(I) = K_MLUREG.GetValue("VSXLONGITUDE" & I, "").ToString
             Next
             LBPONTOS_ATUALIZA()
         End If
@@ -164,7 +164,7 @@ Partial Public Class FormMEMORIAL
 
         ' Opened with write access; the key must already exist.
         K_MLUREG = Registry.CurrentUser.OpenSubKey(MLUREG, RegistryKeyPermissionCheck.ReadWriteSubTree)
-        K_MLUREG.SetValue("VSXMEARQ", MeasureFileName, RegistryValueKind.String)
+        K_MLUREG.SetValue("VSXMEARQ", VSXMEARQ, RegistryValueKind.String)
         K_MLUREG.SetValue("VIXTIPO", VIXTIPO, RegistryValueKind.DWord)
         K_MLUREG.SetValue("VSXIMOVEL", TXT02.Text, RegistryValueKind.String)
         K_MLUREG.SetValue("VSXPROPRIETARIO", TXT03.Text, RegistryValueKind.String)
@@ -192,33 +192,33 @@ Partial Public Class FormMEMORIAL
         ' an earlier, larger save stay in the key unused.
         K_MLUREG.SetValue("VSXNPT", _pointCount, RegistryValueKind.DWord)
         If _pointCount > 0 Then
-            For ResultIndex = 0 To _pointCount - 1
-                K_MLUREG.SetValue("VSXVERTICE" & ResultIndex, XVERTICE(ResultIndex), RegistryValueKind.String)
-                K_MLUREG.SetValue("VSXPONTO" & ResultIndex, XPONTO(ResultIndex), RegistryValueKind.String)
-                K_MLUREG.SetValue("VSXDISTANCIA" & ResultIndex, XDISTANCIA(ResultIndex), RegistryValueKind.String)
-                K_MLUREG.SetValue("VSXRAIO" & ResultIndex, XRAIO(ResultIndex), RegistryValueKind.String)
-                K_MLUREG.SetValue("VSXCOMP" & ResultIndex, XCOMP(ResultIndex), RegistryValueKind.String)
-                K_MLUREG.SetValue("VSXAZIMUTE" & ResultIndex, XAZIMUTE(ResultIndex), RegistryValueKind.String)
-                K_MLUREG.SetValue("VSXCOORDX" & ResultIndex, XCOORDX(ResultIndex), RegistryValueKind.String)
-                K_MLUREG.SetValue("VSXCOORDY" & ResultIndex, XCOORDY(ResultIndex), RegistryValueKind.String)
-                K_MLUREG.SetValue("VSXSITUACAO" & ResultIndex, XSITUACAO(ResultIndex), RegistryValueKind.String)
-                K_MLUREG.SetValue("VSXCONFRONTA" & ResultIndex, XCONFRONTA(ResultIndex), RegistryValueKind.String)
+            For I = 0 To _pointCount - 1
+                K_MLUREG.SetValue("VSXVERTICE" & I, XVERTICE(I), RegistryValueKind.String)
+                K_MLUREG.SetValue("VSXPONTO" & I, XPONTO(I), RegistryValueKind.String)
+                K_MLUREG.SetValue("VSXDISTANCIA" & I, XDISTANCIA(I), RegistryValueKind.String)
+                K_MLUREG.SetValue("VSXRAIO" & I, XRAIO(I), RegistryValueKind.String)
+                K_MLUREG.SetValue("VSXCOMP" & I, XCOMP(I), RegistryValueKind.String)
+                K_MLUREG.SetValue("VSXAZIMUTE" & I, XAZIMUTE(I), RegistryValueKind.String)
+                K_MLUREG.SetValue("VSXCOORDX" & I, XCOORDX(I), RegistryValueKind.String)
+                K_MLUREG.SetValue("VSXCOORDY" & I, XCOORDY(I), RegistryValueKind.String)
+                K_MLUREG.SetValue("VSXSITUACAO" & I, XSITUACAO(I), RegistryValueKind.String)
+                K_MLUREG.SetValue("VSXCONFRONTA" & I, XCONFRONTA(I), RegistryValueKind.String)
                 ' For these VIXTIPO values the latitude, longitude and scale factor are recomputed
                 ' from the UTM coordinates. Only the registry gets the new values; the arrays are
                 ' not updated. Other types write back the stored strings.
                 If VIXTIPO = 4 Or VIXTIPO = 51 Or VIXTIPO = 52 Or VIXTIPO = 6 Then
                     ' CONVERTE reads these fields, so they are set before the call.
-                    _utmX = XCOORDX(ResultIndex)
-                    _utmY = XCOORDY(ResultIndex)
+                    _utmX = XCOORDX(I)
+                    _utmY = XCOORDY(I)
                     CONVERTE()
                     CALCULA_FATOR_ESCALA()
-                    K_MLUREG.SetValue("VSXFESCALA" & ResultIndex, VFATORESCALA, RegistryValueKind.String)
-                    K_MLUREG.SetValue("VSXLATITUDE" & ResultIndex, _latitude, RegistryValueKind.String)
-                    K_MLUREG.SetValue("VSXLONGITUDE" & ResultIndex, _longitude, RegistryValueKind.String)
+                    K_MLUREG.SetValue("VSXFESCALA" & I, VFATORESCALA, RegistryValueKind.String)
+                    K_MLUREG.SetValue("VSXLATITUDE" & I, _latitude, RegistryValueKind.String)
+                    K_MLUREG.SetValue("VSXLONGITUDE" & I, _longitude, RegistryValueKind.String)
                 Else
-                    K_MLUREG.SetValue("VSXFESCALA" & ResultIndex, XFESCALA(ResultIndex), RegistryValueKind.String)
-                    K_MLUREG.SetValue("VSXLATITUDE" & ResultIndex, XLATITUDE(ResultIndex), RegistryValueKind.String)
-                    K_MLUREG.SetValue("VSXLONGITUDE" & ResultIndex, XLONGITUDE(ResultIndex), RegistryValueKind.String)
+                    K_MLUREG.SetValue("VSXFESCALA" & I, XFESCALA(I), RegistryValueKind.String)
+                    K_MLUREG.SetValue("VSXLATITUDE" & I, XLATITUDE(I), RegistryValueKind.String)
+                    K_MLUREG.SetValue("VSXLONGITUDE" & I, XLONGITUDE(I), RegistryValueKind.String)
                 End If
             Next
             ' Runs before VSXPERIMETRO is written so that the saved perimeter is the fresh one.
@@ -331,12 +331,12 @@ Partial Public Class FormMEMORIAL
         Else
             EW = "W"
         End If
-        _longitude = CStr(d43) & "°" & CStr(e43) & "'" & CStr(f43) & """" & " " & EW
+        _longitude = d43 & "°" & e43 & "'" & f43 & """" & " " & EW
         Dim NS As String = "S"
         Dim a43A As String = CStr(Math.Abs(GRA))
         Dim b43A As String = CStr(Math.Abs(MTA))
         Dim c43A As String = Format(Math.Abs(STA), "00.000")
-        _latitude = CStr(a43A) & "°" & CStr(b43A) & "'" & CStr(c43A) & """" & " " & NS
+        _latitude = a43A & "°" & b43A & "'" & c43A & """" & " " & NS
         ' Packs the angle as degrees plus minutes/100 plus seconds/10000: -48°30'15" gives -48 -
         ' 0.30 - 0.0015 = -48.3015.
         _longitudeCm = GR + (MT / 100) + (ST / 10000)

@@ -43,7 +43,7 @@ Partial Public Class FormMEMORIAL
     ''' </summary>
     Dim _pointCount As Int16
     ''' <summary>
-    ''' One As clause covers all four names, so each is a String and starts as Nothing.
+    ''' Both are Strings and start as Nothing.
     ''' </summary>
     Dim _latitude As String
     Dim _longitude As String

@@ -21,10 +21,10 @@ Partial Public Class FormMEMORIALGERAL
         Dim LongitudeMC As Double
         Dim LatitudeCDMC As Double
         Dim LongitudeCDMC As Double
-        Dim FusoMC As Integer
-        Dim MeridianoCentralMC As Integer
-        Dim FusoOrigemP As Integer
-        Dim MeridianoCentralOrigemMC As Integer
+        Dim MeridianoMC As Integer
+        Dim FusoNumMC As Integer
+        Dim MeridianoOrigemP As Integer
+        Dim FusoNumOrigemMC As Integer
         Dim K As Double
         Dim SINAL_LAT As Double
         Dim LAT_POSITIVA As Double
@@ -106,19 +106,19 @@ Partial Public Class FormMEMORIALGERAL
 
         ' Int rounds down, so -45.5 gives Int(-7.58) = -8, then -48 + 3 = -45, the central meridian
         ' used below. The next line turns -45 into Int(-7.5) + 31 = 23, the UTM zone number.
-        FusoMC = Int(LongitudeCDMC / 6) * 6 + 3
-        MeridianoCentralMC = Int(FusoMC / 6) + 31
-        FusoOrigemP = FusoMC
-        MeridianoCentralOrigemMC = Int(FusoOrigemP / 6) + 31
+        MeridianoMC = Int(LongitudeCDMC / 6) * 6 + 3
+        FusoNumMC = Int(MeridianoMC / 6) + 31
+        MeridianoOrigemP = MeridianoMC
+        FusoNumOrigemMC = Int(MeridianoOrigemP / 6) + 31
 
         Const K0 As Double = 0.9996
         Const F As Double = 1
         ' Spherical point scale k0 / sqrt(1 - (cos lat · sin dLon)²), with dLon taken against
-        ' the central meridian FusoOrigemP. F is the 1 under the root.
-        K = K0 / Math.Sqrt(F - (Math.Cos(RADIANOS(LatitudeCDMC)) * Math.Sin(RADIANOS(LongitudeCDMC - FusoOrigemP))) ^ 2)
+        ' the central meridian MeridianoOrigemP. F is the 1 under the root.
+        K = K0 / Math.Sqrt(F - (Math.Cos(RADIANOS(LatitudeCDMC)) * Math.Sin(RADIANOS(LongitudeCDMC - MeridianoOrigemP))) ^ 2)
 
         ' Convergence taken as the longitude difference times sin lat, in degrees.
-        ValorConv = ((LongitudeCDMC - FusoOrigemP) * (Math.Sin(RADIANOS(LatitudeCDMC))))
+        ValorConv = ((LongitudeCDMC - MeridianoOrigemP) * (Math.Sin(RADIANOS(LatitudeCDMC))))
 
         If ValorConv < 0 Then
             CONVMAN = "-"
@@ -182,9 +182,8 @@ Partial Public Class FormMEMORIALGERAL
         Dim D11 As Double
         Dim Z11 As Double
 
-        ' PI is a form field set only here. CALCULA_CONVERGENCIAX reads it in its PI / 180
-        ' conversions without setting it, so this routine must run first. Otherwise PI is still 0,
-        ' COEFA2 becomes 0 and FI1 divides by zero.
+        ' PI is a form field, declared with this value and set again here and in CONVERTEUTMGEO(X).
+        ' CALCULA_CONVERGENCIAX reads it in its PI / 180 conversions without setting it.
         PI = 3.14159265358979
 
         ' Any IDATUM outside 0-3 leaves CMA at 0. The divisions below then yield Infinity or NaN

@@ -11,7 +11,7 @@ Partial Public Class FormMEMORIALGERAL
     ''' only the properties it names. Any caption, visibility, width, location or enabled state
     ''' that the matching branch does not touch keeps whatever an earlier selection left. So the
     ''' screen after a switch depends on the order in which templates were picked. Only TXT11,
-    ''' LBL11 and the two DOC button captions are reset on every call.
+    ''' LBL11, CMDGERARMEMORIALRTF.Enabled and the two DOC button captions are reset on every call.
     ''' </summary>
     Private Sub ComboBox10_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox10.SelectedIndexChanged
         Dim TEMPLATE As String

@@ -107,7 +107,7 @@ Partial Public Class FormMEMORIALGERAL
         Next i
 
         ' Row 0 is not reselected here; the selection handler restores it.
-        If Val(ILBP) <> 0 Then LBPONTOS.SelectedIndex = ILBP
+        If ILBP <> 0 Then LBPONTOS.SelectedIndex = ILBP
 
     End Sub
 

@@ -8,7 +8,7 @@ Partial Public Class FormMEMORIALGERAL
     Private components As System.ComponentModel.IContainer
 
     ''' <summary>
-    ''' Public, unlike the Friend controls below, so code outside this assembly can reach it too.
+    ''' Public, like most of this form's controls, so code outside this assembly can reach it too.
     ''' </summary>
     Public ToolTip1 As System.Windows.Forms.ToolTip
 

@@ -85,7 +85,7 @@ Public Class MemorialLotesTests
                          Logged(drv, "MEMORIAL-MODELO"))
             Assert.Equal(1, Status(cls.FCMLTMODELODOC(Zw(drv, "lotes.docx", "planilha.xls"))))
             Assert.Equal({"lotes.docx" & vbTab & "planilha.xls"}, Logged(drv, "5MEMORIAL-MODELO-DOC"))
-            Assert.Equal(1, Status(cls.FCMGMODELODOCXRTF(Zw(drv, "lotes.docx", "saida.rtf"))))
+            Assert.Equal(1, Status(cls.FCMLTMODELODOCXRTF(Zw(drv, "lotes.docx", "saida.rtf"))))
             Assert.Equal({"lotes.docx" & vbTab & "saida.rtf"}, Logged(drv, "5MEMORIAL-MODELO-DOCXRTF"))
             Assert.Contains("MEMORIAL CRIADO COM SUCESSO!", Dialogs.Seen)
             End Sub)

@@ -129,7 +129,7 @@ Public Class ClassMEMORIALLOTES
     ''' MONTA LINHA DE COMANDO E CHAMA PROGRAMA
     ''' </summary>
     <LispFunction("FCMLTMODELODOCXRTF")>
-    Public Function FCMGMODELODOCXRTF(rbfArgs As ResultBuffer) As ResultBuffer
+    Public Function FCMLTMODELODOCXRTF(rbfArgs As ResultBuffer) As ResultBuffer
 
         ' ARGS: FCMLTMODELODOCXRTF DRV-USU ARQ-MOD-LOTES.DOCX ARQ-SAI.RTF
 
