@@ -73,8 +73,8 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
             XRETCOD = 0
         End Try
 
-        ' 5003 is the LISP short-integer type: 1 for success, 0 for failure.
-        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(5003, XRETCOD))
+        ' A LISP short integer: 1 for success, 0 for failure.
+        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(LispDataType.Int16, XRETCOD))
 
         Return Resval
 
@@ -122,7 +122,7 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
             XRETCOD = 0
         End Try
 
-        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(5003, XRETCOD))
+        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(LispDataType.Int16, XRETCOD))
 
         Return Resval
 
@@ -154,8 +154,7 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
             Dim mlista As Object = root.Item(4).ChildNodes().Item(0).ChildNodes
 
             Dim mlinha As String
-            Dim patharquivo As String = mARQCSV
-            Dim arquivo As System.IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(patharquivo, False)
+            Dim arquivo As System.IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(mARQCSV, False)
 
             For Each node As XmlNode In mlista
                 ' obtém todos os elementos "row" neste nodo
@@ -183,7 +182,7 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
             XRETCOD = 0
         End Try
 
-        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(5003, XRETCOD))
+        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(LispDataType.Int16, XRETCOD))
 
         Return Resval
     End Function
@@ -233,7 +232,7 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
             MsgBox("***MAPA NÃO PODE SER ABERTO***")
         End Try
 
-        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(5003, XRETCOD))
+        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(LispDataType.Int16, XRETCOD))
 
         Return Resval
 
@@ -270,7 +269,7 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
             MsgBox("***MAPA NÃO PODE SER ABERTO***")
         End Try
 
-        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(5003, XRETCOD))
+        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(LispDataType.Int16, XRETCOD))
 
         Return Resval
 
@@ -314,7 +313,7 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
             XRETCOD = 0
         End Try
 
-        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(5003, XRETCOD))
+        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(LispDataType.Int16, XRETCOD))
 
         Return Resval
 
@@ -371,9 +370,9 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
 
         ' After two characters are dropped, the rest is truncated to an integer and used as the
         ' index of the sheet that receives the vertex lines, e.g. "ab2" selects sheet 2.
-        Dim xrow As Integer = CInt(Int(Mid(Words(0), 3)))
-        Dim oSheetX As Object = oDocument.getSheets().getByIndex(xrow)
-        Dim xcolumns As Integer = 11
+        Dim xsheet As Integer = CInt(Int(Mid(Words(0), 3)))
+        Dim oSheetX As Object = oDocument.getSheets().getByIndex(xsheet)
+        Dim xrow As Integer = 11
 
         oSheet.IsVisible = True
         oSheet.IsActive = True
@@ -383,20 +382,20 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
             Words = line.Split(";")
             ' Each vertex line needs at least 12 ";"-separated fields, written to columns A to L.
             ' The second argument is the row, starting at row 12 and moving down one row per line.
-            oSheetX.getCellByPosition(0, xcolumns).SetString(Words(0))
-            oSheetX.getCellByPosition(1, xcolumns).SetString(Words(1))
-            oSheetX.getCellByPosition(2, xcolumns).SetString(Words(2))
-            oSheetX.getCellByPosition(3, xcolumns).SetString(Words(3))
-            oSheetX.getCellByPosition(4, xcolumns).SetString(Words(4))
-            oSheetX.getCellByPosition(5, xcolumns).SetString(Words(5))
-            oSheetX.getCellByPosition(6, xcolumns).SetString(Words(6))
-            oSheetX.getCellByPosition(7, xcolumns).SetString(Words(7))
-            oSheetX.getCellByPosition(8, xcolumns).SetString(Words(8))
-            oSheetX.getCellByPosition(9, xcolumns).SetString(Words(9))
-            oSheetX.getCellByPosition(10, xcolumns).SetString(Words(10))
-            oSheetX.getCellByPosition(11, xcolumns).SetString(Words(11))
+            oSheetX.getCellByPosition(0, xrow).SetString(Words(0))
+            oSheetX.getCellByPosition(1, xrow).SetString(Words(1))
+            oSheetX.getCellByPosition(2, xrow).SetString(Words(2))
+            oSheetX.getCellByPosition(3, xrow).SetString(Words(3))
+            oSheetX.getCellByPosition(4, xrow).SetString(Words(4))
+            oSheetX.getCellByPosition(5, xrow).SetString(Words(5))
+            oSheetX.getCellByPosition(6, xrow).SetString(Words(6))
+            oSheetX.getCellByPosition(7, xrow).SetString(Words(7))
+            oSheetX.getCellByPosition(8, xrow).SetString(Words(8))
+            oSheetX.getCellByPosition(9, xrow).SetString(Words(9))
+            oSheetX.getCellByPosition(10, xrow).SetString(Words(10))
+            oSheetX.getCellByPosition(11, xrow).SetString(Words(11))
 
-            xcolumns = xcolumns + 1
+            xrow = xrow + 1
         End While
 
         FileClose(1)
@@ -405,7 +404,7 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
 
         XRETCOD = 1
 
-        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(5003, XRETCOD))
+        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(LispDataType.Int16, XRETCOD))
 
         Return Resval
 
@@ -422,9 +421,9 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
         Dim dlg As New FormRIDIGITAL()
         Autodesk.AutoCAD.ApplicationServices.Application.ShowModalDialog(dlg)
 
-        ' 5005 is the LISP string type. Both returned values are the shared fields as they stand
+        ' Both returned values are the shared fields as they stand
         ' once ShowModalDialog returns.
-        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(5003, XRETCOD), New TypedValue(5005, XCODRID))
+        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(LispDataType.Int16, XRETCOD), New TypedValue(LispDataType.Text, XCODRID))
 
         Return Resval
     End Function
@@ -440,7 +439,7 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
         Dim dlg As New FormPARCELAINCRA()
         Autodesk.AutoCAD.ApplicationServices.Application.ShowModalDialog(dlg)
 
-        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(5003, XRETCOD), New TypedValue(5005, XCODIGOI))
+        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(LispDataType.Int16, XRETCOD), New TypedValue(LispDataType.Text, XCODIGOI))
 
         Return Resval
     End Function
@@ -458,7 +457,7 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
         Dim dlg As New FormPARCELASIGEF()
         Autodesk.AutoCAD.ApplicationServices.Application.ShowModalDialog(dlg)
 
-        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(5003, XRETCOD), New TypedValue(5005, XCODIGO))
+        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(LispDataType.Int16, XRETCOD), New TypedValue(LispDataType.Text, XCODIGO))
 
         Return Resval
 
@@ -480,7 +479,7 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
         Dim dlg As New FormPARCELASIGEFCSV()
         Autodesk.AutoCAD.ApplicationServices.Application.ShowModalDialog(dlg)
 
-        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(5003, XRETCOD))
+        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(LispDataType.Int16, XRETCOD))
 
         Return Resval
 
@@ -519,7 +518,7 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
             XRETCOD = 0
         End Try
 
-        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(5003, XRETCOD))
+        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(LispDataType.Int16, XRETCOD))
 
         Return Resval
 
@@ -543,7 +542,7 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
 
         MsgBox("PARCELA CONSULTADA COM SUCESSO!")
 
-        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(5003, XRETCOD))
+        Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(LispDataType.Int16, XRETCOD))
 
         Return Resval
 
@@ -639,7 +638,7 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
             ' The whole result is one LISP list of (name lat lon h desc) sublists. If every HSD is
             ' skipped, the empty list is still returned, while a file with no HSD at all returns
             ' nil.
-            resultBuf.Add(New Autodesk.AutoCAD.DatabaseServices.TypedValue(5016, Nothing))
+            resultBuf.Add(New Autodesk.AutoCAD.DatabaseServices.TypedValue(LispDataType.ListBegin, Nothing))
 
             Dim ptIdx As Integer = 0
             For idx As Integer = 0 To hsdOffsets.Count - 1
@@ -686,16 +685,16 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
                 End If
 
                 ' 5. Montar lista LISP: (nome lat lon h desc)
-                resultBuf.Add(New Autodesk.AutoCAD.DatabaseServices.TypedValue(5016, Nothing)) ' Abre sub-lista
-                resultBuf.Add(New Autodesk.AutoCAD.DatabaseServices.TypedValue(5005, pointName))     ' String: nome
-                resultBuf.Add(New Autodesk.AutoCAD.DatabaseServices.TypedValue(5001, latDeg))         ' Real: lat
-                resultBuf.Add(New Autodesk.AutoCAD.DatabaseServices.TypedValue(5001, lonDeg))         ' Real: lon
-                resultBuf.Add(New Autodesk.AutoCAD.DatabaseServices.TypedValue(5001, hGeom))          ' Real: altura
-                resultBuf.Add(New Autodesk.AutoCAD.DatabaseServices.TypedValue(5005, desc))           ' String: descricao
-                resultBuf.Add(New Autodesk.AutoCAD.DatabaseServices.TypedValue(5017, Nothing))        ' Fecha sub-lista
+                resultBuf.Add(New Autodesk.AutoCAD.DatabaseServices.TypedValue(LispDataType.ListBegin, Nothing)) ' Abre sub-lista
+                resultBuf.Add(New Autodesk.AutoCAD.DatabaseServices.TypedValue(LispDataType.Text, pointName))     ' String: nome
+                resultBuf.Add(New Autodesk.AutoCAD.DatabaseServices.TypedValue(LispDataType.Double, latDeg))         ' Real: lat
+                resultBuf.Add(New Autodesk.AutoCAD.DatabaseServices.TypedValue(LispDataType.Double, lonDeg))         ' Real: lon
+                resultBuf.Add(New Autodesk.AutoCAD.DatabaseServices.TypedValue(LispDataType.Double, hGeom))          ' Real: altura
+                resultBuf.Add(New Autodesk.AutoCAD.DatabaseServices.TypedValue(LispDataType.Text, desc))           ' String: descricao
+                resultBuf.Add(New Autodesk.AutoCAD.DatabaseServices.TypedValue(LispDataType.ListEnd, Nothing))        ' Fecha sub-lista
             Next
 
-            resultBuf.Add(New Autodesk.AutoCAD.DatabaseServices.TypedValue(5017, Nothing)) ' Fecha lista principal
+            resultBuf.Add(New Autodesk.AutoCAD.DatabaseServices.TypedValue(LispDataType.ListEnd, Nothing)) ' Fecha lista principal
             Return resultBuf
         Catch ex As Autodesk.AutoCAD.Runtime.Exception
             Return Nothing

@@ -276,18 +276,18 @@ Module ModXSGL_IA
 
 		' 1) CENTRO DE PROJEÇÃO = média aritmética das coordenadas.
 		Dim ajst As Integer
-		Dim EST_SUM As Double = 0
-		Dim NORT_SUM As Double = 0
+		Dim LAT_SUM As Double = 0
+		Dim LON_SUM As Double = 0
 		Dim ALT_SUM As Double = 0
 		For ajst = 0 To npt - 1
-			EST_SUM = EST_SUM + lat(ajst)
-			NORT_SUM = NORT_SUM + lon(ajst)
+			LAT_SUM = LAT_SUM + lat(ajst)
+			LON_SUM = LON_SUM + lon(ajst)
 			ALT_SUM = ALT_SUM + alt(ajst)
 		Next
 		' With npt = 0 these averages are NaN, but no vertex uses them, so area and perimeter come
 		' out 0.
-		Dim latCentro As Double = EST_SUM / npt
-		Dim lonCentro As Double = NORT_SUM / npt
+		Dim latCentro As Double = LAT_SUM / npt
+		Dim lonCentro As Double = LON_SUM / npt
 		Dim altCentro As Double = ALT_SUM / npt
 		Dim ecefCx_CNTR As Double, ecefCy_CNTR As Double, ecefCz_CNTR As Double
 
@@ -308,7 +308,7 @@ Module ModXSGL_IA
 		Dim ESTGEOT2() As Double = New Double(npt) {}
 		Dim NORTGEOT2() As Double = New Double(npt) {}
 
-		Dim SE_Ags As Double = 0
+		Dim SE_SGL_IA As Double = 0
 		Dim SN_SGL_IA As Double = 0
 
 		Dim npt_dd As Integer = npt - 1
@@ -322,11 +322,11 @@ Module ModXSGL_IA
 			Dim dc_z As Double = ecef_v(2) - ecefCz_CNTR
 
 			' ... projetada na base (E, N, U) do centro.
-			SE_Ags = -sinLonCr * dc_x + cosLonCr * dc_y + IA_FEAST
+			SE_SGL_IA = -sinLonCr * dc_x + cosLonCr * dc_y + IA_FEAST
 			SN_SGL_IA = -sinLatCr * cosLonCr * dc_x - sinLatCr * sinLonCr * dc_y + cosLatCr * dc_z + IA_FNORTH
 			Dim SU_SGL_IA As Double = cosLatCr * cosLonCr * dc_x + cosLatCr * sinLonCr * dc_y + sinLatCr * dc_z + altCentro
 
-			ESTGEOT2(i_dd) = SE_Ags
+			ESTGEOT2(i_dd) = SE_SGL_IA
 			NORTGEOT2(i_dd) = SN_SGL_IA
 			XCellsI16(i_dd) = ESTGEOT2(i_dd)
 			XCellsI17(i_dd) = NORTGEOT2(i_dd)

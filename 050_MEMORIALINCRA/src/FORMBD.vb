@@ -585,14 +585,14 @@ Partial Public Class FORMBD
     TXTCOD.Text = String.Empty
   End Sub
 
-    Private Sub CMDVOLTAR_Click(sender As Object, e As EventArgs) Handles BTNVOLTAR.Click
+    Private Sub BTNVOLTAR_Click(sender As Object, e As EventArgs) Handles BTNVOLTAR.Click
         Me.Close()
     End Sub
 
     Private Sub BTNEXCLUIR_Click(sender As Object, e As EventArgs) Handles BTNEXCLUIR.Click
 
     Dim activeTab As TabPage = TabControl1.SelectedTab
-    HandleExlcuir(activeTab.Name)
+    HandleExcluir(activeTab.Name)
 
   End Sub
 
@@ -601,7 +601,7 @@ Partial Public Class FORMBD
   ''' after one of those. Afterwards the id is set back to 0, so a following Save does not reuse the
   ''' removed record's id.
   ''' </summary>
-  Private Sub HandleExlcuir(activeTab As String)
+  Private Sub HandleExcluir(activeTab As String)
 
     Select Case activeTab
         Case "TabImoveis"
@@ -787,7 +787,7 @@ Partial Public Class FORMBD
 
   End Sub
 
-  Private Sub TXTXcr_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TXTCR.KeyPress
+  Private Sub TXTCR_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TXTCR.KeyPress
 
     HandleEnterKeyPressed(e)
 

@@ -226,9 +226,9 @@ Public Class FormEDITARVERTICES : Inherits Form
 
     Private Sub PosBotoes()
         If pnlBase Is Nothing OrElse btnVoltar Is Nothing OrElse btnOK Is Nothing Then Return
-        ' The gap between the buttons is 14 px, the value of C_CONF. Two 210 px buttons span 434
+        ' The gap between the buttons is 14 px. Two 210 px buttons span 434
         ' px, are centred, and start no closer than 8 px to the left edge.
-        Dim espc As Integer = C_CONF
+        Dim espc As Integer = 14
         Dim total As Integer = btnOK.Width + espc + btnVoltar.Width
         Dim inicio As Integer = (pnlBase.ClientSize.Width - total) \ 2
         If inicio < 8 Then inicio = 8

@@ -68,8 +68,6 @@ Partial Public Class FormMEMORIALINCRA
         ' Northing is measured down from the 10000000 false northing, so the point is taken as
         ' south of the equator.
         Dim NTERLO As Double = (10000000 - VY1)
-        ' PI is assigned only in CALCULA_FATOR_ESCALAX, which must run first; while PI is still 0,
-        ' K6 is 0 and every LAT value becomes infinite or NaN.
         Dim LAT1 As Double = ((NTERLO / 0.9996)) * 1 / K6
         ' LAT2 to LAT8 are seven fixed passes of the footpoint latitude iteration, each feeding
         ' the previous result back into the arc series; there is no convergence test.

@@ -311,8 +311,8 @@ FINALIZA_FAZMT:
 
     Private Sub CALCULA_LOCAL_SGL1()
         ' Val gives 0 for non-numeric text, and the value is stored negated.
-        ModXSGL.XCells13 = Val(ComboBox4.Text) * -1 'ALTITUDE   --> 1 metro
-        ModXSGL.XCells15 = 2    'AREA EM HECTARES
+        ModXSGL.XCells13 = Val(ComboBox4.Text) * -1 'MERIDIANO CENTRAL (GRAUS, NEGATIVO = OESTE)
+        ModXSGL.XCells15 = 2    'HEMISFERIO (2 = SUL)
         ModXSGL.XNCDA = NCDA
         'CADA LADO REPRESENTA A POSIÇÃO DE UM VERTICE QUE DEFINE A POLIGONAL A SER CALCULA A AREA, DE TAL FORMA QUE DEVE-SE REPETIR AS COORDENADAS DO INICIAL PARA FECHAR A POLIGONAL POR EXEMPLO ---
         'XCellsI2(0)  --------------------> VERTICE 1
@@ -353,8 +353,8 @@ FINALIZA_FAZMT:
     End Sub
 
     Private Sub CALCULA_LOCAL_SGL2()
-        ModXSGL.XCells13 = Val(ComboBox4.Text) * -1 'ALTITUDE   --> 1 metro
-        ModXSGL.XCells15 = 2    'AREA EM HECTARES
+        ModXSGL.XCells13 = Val(ComboBox4.Text) * -1 'MERIDIANO CENTRAL (GRAUS, NEGATIVO = OESTE)
+        ModXSGL.XCells15 = 2    'HEMISFERIO (2 = SUL)
         ModXSGL.XNCDA = NCDA
         'CADA LADO REPRESENTA A POSIÇÃO DE UM VERTICE QUE DEFINE A POLIGONAL A SER CALCULA A AREA, DE TAL FORMA QUE DEVE-SE REPETIR AS COORDENADAS DO INICIAL PARA FECHAR A POLIGONAL POR EXEMPLO ---
         'XCellsI2(0)  --------------------> VERTICE 1

@@ -13,7 +13,7 @@ Partial Public Class FormMEMORIALINCRA
         ' Val reads the leading number of the combo text and gives 0 when there is none; the value
         ' is stored negated.
         XCells13 = Val(ComboBox4.Text) * -1
-        XCells15 = 2 'formato de saida
+        XCells15 = 2 'hemisfério (2 = Sul)
         XNCDA = NCDA
         ' The last point closes the ring, so XNPT 5 gives 4 vertices, indices 0 to 3.
         XCELLNPT = XNPT - 1 'número de pontos
@@ -59,7 +59,7 @@ Partial Public Class FormMEMORIALINCRA
     ''' </summary>
     Private Sub CALCULA_LOCAL_SGL_UTM_IA()
         XCells13 = Val(ComboBox4.Text) * -1
-        XCells15 = 2 'formato de saida
+        XCells15 = 2 'hemisfério (2 = Sul)
         XNCDA = NCDA
         XCELLNPT = XNPT - 1 'número de pontos
         Dim I As Integer

@@ -138,15 +138,15 @@ Partial Public Class FormMEMORIALINCRA
         X_LI4 = "Geodésico Brasileiro,a partir da estação ativa da RBMC de Brasília, de "
         X_LI5 = "coordenadas E.................... e N..................., e encontram-se "
         X_LI6 = "representadas no Sistema UTM, referenciadas ao Meridiano Central nº " & ComboBox4.Text & " WGr, "
-        Dim LILILI As String = "tendo como Datum o " & XDATUM & ". Todos os azimutes e distâncias, área e perímetro "
-        Dim LILILI2 As String = "foram calculados no plano de projeção UTM."
+        Dim X_LI7 As String = "tendo como Datum o " & XDATUM & ". Todos os azimutes e distâncias, área e perímetro "
+        Dim X_LI8 As String = "foram calculados no plano de projeção UTM."
 
         PrintLine(3, X_LI3)
         PrintLine(3, X_LI4)
         PrintLine(3, X_LI5)
         PrintLine(3, X_LI6)
-        PrintLine(3, LILILI)
-        PrintLine(3, LILILI2)
+        PrintLine(3, X_LI7)
+        PrintLine(3, X_LI8)
 
         PrintLine(3, X_LI1)
         PrintLine(3, X_LI1)
@@ -166,7 +166,7 @@ Partial Public Class FormMEMORIALINCRA
         FileClose(3)
         MsgBox("*** Memorial gravado em ==> " & XARQDOC & "<==", vbApplicationModal)
         ' Shell returns without waiting for Notepad to close.
-        Dim DDD = Shell("notepad.exe " & XARQDOC, AppWinStyle.MaximizedFocus)
+        Shell("notepad.exe " & XARQDOC, AppWinStyle.MaximizedFocus)
     End Sub
     Private Sub CMDBDIM_Click(sender As Object, e As EventArgs) Handles CMDBDIM.Click
         ' CreateSubKey opens the key or creates it empty. An absent IDEV reads as "", which finds

@@ -205,12 +205,12 @@ Partial Public Class FormMEMORIALINCRA
         XFLAGV = Mid(X59, 4)
         XFLAGIMP = Mid(X60, 4)
         Dim XX As String
-        ' The area setting takes two characters and the others take one. An empty value gets a
-        ' default (area 0, distance 2, coordinate 2, degree 3, seconds 3), because converting ""
+        ' The azimuth setting takes two characters and the others take one. An empty value gets a
+        ' default (azimuth 0, distance 2, coordinate 2, geographic 3, sigma 3), because converting ""
         ' to Integer would throw.
         XX = Mid(X61, 4, 2)
         If XX = "" Then XX = "0"
-        NCDA = XX 'casas decimais da area 
+        NCDA = XX 'casas decimais do azimute 
         XX = Mid(X62, 4, 1)
         If XX = "" Then XX = "2"
         NCDD = XX 'decimais da distancia
@@ -222,7 +222,7 @@ Partial Public Class FormMEMORIALINCRA
         NCDG = XX 'decimais dagrau
         XX = Mid(X65, 4, 1)
         If XX = "" Then XX = "3"
-        NCDS = XX  'decimais segundos
+        NCDS = XX  'decimais dos sigmas
 
         TXTRESPONSAVEL.Text = Mid(X71, 4)
         TXTTITULO.Text = Mid(X72, 4)
@@ -257,7 +257,7 @@ Partial Public Class FormMEMORIALINCRA
         ComboBox7.Text = XLDATUM(IDATUM)
         XDATUM = XLDATUM(IDATUM)
 
-        ' Area decimals are offset by one in their list. For example, NCDA 0 selects XLNCDA(1).
+        ' Azimuth decimals are offset by one in their list. For example, NCDA 0 selects XLNCDA(1).
         ' The other settings index their lists directly.
         ComboBox11.Text = XLNCDA(NCDA + 1)
         ComboBox12.Text = XLNCDD(NCDD)

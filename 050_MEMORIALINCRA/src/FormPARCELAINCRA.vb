@@ -1,7 +1,7 @@
 Option Compare Text
 Imports Microsoft.Win32
 Partial Public Class FormPARCELAINCRA
-    Private Sub FormPARCELASIGEF_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FormPARCELAINCRA_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         K_MICREG = Registry.CurrentUser.CreateSubKey(MICREG)
         XCODIGOI = K_MICREG.GetValue("XCODIGOI", "").ToString
         K_MICREG.Close()
