@@ -167,7 +167,7 @@ namespace SHPIMPVB
                     // This is the position just after the 8-byte record header, where the content
                     // starts. The seek to the next record adds contentLenBytes to it, so any bytes
                     // left unread (M values, for example) are skipped.
-                    long recEndPos = br.BaseStream.Position;
+                    long contentStartPos = br.BaseStream.Position;
                     int shapeType = br.ReadInt32();
 
                     var feat = new ShpFeatureImp();
@@ -224,13 +224,13 @@ namespace SHPIMPVB
 
                         default:
                             // ignora tipos não suportados sem quebrar leitura
-                            br.BaseStream.Seek(recEndPos + contentLenBytes, SeekOrigin.Begin);
+                            br.BaseStream.Seek(contentStartPos + contentLenBytes, SeekOrigin.Begin);
                             recordIndex++;
                             continue;
                     }
 
                     // próximo registro no início do próximo
-                    br.BaseStream.Seek(recEndPos + contentLenBytes, SeekOrigin.Begin);
+                    br.BaseStream.Seek(contentStartPos + contentLenBytes, SeekOrigin.Begin);
                     recordIndex++;
                 }
             }

@@ -166,10 +166,9 @@ namespace FENRALIX
                 RET = 1;
                 ProjectData.ClearProjectError();
             }
-            catch (Exception ex276)
+            catch (Exception EX)
             {
-                ProjectData.SetProjectError(ex276);
-                Exception EX = ex276;
+                ProjectData.SetProjectError(EX);
                 Console.WriteLine("ERRO;" + LIMPA(EX.Message));
                 RET = 1;
                 ProjectData.ClearProjectError();

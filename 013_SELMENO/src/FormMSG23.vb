@@ -3,10 +3,7 @@
 ''' licensing, support and update terms.
 ''' </summary>
 Public Class FormMSG23
-    ''' <summary>
-    ''' The Handles clause, not the method name, attaches this to the form's Load event.
-    ''' </summary>
-    Private Sub FormMSG4_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FormMSG23_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Replaces the designer's 13.8 bold font with a 15 point regular font in the form's own
         ' family.
         LBLCONFIGURA1.Font = New System.Drawing.Font(Font.FontFamily, 15, FontStyle.Regular)

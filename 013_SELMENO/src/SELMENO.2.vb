@@ -164,7 +164,7 @@ Partial Public Class SELMENO
 
     ' ============================================================
     '   Helper: monta retorno de exatamente 3 elementos,
-    '   ordem fixa XCOD XOUT XERR. Todos como texto (5005).
+    '   ordem fixa XCOD XOUT XERR. Todos como texto (LispDataType.Text).
     ' ============================================================
     Private Function FC_RETORNO_EXE(ByVal XCOD As Integer,
                                     ByVal XOUT As String,
@@ -173,9 +173,9 @@ Partial Public Class SELMENO
         If XERR Is Nothing Then XERR = ""
 
         Return New ResultBuffer(
-            New TypedValue(5005, XCOD.ToString()),
-            New TypedValue(5005, XOUT),
-            New TypedValue(5005, XERR))
+            New TypedValue(LispDataType.Text, XCOD.ToString()),
+            New TypedValue(LispDataType.Text, XOUT),
+            New TypedValue(LispDataType.Text, XERR))
     End Function
 
     ' ============================================================

@@ -37,11 +37,11 @@ Partial Public Class SELMENO
             Dim wa As Rectangle = Windows.Forms.Screen.PrimaryScreen.WorkingArea
             Dim XP As String = pos.ToUpper().Trim()
             If XP.Length < 2 Then XP = "BR"
-            Dim px As Char = XP(0)
-            Dim py As Char = XP(1)
+            Dim pv As Char = XP(0)
+            Dim ph As Char = XP(1)
 
             Dim x As Integer
-            Select Case py
+            Select Case ph
                 Case "L"c
                     x = wa.Left + 10
                 Case "R"c
@@ -51,7 +51,7 @@ Partial Public Class SELMENO
             End Select
 
             Dim y As Integer
-            Select Case px
+            Select Case pv
                 Case "T"c
                     y = wa.Top + 10
                 Case "B"c
@@ -148,10 +148,10 @@ Partial Public Class SELMENO
                 i += 1
             Loop
 
-            Return New ResultBuffer(New TypedValue(5003, CShort(1)))
+            Return New ResultBuffer(New TypedValue(LispDataType.Int16, CShort(1)))
 
         Catch
-            Return New ResultBuffer(New TypedValue(5003, CShort(0)))
+            Return New ResultBuffer(New TypedValue(LispDataType.Int16, CShort(0)))
         End Try
 
     End Function
@@ -180,10 +180,10 @@ Partial Public Class SELMENO
                     End Sub)
             End If
 
-            Return New ResultBuffer(New TypedValue(5003, CShort(1)))
+            Return New ResultBuffer(New TypedValue(LispDataType.Int16, CShort(1)))
 
         Catch
-            Return New ResultBuffer(New TypedValue(5003, CShort(0)))
+            Return New ResultBuffer(New TypedValue(LispDataType.Int16, CShort(0)))
         End Try
 
     End Function
@@ -206,10 +206,10 @@ Partial Public Class SELMENO
                     End Sub)
             End If
 
-            Return New ResultBuffer(New TypedValue(5003, CShort(1)))
+            Return New ResultBuffer(New TypedValue(LispDataType.Int16, CShort(1)))
 
         Catch
-            Return New ResultBuffer(New TypedValue(5003, CShort(0)))
+            Return New ResultBuffer(New TypedValue(LispDataType.Int16, CShort(0)))
         End Try
 
     End Function
@@ -223,9 +223,9 @@ Partial Public Class SELMENO
 
         Try
             BarProgFechar()
-            Return New ResultBuffer(New TypedValue(5003, CShort(1)))
+            Return New ResultBuffer(New TypedValue(LispDataType.Int16, CShort(1)))
         Catch
-            Return New ResultBuffer(New TypedValue(5003, CShort(0)))
+            Return New ResultBuffer(New TypedValue(LispDataType.Int16, CShort(0)))
         End Try
 
     End Function

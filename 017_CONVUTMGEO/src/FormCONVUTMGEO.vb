@@ -245,7 +245,7 @@ Public Class FormCONVUTMGEO
         AddHandler BTGRAVMUN.Click, AddressOf STL_GRAVA_MUNICIPIO
         AddHandler BTUSAPT.Click, AddressOf PTL_USA_PONTO
         ' This guard keeps the STL item from being added twice.
-        If ComboBox1.Items.Count <= 2 Then ComboBox1.Items.Add("UTM -> STL / PTL")
+        If ComboBox1.Items.Count <= ICONV_STL Then ComboBox1.Items.Add("UTM -> STL / PTL")
         ' ComboBox1 and CMDCALCULA already have handlers through Handles, which run before these.
         ' Each pair is gated by ComboBox1.SelectedIndex, so only one of the two acts per mode.
         AddHandler ComboBox1.SelectedIndexChanged, AddressOf STL_TIPO_MUDOU
@@ -378,7 +378,7 @@ Public Class FormCONVUTMGEO
 
     Private Function STL_ARQ_MUNICIPIOS() As String
         Dim XPASTA As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
-        Return Path.Combine(XPASTA, "MUNICIPIOS_STL.TXT")
+        Return Path.Combine(XPASTA, ModSTL.STL_ARQ_MUNICIPIOS)
     End Function
 
     ''' <summary>
@@ -480,7 +480,7 @@ Public Class FormCONVUTMGEO
         STL_UTM_PARA_GEO(XEAM, XNAM, XLAT, XLON)
         ' This ClassSTL has the tie point, converted to geodetic, as its origin and TXTHTA as its
         ' height. Only its RM member is passed on to ClassPTL.
-        Dim XSTL As New ClassSTL(XLAT, XLON, ModSTL.STL_VAL(TXTHTA.Text), IDATUM, 150000.0, 250000.0)
+        Dim XSTL As New ClassSTL(XLAT, XLON, ModSTL.STL_VAL(TXTHTA.Text), IDATUM, ModSTL.STL_X0, ModSTL.STL_Y0)
         Return New ClassPTL(XEAM, XNAM, ModSTL.STL_VAL(TXTXLOC.Text), ModSTL.STL_VAL(TXTYLOC.Text), ModSTL.STL_VAL(TXTHTA.Text), XSTL.RM)
     End Function
 

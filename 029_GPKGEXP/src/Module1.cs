@@ -90,7 +90,7 @@ namespace GPKGEXP
             // statements never merge with old data.
             if (System.IO.File.Exists(gpkgPath)) System.IO.File.Delete(gpkgPath);
             IntPtr db = System.IntPtr.Zero;
-            if (Module1.sqlite3_open(Encoding.UTF8.GetBytes(gpkgPath + "\0"), ref db) != 0)
+            if (Module1.sqlite3_open(Encoding.UTF8.GetBytes(gpkgPath + "\0"), ref db) != SQLITE_OK)
             {
                 System.Console.Error.WriteLine("ERRO: nao foi possivel criar o arquivo GPKG");
                 System.Environment.Exit(1);
@@ -104,8 +104,7 @@ namespace GPKGEXP
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
-                System.Console.Error.WriteLine("ERRO: " + ex2.Message);
+                System.Console.Error.WriteLine("ERRO: " + ex.Message);
                 ProjectData.ClearProjectError();
             }
             finally
@@ -126,8 +125,7 @@ namespace GPKGEXP
             string[] array = File.ReadAllLines(ptsFile, Encoding.UTF8);
             for (int i = 0; i < array.Length; i = checked(i + 1))
             {
-                string text = array[i];
-                string text2 = text.Trim();
+                string text2 = array[i].Trim();
                 if (Operators.CompareString(text2, "", false) == 0)
                 {
                     continue;
@@ -175,12 +173,12 @@ namespace GPKGEXP
                     // parse are skipped.
                     string[] array2 = text2.Split(new char[] { ' ' }, StringSplitOptions.RemoveEmptyEntries);
                     if (array2.Length < 2) continue;
-                    double item;
-                    double item2;
-                    if (double.TryParse(array2[0], NumberStyles.Float, CultureInfo.InvariantCulture, out item)
+                    double x;
+                    double y;
+                    if (double.TryParse(array2[0], NumberStyles.Float, CultureInfo.InvariantCulture, out x)
                         &&
-                        double.TryParse(array2[1], NumberStyles.Float, CultureInfo.InvariantCulture, out item2))
-                        feicao.Pontos.Add(new Tuple<double, double>(item, item2));
+                        double.TryParse(array2[1], NumberStyles.Float, CultureInfo.InvariantCulture, out y))
+                        feicao.Pontos.Add(new Tuple<double, double>(x, y));
                 }
             }
             return list;
@@ -283,7 +281,7 @@ namespace GPKGEXP
             list.Add(0x03);
             // The srs_id written here must stay equal to EPSG_GEO and to the srs_id registered in
             // gpkg_spatial_ref_sys, or readers will not find the feature's reference system.
-            list.AddRange(BitConverter.GetBytes(4326));
+            list.AddRange(BitConverter.GetBytes(EPSG_GEO));
             list.AddRange(BitConverter.GetBytes(minX));
             list.AddRange(BitConverter.GetBytes(maxX));
             list.AddRange(BitConverter.GetBytes(minY));

@@ -37,7 +37,7 @@ Module Program
         ' Valida .shx e .dbf
         ValidateShapefileSet(shpPath)
 
-        ' >>> Adicionar isso ANTES de ler o SHP:
+        ' Registra as code pages legadas ANTES de ler o SHP (texto do DBF).
         Encoding.RegisterProvider(CodePagesEncodingProvider.Instance)
 
         ' Lê o shapefile
@@ -122,7 +122,7 @@ Module Program
                 For i = 0 To coords.Count - 1
                     Dim c = coords(i)
                     Dim z = If(Double.IsNaN(c.Z), 0.0, c.Z)  ' fallback se não houver Z
-                    ' Long: 00001 ; Long: 12,34 (X); Long: -5678,90 (Y); Long: 4,27 (Z); Long: 01 (Nº da parte)
+                    ' Ex.: "*** 00001;12.34;-5678.9;4.27;01" (indice;X;Y;Z;Nº da parte)
                     sb.AppendLine(String.Format(CultureInfo.InvariantCulture,
                                             "*** {0};{1};{2};{3};{4}",
                                             (i + 1).ToString("00000", CultureInfo.InvariantCulture),

@@ -62,7 +62,7 @@ Friend Module ShpTxtHelpers
         ' A missing Z is written as 0. Invariant culture keeps the dot separator whatever the
         ' machine locale, and at most ten decimals are kept, so 12.3400 becomes 12.34.
         Dim z = If(Double.IsNaN(c.Z), 0R, c.Z)
-        ' Long: 00001 ; Long: 12,34 (X); Long: -5678,90 (Y); (Long) se não tiver: Z
+        ' Ex.: "*** 00001;12.34;-5678.9;0;01" (indice;X;Y;Z;parte), Z = 0 se não houver
         sb.AppendLine(String.Format(CultureInfo.InvariantCulture,
                                 "*** {0};{1};{2};{3};01",
                                 "00001", c.X.ToString("0.##########", CultureInfo.InvariantCulture),

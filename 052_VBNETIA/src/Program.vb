@@ -255,24 +255,24 @@ Module Program
         Dim parts = dados.Split(New Char() {"="c, ":"c, "|"c, ";"c}, 2, StringSplitOptions.RemoveEmptyEntries)
 
         If parts.Length = 2 Then
-          Dim logic As String = parts(0).Trim().ToUpperInvariant()
-          Dim por_virg As String = parts(1).Trim()
+          Dim chave As String = parts(0).Trim().ToUpperInvariant()
+          Dim valorTxt As String = parts(1).Trim()
 
-          If logic = "ID" Then
+          If chave = "ID" Then
             Dim value As Integer
-            If Integer.TryParse(por_virg, value) Then
+            If Integer.TryParse(valorTxt, value) Then
               idAtual = value
               idAtualInformado = True
             End If
-          ElseIf logic = "AREA" Then
+          ElseIf chave = "AREA" Then
             Dim value As Double
-            If Double.TryParse(por_virg, NumberStyles.Float, culture, value) Then
+            If Double.TryParse(valorTxt, NumberStyles.Float, culture, value) Then
               areaAtual = value
               areaValida = True
             End If
-          ElseIf logic.StartsWith("PERIMET") Then
+          ElseIf chave.StartsWith("PERIMET") Then
             Dim value As Double
-            If Double.TryParse(por_virg, NumberStyles.Float, culture, value) Then
+            If Double.TryParse(valorTxt, NumberStyles.Float, culture, value) Then
               perimetroAtual = value
               perimetroValido = True
             End If
@@ -334,15 +334,15 @@ Module Program
     Dim parts = s.Split(New String() {"=", ":", ";", "|", vbTab, " "}, StringSplitOptions.RemoveEmptyEntries)
     If parts.Length < 2 Then Exit Sub
 
-    Dim logic = parts(0).Trim().ToUpperInvariant()
-    Dim por_virg = parts(1).Trim()
+    Dim chave = parts(0).Trim().ToUpperInvariant()
+    Dim valorTxt = parts(1).Trim()
 
     Dim d As Double
-    If Not TryParseDoubleAny(por_virg, d) Then Exit Sub
+    If Not TryParseDoubleAny(valorTxt, d) Then Exit Sub
 
-    If logic = "AREA" Then
+    If chave = "AREA" Then
       areaVal = d : hasArea = True
-    ElseIf logic = "PERIMETR" OrElse logic = "PERIMETRO" OrElse logic = "PERIMETER" Then
+    ElseIf chave = "PERIMETR" OrElse chave = "PERIMETRO" OrElse chave = "PERIMETER" Then
       perVal = d : hasPer = True
     End If
   End Sub
