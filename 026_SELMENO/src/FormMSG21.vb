@@ -3,7 +3,7 @@
 ''' from the designer.
 ''' </summary>
 Public Class FormMSG21
-    Private Sub FormMSG2_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub FormMSG21_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
 
         ' Replaces the 24 pt bold font set in the designer. This runtime setting is the one the
         ' user sees.

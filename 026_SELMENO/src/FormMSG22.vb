@@ -1,9 +1,5 @@
 Public Class FormMSG22
-    ''' <summary>
-    ''' Handles MyBase.Load is what wires this handler, so its name not matching the form has no
-    ''' effect.
-    ''' </summary>
-    Private Sub FormMSG3_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub FormMSG22_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Me.LBLCONFIGURA.Font = New Font(Me.Font.FontFamily, 11, FontStyle.Regular)
         ' Overwrites the resource text the designer loads into this label, so editing that
         ' resource string changes nothing on screen. The 10.2 pt bold designer font is likewise

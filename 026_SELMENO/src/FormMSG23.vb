@@ -4,7 +4,7 @@ Option Compare Text
 ''' support terms.
 ''' </summary>
 Public Class FormMSG23
-    Private Sub FormMSG4_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub FormMSG23_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Me.LBLCONFIGURA1.Font = New Font(Me.Font.FontFamily, 15, FontStyle.Regular)
         ' Cleared first so that an unrecognised NOMEPROG leaves the label empty instead of showing
         ' the resource text set by the designer.

@@ -1,9 +1,8 @@
 Public Class FormMSG12
     ''' <summary>
-    ''' Bound through Handles, not the name, so renaming is harmless. Replaces the designer's bold
-    ''' font and resource text on every load.
+    ''' Replaces the designer's bold font and resource text on every load.
     ''' </summary>
-    Private Sub FormMSG1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FormMSG12_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         LBLCONFIGURA.Font = New Font(Font.FontFamily, 13, FontStyle.Regular)
         ' XIDE and XIDEV are read each time the form loads.
         LBLCONFIGURA.Text = "Se possuir uma licença do " + XIDE + vbCrLf + "e desejar receber o numero de serie por email " + vbCrLf +

@@ -1,9 +1,8 @@
 Public Class FormMSG21
     ''' <summary>
-    ''' Bound through Handles, not the name. The designer sets no text, so this is the label's only
-    ''' content.
+    ''' The designer sets no text, so this is the label's only content.
     ''' </summary>
-    Private Sub FormMSG2_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FormMSG21_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Replaces the designer's 24pt bold font. The label keeps its fixed size, so longer text
         ' is clipped rather than enlarging it.
         LBLCONFIGURA.Font = New Font(Font.FontFamily, 10, FontStyle.Regular)

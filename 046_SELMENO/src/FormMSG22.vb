@@ -1,9 +1,8 @@
 Public Class FormMSG22
     ''' <summary>
-    ''' Bound through Handles. Overwrites the designer's resource text, so wording changes belong
-    ''' here.
+    ''' Overwrites the designer's resource text, so wording changes belong here.
     ''' </summary>
-    Private Sub FormMSG3_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FormMSG22_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Replaces the designer's 10.2pt bold font.
         LBLCONFIGURA.Font = New Font(Font.FontFamily, 11, FontStyle.Regular)
         ' The blank lines count against the fixed label height, and the text is centred

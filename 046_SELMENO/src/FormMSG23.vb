@@ -3,10 +3,9 @@ Option Compare Text
 Public Class FormMSG23
 
     ''' <summary>
-    ''' The Handles clause, not the method name, ties this to the Load event. Option Compare Text
-    ''' makes the NOMEPROG comparisons below case-insensitive.
+    ''' Option Compare Text makes the NOMEPROG comparisons below case-insensitive.
     ''' </summary>
-    Private Sub FormMSG4_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub FormMSG23_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' This replaces the bold designer font with a regular one in the form's font family.
         LBLCONFIGURA1.Font = New Font(Font.FontFamily, 15, FontStyle.Regular)
         ' The label is cleared first, so if NOMEPROG matches none of the names below it stays

@@ -1,9 +1,6 @@
 Public Class FormMSG12
 
-    ''' <summary>
-    ''' The Handles clause binds this to FormMSG12's Load, whatever the method is named.
-    ''' </summary>
-    Private Sub FormMSG1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FormMSG12_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         LBLCONFIGURA.Font = New Font(Me.Font.FontFamily, 13, FontStyle.Regular)
         ' XIDE and XIDEV are read at load time.
         LBLCONFIGURA.Text = "Se possuir uma licença do " & XIDE & "

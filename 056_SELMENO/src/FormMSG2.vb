@@ -21,10 +21,7 @@ Remove a habilitação do Topocad2000 no micro mas não remove do Servidor.
 Para remover do Servidor utilize o GERENCIAR INSTALAÇÕES."
     End Sub
 
-    ''' <summary>
-    ''' This is wired to BTNOK2 by Handles, despite the method's name.
-    ''' </summary>
-    Private Sub BTNOK_Click(sender As Object, e As EventArgs) Handles BTNOK2.Click
+    Private Sub BTNOK2_Click(sender As Object, e As EventArgs) Handles BTNOK2.Click
         Me.Close()
     End Sub
 End Class
