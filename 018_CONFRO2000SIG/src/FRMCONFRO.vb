@@ -66,7 +66,7 @@ Public Class FRMCONFRO
     ''' <summary>
     ''' This handler is wired to BTCONFRO31 and writes 31, whatever its name says.
     ''' </summary>
-    Private Sub BTCONFRO3_Click(sender As System.Object, e As System.EventArgs) Handles BTCONFRO31.Click
+    Private Sub BTCONFRO31_Click(sender As System.Object, e As System.EventArgs) Handles BTCONFRO31.Click
         XTIPO = 31
         K_CONREG = Registry.CurrentUser.CreateSubKey(CONREG, RegistryKeyPermissionCheck.ReadWriteSubTree)
         K_CONREG.SetValue("VXTIPO", XTIPO, RegistryValueKind.DWord)
@@ -93,7 +93,7 @@ Public Class FRMCONFRO
         Return
     End Sub
 
-    Private Sub CONFRO6_Click(sender As System.Object, e As System.EventArgs) Handles BTCONFRO6.Click
+    Private Sub BTCONFRO6_Click(sender As System.Object, e As System.EventArgs) Handles BTCONFRO6.Click
         XTIPO = 6
         K_CONREG = Registry.CurrentUser.CreateSubKey(CONREG, RegistryKeyPermissionCheck.ReadWriteSubTree)
         K_CONREG.SetValue("VXTIPO", XTIPO, RegistryValueKind.DWord)

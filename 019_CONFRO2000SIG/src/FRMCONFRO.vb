@@ -122,7 +122,7 @@ Public Class FRMCONFRO
 
     End Sub
 
-    Private Sub CONFRO6_Click(sender As Object, e As EventArgs) Handles BTCONFRO6.Click
+    Private Sub BTCONFRO6_Click(sender As Object, e As EventArgs) Handles BTCONFRO6.Click
 
         XTIPO = 6
 

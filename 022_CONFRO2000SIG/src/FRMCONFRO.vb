@@ -66,7 +66,7 @@ Public Class FRMCONFRO
         Me.Close()
     End Sub
 
-    Private Sub BTCONFRO3_Click(sender As Object, e As EventArgs) Handles BTCONFRO31.Click
+    Private Sub BTCONFRO31_Click(sender As Object, e As EventArgs) Handles BTCONFRO31.Click
         XTIPO = 31
         K_CONREG = Registry.CurrentUser.CreateSubKey(CONREG, RegistryKeyPermissionCheck.ReadWriteSubTree)
         K_CONREG.SetValue("VXTIPO", XTIPO, RegistryValueKind.DWord)
@@ -90,7 +90,7 @@ Public Class FRMCONFRO
         Me.Close()
     End Sub
 
-    Private Sub CONFRO6_Click(sender As Object, e As EventArgs) Handles BTCONFRO6.Click
+    Private Sub BTCONFRO6_Click(sender As Object, e As EventArgs) Handles BTCONFRO6.Click
         XTIPO = 6
         K_CONREG = Registry.CurrentUser.CreateSubKey(CONREG, RegistryKeyPermissionCheck.ReadWriteSubTree)
         K_CONREG.SetValue("VXTIPO", XTIPO, RegistryValueKind.DWord)

@@ -47,7 +47,7 @@ Public Class FRMCONFRO
         Close()
     End Sub
 
-    Private Sub BTCONFRO1AX_Click(sender As Object, e As EventArgs) Handles BTCONFRO11.Click
+    Private Sub BTCONFRO11_Click(sender As Object, e As EventArgs) Handles BTCONFRO11.Click
         XTIPO = 11
 
         K_CONREG = Registry.CurrentUser.CreateSubKey(CONREG, RegistryKeyPermissionCheck.ReadWriteSubTree)
@@ -67,7 +67,7 @@ Public Class FRMCONFRO
         Close()
     End Sub
 
-    Private Sub BTCONFRO2_Click(sender As Object, e As EventArgs) Handles BTCONFRO31.Click
+    Private Sub BTCONFRO31_Click(sender As Object, e As EventArgs) Handles BTCONFRO31.Click
         XTIPO = 31
 
         K_CONREG = Registry.CurrentUser.CreateSubKey(CONREG, RegistryKeyPermissionCheck.ReadWriteSubTree)
@@ -77,10 +77,7 @@ Public Class FRMCONFRO
         Close()
     End Sub
 
-    ''' <summary>
-    ''' Despite its name this handles BTCONFRO4; Button1 is handled by Button1_Click_1 with code 7.
-    ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles BTCONFRO4.Click
+    Private Sub BTCONFRO4_Click(sender As Object, e As EventArgs) Handles BTCONFRO4.Click
         XTIPO = 4
 
         K_CONREG = Registry.CurrentUser.CreateSubKey(CONREG, RegistryKeyPermissionCheck.ReadWriteSubTree)
@@ -90,7 +87,7 @@ Public Class FRMCONFRO
         Close()
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles BTCONFRO5.Click
+    Private Sub BTCONFRO5_Click(sender As Object, e As EventArgs) Handles BTCONFRO5.Click
         XTIPO = 5
 
         K_CONREG = Registry.CurrentUser.CreateSubKey(CONREG, RegistryKeyPermissionCheck.ReadWriteSubTree)
@@ -101,7 +98,7 @@ Public Class FRMCONFRO
 
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles BTCONFRO6.Click
+    Private Sub BTCONFRO6_Click(sender As Object, e As EventArgs) Handles BTCONFRO6.Click
         XTIPO = 6
 
         K_CONREG = Registry.CurrentUser.CreateSubKey(CONREG, RegistryKeyPermissionCheck.ReadWriteSubTree)

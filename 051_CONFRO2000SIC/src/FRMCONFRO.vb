@@ -65,7 +65,7 @@ Public Class FRMCONFRO
 
     End Sub
 
-    Private Sub BTCONFRO1AX_Click(sender As Object, e As EventArgs) Handles BTCONFRO11.Click
+    Private Sub BTCONFRO11_Click(sender As Object, e As EventArgs) Handles BTCONFRO11.Click
 
 
         XTIPO = 11
@@ -95,7 +95,7 @@ Public Class FRMCONFRO
 
     End Sub
 
-    Private Sub BTCONFRO2_Click(sender As Object, e As EventArgs) Handles BTCONFRO31.Click
+    Private Sub BTCONFRO31_Click(sender As Object, e As EventArgs) Handles BTCONFRO31.Click
 
         XTIPO = 31
 
@@ -108,11 +108,7 @@ Public Class FRMCONFRO
 
     End Sub
 
-    ''' <summary>
-    ''' The Handles clause, not the method name, ties this handler to BTCONFRO4. The same holds for
-    ''' Button2_Click and Button3_Click.
-    ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles BTCONFRO4.Click
+    Private Sub BTCONFRO4_Click(sender As Object, e As EventArgs) Handles BTCONFRO4.Click
 
 
         XTIPO = 4
@@ -125,7 +121,7 @@ Public Class FRMCONFRO
 
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles BTCONFRO5.Click
+    Private Sub BTCONFRO5_Click(sender As Object, e As EventArgs) Handles BTCONFRO5.Click
 
 
         XTIPO = 5
@@ -138,7 +134,7 @@ Public Class FRMCONFRO
 
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles BTCONFRO6.Click
+    Private Sub BTCONFRO6_Click(sender As Object, e As EventArgs) Handles BTCONFRO6.Click
 
 
         XTIPO = 6
