@@ -100,8 +100,8 @@ Partial Friend Class FormSONDAGEM
         For I = 1 To NM
             STR(1) = MATERIAL(I, 1)
             STR(2) = MATERIAL(I, 2)
-            ' Columns 13 to 16 are cut to 8 characters and right-aligned, so "12.5" becomes "
-            ' 12.5" and the list columns line up.
+            ' Columns 13 to 16 (the long material names) are cut to 8 characters and right-aligned, so
+            ' "ARGILA" becomes "  ARGILA" and the list columns line up.
             STR(3) = Mid(MATERIAL(I, 13), 1, 8).PadLeft(8, " "c)
             STR(4) = Mid(MATERIAL(I, 14), 1, 8).PadLeft(8, " "c)
             STR(5) = Mid(MATERIAL(I, 15), 1, 8).PadLeft(8, " "c)

@@ -89,18 +89,16 @@ Partial Public Class ClassELTANEX
         Dim eccentricity As Double = Math.Sqrt(1 - (HHseminorAxis / HHsemiMajorAxis) ^ 2)
 
         Dim XLATORI As Double
-        Dim XLONGORI As Double
         Dim XFALSEEA As Double
-        Dim XFALSENO As Double
+        Dim XFE As Double
 
         Dim e = eccentricity
         XLATORI = 0.0
-        ' This is the 0.9996 central scale factor, used as K0 from here on.
-        XLONGORI = 0.9996
-        Dim K0 = XLONGORI
+        ' K0 is the 0.9996 central scale factor.
+        Dim K0 = 0.9996
         XFALSEEA = (1 - Math.Sqrt(1 - eccentricity * eccentricity)) / (1 + Math.Sqrt(1 - eccentricity * eccentricity))
-        ' This value is subtracted from the easting below, so it acts as the false easting.
-        XFALSENO = 500000.0
+        ' False easting.
+        XFE = 500000.0
         '************************PROCESSOS DE CALCULOS *************************
 
         ' Initializations.
@@ -130,7 +128,7 @@ Partial Public Class ClassELTANEX
             ' 7,400,000 gives x = 2,600,000/(K0*M).
             x = (10000000 - NN) / (K0 * M)
         End If
-        y = ((EE - XFALSENO) / (K0 * M))
+        y = ((EE - XFE) / (K0 * M))
         a = x - (I * Math.Sin(2 * x) * Math.Cosh(2 * y) + J * Math.Sin(4 * x) * Math.Cosh(4 * y) + M1 * Math.Sin(6 * x) * Math.Cosh(6 * y) + N1 * Math.Sin(8 * x) * Math.Cosh(8 * y) + O * Math.Sin(10 * x) * Math.Cosh(10 * y) + P * Math.Sin(12 * x) * Math.Cosh(12 * y) + Q * Math.Sin(14 * x) * Math.Cosh(14 * y))
         b = y - (I * Math.Cos(2 * x) * Math.Sinh(2 * y) + J * Math.Cos(4 * x) * Math.Sinh(4 * y) + M1 * Math.Cos(6 * x) * Math.Sinh(6 * y) + N1 * Math.Cos(8 * x) * Math.Sinh(8 * y) + O * Math.Cos(10 * x) * Math.Sinh(10 * y) + P * Math.Cos(12 * x) * Math.Sinh(12 * y) + Q * Math.Cos(14 * x) * Math.Sinh(14 * y))
 
@@ -254,9 +252,9 @@ Partial Public Class ClassELTANEX
 
         CONV_GEOUTM2()
 
-        ' 5001 is the real result type, so the integer meridian is also returned as a real. The
+        ' Each is a LISP real, so the integer meridian is also returned as a real. The
         ' order is northing, easting, meridian, convergence.
-        FCGEOUTM2 = New ResultBuffer(New TypedValue(5001, UTMN), New TypedValue(5001, UTME), New TypedValue(5001, MC), New TypedValue(5001, CM))
+        FCGEOUTM2 = New ResultBuffer(New TypedValue(LispDataType.Double, UTMN), New TypedValue(LispDataType.Double, UTME), New TypedValue(LispDataType.Double, MC), New TypedValue(LispDataType.Double, CM))
         Return FCGEOUTM2
 
     End Function
@@ -307,7 +305,6 @@ Partial Public Class ClassELTANEX
         Dim semiMAIORAXIS As Double
         Dim INVFLATENING As Double
         Dim a As Double
-        Dim FLATENING As Double
 
         Dim seminorAxis As Double
 
@@ -413,10 +410,9 @@ Partial Public Class ClassELTANEX
 
         a = semiMAIORAXIS
 
-        ' This holds the semi-minor axis b = a(1 - 1/f). For example, 6378137 with 1/f =
+        ' seminorAxis is the semi-minor axis b = a(1 - 1/f). For example, 6378137 with 1/f =
         ' 298.257222101 gives about 6356752.314.
-        FLATENING = semiMAIORAXIS * (1 - 1 / INVFLATENING)
-        seminorAxis = FLATENING
+        seminorAxis = semiMAIORAXIS * (1 - 1 / INVFLATENING)
 
         Bdivida = Math.Sqrt(a ^ 2 - seminorAxis ^ 2)
 
@@ -538,7 +534,7 @@ Partial Public Class ClassELTANEX
 
         CONV_UTMGEO()
 
-        FCUTMGEO = New ResultBuffer(New TypedValue(5001, LATGR), New TypedValue(5001, LONGR), New TypedValue(5001, CM))
+        FCUTMGEO = New ResultBuffer(New TypedValue(LispDataType.Double, LATGR), New TypedValue(LispDataType.Double, LONGR), New TypedValue(LispDataType.Double, CM))
         Return FCUTMGEO
 
     End Function

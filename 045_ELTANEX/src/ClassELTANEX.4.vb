@@ -63,41 +63,40 @@ Partial Public Class ClassELTANEX
 
         Dim Raio_Maior_Terra As Double
         Dim Achatamento_Terra As Double
-        Dim Excentricidade1 As Double
-        Dim Excentricidade2 As Double
+        Dim Raio_Menor_Terra As Double
+        Dim Primeira_Excentricidade As Double
         Dim elevacao As Double
 
         Raio_Maior_Terra = New List(Of Double) From {DEF66Aa, DEF67Ab, DEF84Aa, DEF00Aa, DEF73Aa, DEF89Aa}(C - 1)
         Achatamento_Terra = New List(Of Double) From {DEF66If, DEF67If, DEF84If, DEF00If, DEF73If, DEF89If}(C - 1)
 
-        ' Despite the names, Excentricidade1 holds the semi-minor axis b = a(1 - 1/f),
-        ' Excentricidade2 the first eccentricity e, and Segunda_Excentricidade the second
-        ' eccentricity. For a = 6378137, f = 298.257223563 this gives b ≈ 6356752.314 and e ≈
+        ' Raio_Menor_Terra is the semi-minor axis b = a(1 - 1/f), Primeira_Excentricidade the first
+        ' eccentricity e and Segunda_Excentricidade the second. For a = 6378137, f = 298.257223563 this gives b ≈ 6356752.314 and e ≈
         ' 0.0818192.
-        Excentricidade1 = Raio_Maior_Terra * (1 - 1 / Achatamento_Terra)
-        Excentricidade2 = (Sqrt(Raio_Maior_Terra ^ 2 - Excentricidade1 ^ 2)) / Raio_Maior_Terra
-        Dim Segunda_Excentricidade As Double = (Sqrt(Raio_Maior_Terra ^ 2 - Excentricidade1 ^ 2)) / Excentricidade1
+        Raio_Menor_Terra = Raio_Maior_Terra * (1 - 1 / Achatamento_Terra)
+        Primeira_Excentricidade = (Sqrt(Raio_Maior_Terra ^ 2 - Raio_Menor_Terra ^ 2)) / Raio_Maior_Terra
+        Dim Segunda_Excentricidade As Double = (Sqrt(Raio_Maior_Terra ^ 2 - Raio_Menor_Terra ^ 2)) / Raio_Menor_Terra
 
         ' These are meridian-arc series coefficients in powers of e, the same as F..K1 in
         ' CONV_GEOUTM written as decimals (45/64 = 0.703125).
-        Dim A As Double = 1 + 0.75 * Excentricidade2 ^ 2 + 0.703125 * Excentricidade2 ^ 4 + 0.68359375 * _
-        Excentricidade2 ^ 6 + 0.67291259765625 * Excentricidade2 ^ 8 + 0.6661834716796875 * _
-        Excentricidade2 ^ 10
-        Dim B As Double = 0.75 * Excentricidade2 ^ 2 + 0.9375 * Excentricidade2 ^ 4 + 1.025390625 * Excentricidade2 ^ 6 _
-        + 1.07666015625 * Excentricidade2 ^ 8 + 1.1103057861328125 * Excentricidade2 ^ 10
-        Dim C2 As Double = 0.234375 * Excentricidade2 ^ 4 + 0.41015625 * Excentricidade2 ^ 6 + 0.538330078125 * _
-        Excentricidade2 ^ 8 + 0.63446044921875 * Excentricidade2 ^ 10
-        Dim D As Double = 0.068359375 * Excentricidade2 ^ 6 + 0.15380859375 * Excentricidade2 ^ 8 + 0.23792266845703125 * _
-        Excentricidade2 ^ 10
-        Dim E As Double = 0.01922607421875 * Excentricidade2 ^ 8 + 0.0528717041015625 * Excentricidade2 ^ 10
-        Dim F1 As Double = 0.00487518310546875 * Excentricidade2 ^ 10
+        Dim A As Double = 1 + 0.75 * Primeira_Excentricidade ^ 2 + 0.703125 * Primeira_Excentricidade ^ 4 + 0.68359375 * _
+        Primeira_Excentricidade ^ 6 + 0.67291259765625 * Primeira_Excentricidade ^ 8 + 0.6661834716796875 * _
+        Primeira_Excentricidade ^ 10
+        Dim B As Double = 0.75 * Primeira_Excentricidade ^ 2 + 0.9375 * Primeira_Excentricidade ^ 4 + 1.025390625 * Primeira_Excentricidade ^ 6 _
+        + 1.07666015625 * Primeira_Excentricidade ^ 8 + 1.1103057861328125 * Primeira_Excentricidade ^ 10
+        Dim C2 As Double = 0.234375 * Primeira_Excentricidade ^ 4 + 0.41015625 * Primeira_Excentricidade ^ 6 + 0.538330078125 * _
+        Primeira_Excentricidade ^ 8 + 0.63446044921875 * Primeira_Excentricidade ^ 10
+        Dim D As Double = 0.068359375 * Primeira_Excentricidade ^ 6 + 0.15380859375 * Primeira_Excentricidade ^ 8 + 0.23792266845703125 * _
+        Primeira_Excentricidade ^ 10
+        Dim E As Double = 0.01922607421875 * Primeira_Excentricidade ^ 8 + 0.0528717041015625 * Primeira_Excentricidade ^ 10
+        Dim F1 As Double = 0.00487518310546875 * Primeira_Excentricidade ^ 10
         ' G is the meridian arc length per degree of latitude, so distance / G gives degrees.
-        Dim G As Double = A * Raio_Maior_Terra * (1 - Excentricidade2 ^ 2) * PI / 180
-        Dim H As Double = B * Raio_Maior_Terra * (1 - Excentricidade2 ^ 2) / 2
-        Dim K1 As Double = C2 * Raio_Maior_Terra * (1 - Excentricidade2 ^ 2) / 4
-        Dim L1 As Double = D * Raio_Maior_Terra * (1 - Excentricidade2 ^ 2) / 6
-        Dim M1 As Double = E * Raio_Maior_Terra * (1 - Excentricidade2 ^ 2) / 8
-        Dim N1 As Double = F1 * Raio_Maior_Terra * (1 - Excentricidade2 ^ 2) / 10
+        Dim G As Double = A * Raio_Maior_Terra * (1 - Primeira_Excentricidade ^ 2) * PI / 180
+        Dim H As Double = B * Raio_Maior_Terra * (1 - Primeira_Excentricidade ^ 2) / 2
+        Dim K1 As Double = C2 * Raio_Maior_Terra * (1 - Primeira_Excentricidade ^ 2) / 4
+        Dim L1 As Double = D * Raio_Maior_Terra * (1 - Primeira_Excentricidade ^ 2) / 6
+        Dim M1 As Double = E * Raio_Maior_Terra * (1 - Primeira_Excentricidade ^ 2) / 8
+        Dim N1 As Double = F1 * Raio_Maior_Terra * (1 - Primeira_Excentricidade ^ 2) / 10
 
         ' X is never negative; the side of the meridian is restored later from UTME > 500000. P is
         ' X in units of 10^6 m.
@@ -131,7 +130,7 @@ Partial Public Class ClassELTANEX
         Latitude(6) = (YY / 0.9996 + H * Sin(2 * RADIANOS(Latitude(5))) - K1 * Sin(4 * RADIANOS(Latitude(5))) + L1 * Sin(6 * RADIANOS(Latitude(5))) _
         - M1 * Sin(8 * RADIANOS(Latitude(5))) + N1 * Sin(10 * RADIANOS(Latitude(5)))) / G
 
-        elevacao = Raio_Maior_Terra / Sqrt(1 - Excentricidade2 ^ 2 * Sin(RADIANOS(Latitude(6))) ^ 2)
+        elevacao = Raio_Maior_Terra / Sqrt(1 - Primeira_Excentricidade ^ 2 * Sin(RADIANOS(Latitude(6))) ^ 2)
         ' d1seg is one arc second in degrees. Dividing by E1g = sin(1") turns radian terms into
         ' arc seconds, hence the /3600 below.
         Dim d1seg As Double = 0.0002777777777777778
@@ -267,31 +266,31 @@ Partial Public Class ClassELTANEX
 
         Dim Raio_Maior_Terra As Double
         Dim Achatamento_Terra As Double
-        Dim Excentricidade1 As Double
-        Dim Excentricidade2 As Double
+        Dim Raio_Menor_Terra As Double
+        Dim Primeira_Excentricidade As Double
 
         Raio_Maior_Terra = New List(Of Double) From {DEF66Aa, DEF67Ab, DEF84Aa, DEF00Aa, DEF73Aa, DEF89Aa}(C - 1)
         Achatamento_Terra = New List(Of Double) From {DEF66If, DEF67If, DEF84If, DEF00If, DEF73If, DEF89If}(C - 1)
 
-        Excentricidade1 = Raio_Maior_Terra * (1 - 1 / Achatamento_Terra)
-        Excentricidade2 = (Sqrt(Raio_Maior_Terra ^ 2 - Excentricidade1 ^ 2)) / Raio_Maior_Terra
-        Dim Segunda_Excentricidade As Double = (Sqrt(Raio_Maior_Terra ^ 2 - Excentricidade1 ^ 2)) / Excentricidade1
+        Raio_Menor_Terra = Raio_Maior_Terra * (1 - 1 / Achatamento_Terra)
+        Primeira_Excentricidade = (Sqrt(Raio_Maior_Terra ^ 2 - Raio_Menor_Terra ^ 2)) / Raio_Maior_Terra
+        Dim Segunda_Excentricidade As Double = (Sqrt(Raio_Maior_Terra ^ 2 - Raio_Menor_Terra ^ 2)) / Raio_Menor_Terra
         Dim Temp As Double = Abs(LATGR)
         Dim La1 As Double = RADIANOS(Temp)
 
-        Dim F As Double = 1 + 3 / 4 * Excentricidade2 ^ 2 + 45 / 64 * Excentricidade2 ^ 4 + 175 / 256 * _
-        Excentricidade2 ^ 6 + 11025 / 16384 * Excentricidade2 ^ 8 + 43659 / 65536 * Excentricidade2 ^ 10
+        Dim F As Double = 1 + 3 / 4 * Primeira_Excentricidade ^ 2 + 45 / 64 * Primeira_Excentricidade ^ 4 + 175 / 256 * _
+        Primeira_Excentricidade ^ 6 + 11025 / 16384 * Primeira_Excentricidade ^ 8 + 43659 / 65536 * Primeira_Excentricidade ^ 10
 
-        Dim G As Double = 3 / 4 * Excentricidade2 ^ 2 + 15 / 16 * Excentricidade2 ^ 4 + 525 / 512 * _
-        Excentricidade2 ^ 6 + 2205 / 2048 * Excentricidade2 ^ 8 + 72765 / 65536 * Excentricidade2 ^ 10
-        Dim H As Double = 15 / 64 * Excentricidade2 ^ 4 + 105 / 256 * Excentricidade2 ^ 6 + 2205 / 4096 * _
-        Excentricidade2 ^ 8 + 10395 / 16384 * Excentricidade2 ^ 10
-        Dim I1 As Double = 35 / 512 * Excentricidade2 ^ 6 + 315 / 2048 * Excentricidade2 ^ 8 + 31185 / 131072 * _
-        Excentricidade2 ^ 10
-        Dim J1 As Double = 315 / 16384 * Excentricidade2 ^ 8 + 3465 / 65536 * Excentricidade2 ^ 10
-        Dim K1 As Double = 639 / 131072 * Excentricidade2 ^ 10
+        Dim G As Double = 3 / 4 * Primeira_Excentricidade ^ 2 + 15 / 16 * Primeira_Excentricidade ^ 4 + 525 / 512 * _
+        Primeira_Excentricidade ^ 6 + 2205 / 2048 * Primeira_Excentricidade ^ 8 + 72765 / 65536 * Primeira_Excentricidade ^ 10
+        Dim H As Double = 15 / 64 * Primeira_Excentricidade ^ 4 + 105 / 256 * Primeira_Excentricidade ^ 6 + 2205 / 4096 * _
+        Primeira_Excentricidade ^ 8 + 10395 / 16384 * Primeira_Excentricidade ^ 10
+        Dim I1 As Double = 35 / 512 * Primeira_Excentricidade ^ 6 + 315 / 2048 * Primeira_Excentricidade ^ 8 + 31185 / 131072 * _
+        Primeira_Excentricidade ^ 10
+        Dim J1 As Double = 315 / 16384 * Primeira_Excentricidade ^ 8 + 3465 / 65536 * Primeira_Excentricidade ^ 10
+        Dim K1 As Double = 639 / 131072 * Primeira_Excentricidade ^ 10
 
-        Dim R1 As Double = Raio_Maior_Terra * (1 - Excentricidade2 ^ 2)
+        Dim R1 As Double = Raio_Maior_Terra * (1 - Primeira_Excentricidade ^ 2)
 
         Dim S1 As Double = R1 * (F * La1 - G / 2 * Sin(2 * La1) + H / 4 * Sin(4 * La1) - I1 / 6 * Sin(6 * La1) + _
                      J1 / 8 * Sin(8 * La1) - K1 / 10 * Sin(10 * La1))
@@ -306,7 +305,7 @@ Partial Public Class ClassELTANEX
         ' 10^16 and 10^24 factors below undo that scaling per power (99960000 = 0.9996 × 10^8).
         Dim Deltag As Double = (LON - MC) * 3600
         Dim Deltaa As Double = Deltag * 0.0001
-        Dim N1 As Double = Raio_Maior_Terra / Sqrt(1 - Excentricidade2 ^ 2 * Sin(La1) ^ 2)
+        Dim N1 As Double = Raio_Maior_Terra / Sqrt(1 - Primeira_Excentricidade ^ 2 * Sin(La1) ^ 2)
         Dim d1seg As Double = GMSDEG(0.0001)
         Dim E1g As Double = Sin(RADIANOS(d1seg))
 
@@ -684,14 +683,13 @@ Partial Public Class ClassELTANEX
 
         Dim La1 As Double
         Dim Lo1 As Double
-        Dim ALT1Rad As Double
+        Dim La1Rad As Double
         Dim Lo1Rad As Double
 
         La1 = LAT1GR
         Lo1 = LON1GR
 
-        ' ALT1Rad is the source latitude in radians, not a height.
-        ALT1Rad = RADIANOS(La1)
+        La1Rad = RADIANOS(La1)
         Lo1Rad = RADIANOS(Lo1)
 
         Dim N1 As Double
@@ -699,8 +697,8 @@ Partial Public Class ClassELTANEX
 
         ' N1 is the prime vertical radius. E1 = N1/(1 + e'^2 cos^2) is the meridian radius at the
         ' same latitude.
-        N1 = ExentricidadeSAD69 / ((1 - ExentricidadeWGS84 ^ 2 * Sin(ALT1Rad) ^ 2) ^ 0.5)
-        E1 = N1 / (1 + AchatamentoWGS84 ^ 2 * Cos(ALT1Rad) ^ 2)
+        N1 = ExentricidadeSAD69 / ((1 - ExentricidadeWGS84 ^ 2 * Sin(La1Rad) ^ 2) ^ 0.5)
+        E1 = N1 / (1 + AchatamentoWGS84 ^ 2 * Cos(La1Rad) ^ 2)
 
         Dim D_F As Double
         Dim D_A As Double
@@ -711,22 +709,22 @@ Partial Public Class ClassELTANEX
         ' degrees, rounded to 14 decimals.
         D_F = 1 / F_B - 1 / AchatamentoSAD69
         D_A = F_A - ExentricidadeSAD69
-        DeltaLa = Round((1 / E1) * ((ExentricidadeSAD69 * D_F + F * D_A) * Sin(2 * ALT1Rad) - DX * Sin(ALT1Rad) * Cos(Lo1Rad) - DY * Sin(ALT1Rad) * Sin(Lo1Rad) _
-        + DZ * Cos(ALT1Rad)) * 180 / PI, 14)
+        DeltaLa = Round((1 / E1) * ((ExentricidadeSAD69 * D_F + F * D_A) * Sin(2 * La1Rad) - DX * Sin(La1Rad) * Cos(Lo1Rad) - DY * Sin(La1Rad) * Sin(Lo1Rad) _
+        + DZ * Cos(La1Rad)) * 180 / PI, 14)
 
         Dim MLat As Double
 
-        MLat = ALT1Rad + RADIANOS(DeltaLa)
+        MLat = La1Rad + RADIANOS(DeltaLa)
 
         Dim D_Lo As Double
         Dim MLongRad As Double
 
-        D_Lo = (1 / (N1 * Cos(ALT1Rad))) * (-DX * Sin(Lo1Rad) + DY * Cos(Lo1Rad)) * 180 / PI
+        D_Lo = (1 / (N1 * Cos(La1Rad))) * (-DX * Sin(Lo1Rad) + DY * Cos(Lo1Rad)) * 180 / PI
         MLongRad = Lo1Rad + RADIANOS(D_Lo)
 
         ' DAlt is in metres and is added to ALT1.
-        DAlt = DX * Cos(ALT1Rad) * Cos(Lo1Rad) + DY * Cos(ALT1Rad) * Sin(Lo1Rad) + DZ * Sin(ALT1Rad) - D_A * (ExentricidadeSAD69 / N1) _
-        + D_F * (F1 / ExentricidadeSAD69) * N1 * Sin(ALT1Rad) ^ 2
+        DAlt = DX * Cos(La1Rad) * Cos(Lo1Rad) + DY * Cos(La1Rad) * Sin(Lo1Rad) + DZ * Sin(La1Rad) - D_A * (ExentricidadeSAD69 / N1) _
+        + D_F * (F1 / ExentricidadeSAD69) * N1 * Sin(La1Rad) ^ 2
 
         Dim LA_R As Double
         Dim OM_R As Double

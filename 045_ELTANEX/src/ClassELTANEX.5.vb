@@ -34,11 +34,11 @@ Partial Public Class ClassELTANEX
         CONV_DATUM2()
 
         Dim resbuf As New ResultBuffer()
-        ' 5001 marks each value as a LISP real. Results come back as latitude, longitude, then
+        ' Each value is a LISP real. Results come back as latitude, longitude, then
         ' ALT2.
-        resbuf.Add(New TypedValue(CInt(5001), LAT2GR))
-        resbuf.Add(New TypedValue(CInt(5001), LON2GR))
-        resbuf.Add(New TypedValue(CInt(5001), ALT2))
+        resbuf.Add(New TypedValue(LispDataType.Double, LAT2GR))
+        resbuf.Add(New TypedValue(LispDataType.Double, LON2GR))
+        resbuf.Add(New TypedValue(LispDataType.Double, ALT2))
 
         Return resbuf
     End Function
@@ -51,7 +51,7 @@ Partial Public Class ClassELTANEX
 
         Dim i, j As Integer
         Dim NDOC1, NDOC2 As String
-        Dim A1, A2, INVF1, INVF2, e1SQ2, e2SQ2 As Double
+        Dim A1, A2, ACHAT1, ACHAT2, e1SQ2, e2SQ2 As Double
         Dim DX1, DY1, DZ1, DX2, DY2, DZ2 As Double
 
         'DATUM Causador de Coordenadas
@@ -61,9 +61,8 @@ Partial Public Class ClassELTANEX
                 i = 0
                 NDOC1 = "SAD-69"
                 A1 = 6378160.0
-                ' INVF1 holds the flattening f itself, not its inverse, and e1SQ2 below depends on
-                ' that.
-                INVF1 = 1 / 298.25
+                ' ACHAT1 is the flattening f (not 1/f); e1SQ2 below depends on that.
+                ACHAT1 = 1 / 298.25
                 DX1 = -67.35
                 DY1 = 3.88
                 DZ1 = -38.22
@@ -71,7 +70,7 @@ Partial Public Class ClassELTANEX
                 i = 1
                 NDOC1 = "Córrego Alegre"
                 A1 = 6378388.0
-                INVF1 = 1 / 297.0
+                ACHAT1 = 1 / 297.0
                 DX1 = -206.05
                 DY1 = 168.28
                 DZ1 = -3.82
@@ -79,7 +78,7 @@ Partial Public Class ClassELTANEX
                 i = 2
                 NDOC1 = "WGS-84"
                 A1 = 6378137
-                INVF1 = 1 / 298.257223563
+                ACHAT1 = 1 / 298.257223563
                 DX1 = 0
                 DY1 = 0
                 DZ1 = 0
@@ -87,7 +86,7 @@ Partial Public Class ClassELTANEX
                 i = 3
                 NDOC1 = "SIRGAS2000"
                 A1 = 6378137
-                INVF1 = 1 / 298.257222101
+                ACHAT1 = 1 / 298.257222101
                 DX1 = 0
                 DY1 = 0
                 DZ1 = 0
@@ -95,7 +94,7 @@ Partial Public Class ClassELTANEX
                 i = 4
                 NDOC1 = "Datum 73"
                 A1 = 6378388.0
-                INVF1 = 1 / 297.0
+                ACHAT1 = 1 / 297.0
                 DX1 = -223.2
                 DY1 = 110.2
                 DZ1 = 36.6
@@ -103,7 +102,7 @@ Partial Public Class ClassELTANEX
                 i = 5
                 NDOC1 = "ETRS89"
                 A1 = 6378137
-                INVF1 = 1 / 298.257222101
+                ACHAT1 = 1 / 298.257222101
                 DX1 = 0
                 DY1 = 0
                 DZ1 = 0
@@ -115,7 +114,7 @@ Partial Public Class ClassELTANEX
                 j = 0
                 NDOC2 = "SAD-69"
                 A2 = 6378160.0
-                INVF2 = 1 / 298.25
+                ACHAT2 = 1 / 298.25
                 DX2 = -67.35
                 DY2 = 3.88
                 DZ2 = -38.22
@@ -123,7 +122,7 @@ Partial Public Class ClassELTANEX
                 j = 1
                 NDOC2 = "Córrego Alegre"
                 A2 = 6378388.0
-                INVF2 = 1 / 297.0
+                ACHAT2 = 1 / 297.0
                 DX2 = -206.05
                 DY2 = 168.28
                 DZ2 = -3.82
@@ -131,7 +130,7 @@ Partial Public Class ClassELTANEX
                 j = 2
                 NDOC2 = "WGS-84"
                 A2 = 6378137
-                INVF2 = 1 / 298.257223563
+                ACHAT2 = 1 / 298.257223563
                 DX2 = 0
                 DY2 = 0
                 DZ2 = 0
@@ -139,7 +138,7 @@ Partial Public Class ClassELTANEX
                 j = 3
                 NDOC2 = "SIRGAS2000"
                 A2 = 6378137
-                INVF2 = 1 / 298.257222101
+                ACHAT2 = 1 / 298.257222101
                 DX2 = 0
                 DY2 = 0
                 DZ2 = 0
@@ -147,7 +146,7 @@ Partial Public Class ClassELTANEX
                 j = 4
                 NDOC2 = "Datum 73"
                 A2 = 6378388.0
-                INVF2 = 1 / 297.0
+                ACHAT2 = 1 / 297.0
                 DX2 = -223.2
                 DY2 = 110.2
                 DZ2 = 36.6
@@ -155,7 +154,7 @@ Partial Public Class ClassELTANEX
                 j = 5
                 NDOC2 = "ETRS89"
                 A2 = 6378137
-                INVF2 = 1 / 298.257222101
+                ACHAT2 = 1 / 298.257222101
                 DX2 = 0
                 DY2 = 0
                 DZ2 = 0
@@ -170,7 +169,7 @@ Partial Public Class ClassELTANEX
 
         ' This is the first eccentricity squared, e² = 2f − f². For WGS-84, f = 1/298.257223563
         ' gives e² ≈ 0.0066944.
-        e1SQ2 = 2 * INVF1 - (1 * INVF1) ^ 2
+        e1SQ2 = 2 * ACHAT1 - (1 * ACHAT1) ^ 2
         ' RLOT is the prime-vertical radius N at the source latitude. LATI, LONI and RLAT below
         ' are geocentric X, Y and Z in metres.
         RLOT = A1 / Sqrt(1 - e1SQ2 * (Sin(LAT1)) ^ 2)
@@ -186,7 +185,7 @@ Partial Public Class ClassELTANEX
         LONS = LONI + (DY1 - DY2)
         ELIS = RLAT + (DZ1 - DZ2)
 
-        e2SQ2 = 2 * INVF2 - (1 * INVF2) ^ 2
+        e2SQ2 = 2 * ACHAT2 - (1 * ACHAT2) ^ 2
         LATF = LAT1
         ' Latitude is refined, starting from the source latitude, until N changes by less than
         ' 1e-11 m between passes. Height is not solved inside the loop.
@@ -659,8 +658,8 @@ Partial Public Class ClassELTANEX
         Dim inputImagePath = CType(CType(args(0), TypedValue).Value, String)
         Dim angleDegrees = CType(CType(args(1), TypedValue).Value, Single)
 
-        Dim filename = Path.GetDirectoryName(inputImagePath)
-        Dim outputImagePath = Path.Combine(filename, "myimg.jpg") ' output path
+        Dim pasta = Path.GetDirectoryName(inputImagePath)
+        Dim outputImagePath = Path.Combine(pasta, "myimg.jpg") ' output path
         Dim arquivo As Image = New Bitmap(inputImagePath) ' get image
 
 
@@ -722,7 +721,7 @@ Partial Public Class ClassELTANEX
         Clipboard.SetImage(theImage1)
 
         Dim resbuf As New ResultBuffer()
-        resbuf.Add(New TypedValue(CInt(5005), inputImagePath))
+        resbuf.Add(New TypedValue(LispDataType.Text, inputImagePath))
 
         Return resbuf
 
@@ -749,7 +748,7 @@ Partial Public Class ClassELTANEX
         End Try
 
         Dim resbuf As New ResultBuffer()
-        resbuf.Add(New TypedValue(CInt(5005), outputImageFile))
+        resbuf.Add(New TypedValue(LispDataType.Text, outputImageFile))
 
         Return resbuf
 
@@ -777,8 +776,8 @@ Partial Public Class ClassELTANEX
         CONV_GEORTM2(IDAT, LATGR, LONGR, DLAT, DLON, DALT, DAUX, NS, EW)
 
         Dim resbuf As New ResultBuffer()
-        resbuf.Add(New TypedValue(CInt(5001), RTMN))
-        resbuf.Add(New TypedValue(CInt(5001), RTME))
+        resbuf.Add(New TypedValue(LispDataType.Double, RTMN))
+        resbuf.Add(New TypedValue(LispDataType.Double, RTME))
 
         Return resbuf
 

@@ -112,8 +112,7 @@ Partial Public Class ClassELTANEX
         '4.7 DISTANCIA DEL MEDIDIANO M, EN UN ARCO MAYOR ZMA
         ' VALOR EXACTO
         Dim MO As Double
-        ' MO, spelled with the letter O, is the sixth-order northing term. M0, spelled with a
-        ' zero, is the scaled meridian arc. The two names differ in one character.
+        ' MO is the sixth-order northing term; the scaled meridian arc here is MO2.
         MO = B10 * Math.Cos(RADIANOS(LP * Math.Sign(LP))) ^ 5 / 720 * (61 - 58 * Math.Tan(RADIANOS(LP * Math.Sign(LP))) ^ 2 + Math.Tan(RADIANOS(LP * Math.Sign(LP))) ^ 4 + (270 * (Math.Sqrt(aa ^ 2 - bb ^ 2) / bb) ^ 2) * Math.Cos(LP * Math.Sign(LP)) ^ 2 - (330 * (Math.Sqrt(aa ^ 2 - bb ^ 2) / bb) ^ 2) * Math.Sin(LP * Math.Sign(LP)) ^ 2) * K0 * 10 ^ 24
 
 
@@ -246,7 +245,7 @@ Partial Public Class ClassELTANEX
         ' so those assignments must come first.
         Call CONV_GEORTM(IDAT, LATGR, LONGR, IMEC, NS, EW)
         'ponerlas en la pila o RESULTBUFFER
-        Dim rtnBuf As New ResultBuffer(New TypedValue(5001, RTMN), New TypedValue(5001, RTME))
+        Dim rtnBuf As New ResultBuffer(New TypedValue(LispDataType.Double, RTMN), New TypedValue(LispDataType.Double, RTME))
         ' The result list holds the northing first and the easting second.
         Return rtnBuf
     End Function

@@ -24,9 +24,9 @@ Partial Public Class ClassELTANEX
         NS = CType(arrArgs.GetValue(4), BrxDb.TypedValue).Value
         EW = CType(arrArgs.GetValue(5), BrxDb.TypedValue).Value
         CONV_RTMGEO(IDAT, RTME, RTMN, MC, NS, EW)
-        ' Type code 5001 hands each value back to Lisp as a real.
-        FCRTMGEO = New BrxDb.ResultBuffer(New BrxDb.TypedValue(5001, VVLATDEC),
-              New BrxDb.TypedValue(5001, VVLONDEC))
+        ' LispDataType.Double hands each value back to Lisp as a real.
+        FCRTMGEO = New BrxDb.ResultBuffer(New BrxDb.TypedValue(LispDataType.Double, VVLATDEC),
+              New BrxDb.TypedValue(LispDataType.Double, VVLONDEC))
 
     End Function
 

@@ -258,9 +258,9 @@ Partial Public Class ClassELTANEX
             If Registros = 0 Then Return Nothing
 
             Dim Coordenadas As New ResultBuffer
-            ' 5016 and 5017 are LISP list begin and end codes. The result is a list of (name north
+            ' The result is a list of (name north
             ' east height code) lists, each field a string.
-            Coordenadas.Add(New TypedValue(5016))
+            Coordenadas.Add(New TypedValue(LispDataType.ListBegin))
 
             Dim ContadorPontos As Integer = 0
 
@@ -308,18 +308,18 @@ Partial Public Class ClassELTANEX
                 Dim StrEste As String = Este.ToString("F3", SI)
                 Dim StrAltitude As String = Altitude.ToString("F3", SI)
 
-                Coordenadas.Add(New TypedValue(5016))
-                Coordenadas.Add(New TypedValue(5005, Nome))
-                Coordenadas.Add(New TypedValue(5005, StrNorte))
-                Coordenadas.Add(New TypedValue(5005, StrEste))
-                Coordenadas.Add(New TypedValue(5005, StrAltitude))
-                Coordenadas.Add(New TypedValue(5005, Codigo))
-                Coordenadas.Add(New TypedValue(5017))
+                Coordenadas.Add(New TypedValue(LispDataType.ListBegin))
+                Coordenadas.Add(New TypedValue(LispDataType.Text, Nome))
+                Coordenadas.Add(New TypedValue(LispDataType.Text, StrNorte))
+                Coordenadas.Add(New TypedValue(LispDataType.Text, StrEste))
+                Coordenadas.Add(New TypedValue(LispDataType.Text, StrAltitude))
+                Coordenadas.Add(New TypedValue(LispDataType.Text, Codigo))
+                Coordenadas.Add(New TypedValue(LispDataType.ListEnd))
 
                 ContadorPontos += 1
             Next
 
-            Coordenadas.Add(New TypedValue(5017))
+            Coordenadas.Add(New TypedValue(LispDataType.ListEnd))
             ' With no accepted points the caller gets nil, not an empty list.
             If ContadorPontos = 0 Then Return Nothing
             Return Coordenadas

@@ -578,24 +578,24 @@ Public Class ClassFCIMG
             Select Case tag
                 ' Only the first value is kept. For BitsPerSample with one value per band, all
                 ' bands are taken as having the same depth.
-                Case 256 : D.Larg = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
-                Case 257 : D.Alt = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
-                Case 258 : D.Bits = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
-                Case 259 : D.Compr = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
-                Case 262 : D.Photo = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
-                Case 277 : D.Bandas = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
-                Case 278 : D.RowsPerStrip = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
-                Case 284 : D.Planar = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
-                Case 317 : D.Predictor = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
-                Case 339 : D.SampleFmt = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
-                Case 338 : D.ExtraSmp = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
-                Case 322 : D.TileLarg = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
-                Case 323 : D.TileAlt = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
-                Case 273 : D.StripOff = LerVetorInteiro(fs, buf, eValo, tipo, cont, vval, inline, D.LE)
-                Case 279 : D.StripCnt = LerVetorInteiro(fs, buf, eValo, tipo, cont, vval, inline, D.LE)
-                Case 324 : D.TileOff = LerVetorInteiro(fs, buf, eValo, tipo, cont, vval, inline, D.LE)
-                Case 325 : D.TileCnt = LerVetorInteiro(fs, buf, eValo, tipo, cont, vval, inline, D.LE)
-                Case 347 ' JPEGTables - tabelas compartilhadas dos blocos JPEG.
+                Case TAG_WIDTH : D.Larg = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
+                Case TAG_HEIGHT : D.Alt = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
+                Case TAG_BITS : D.Bits = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
+                Case TAG_COMPRESSION : D.Compr = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
+                Case TAG_PHOTOMETRIC : D.Photo = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
+                Case TAG_SAMPLES : D.Bandas = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
+                Case TAG_ROWSPERSTRIP : D.RowsPerStrip = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
+                Case TAG_PLANAR : D.Planar = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
+                Case TAG_PREDICTOR : D.Predictor = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
+                Case TAG_SAMPLEFORMAT : D.SampleFmt = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
+                Case TAG_EXTRASAMPLES : D.ExtraSmp = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
+                Case TAG_TILEWIDTH : D.TileLarg = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
+                Case TAG_TILELENGTH : D.TileAlt = CInt(ValorInteiro(fs, buf, eValo, tipo, vval, inline, D.LE, 0))
+                Case TAG_STRIPOFFSETS : D.StripOff = LerVetorInteiro(fs, buf, eValo, tipo, cont, vval, inline, D.LE)
+                Case TAG_STRIPCOUNTS : D.StripCnt = LerVetorInteiro(fs, buf, eValo, tipo, cont, vval, inline, D.LE)
+                Case TAG_TILEOFFSETS : D.TileOff = LerVetorInteiro(fs, buf, eValo, tipo, cont, vval, inline, D.LE)
+                Case TAG_TILECOUNTS : D.TileCnt = LerVetorInteiro(fs, buf, eValo, tipo, cont, vval, inline, D.LE)
+                Case TAG_JPEGTABLES ' JPEGTables - tabelas compartilhadas dos blocos JPEG.
                     If (cont > 0) AndAlso (cont < 262144) AndAlso Not (inline) Then
                         Dim td(CInt(cont) - 1) As Byte
                         fs.Seek(vval, SeekOrigin.Begin)
@@ -607,19 +607,19 @@ Public Class ClassFCIMG
                         End While
                         D.JpegTab = td
                     End If
-                Case 320 ' Paleta de cores
+                Case TAG_COLORMAP ' Paleta de cores
                     Dim v As Long() = LerVetorInteiro(fs, buf, eValo, tipo, cont, vval, inline, D.LE)
                     If (v IsNot Nothing) Then
                         ReDim D.Paleta(v.Length - 1)
                         Dim p As Integer
                         For p = 0 To v.Length - 1 : D.Paleta(p) = CInt(v(p)) : Next
                     End If
-                Case 33550 ' PIXELSCALE
+                Case TAG_PIXELSCALE ' PIXELSCALE
                     Dim v As Double() = LerVetorDouble(fs, tipo, cont, vval, D.LE)
                     If (v IsNot Nothing) AndAlso (v.Length >= 2) Then
                         D.PSX = Math.Abs(v(0)) : D.PSY = Math.Abs(v(1))
                     End If
-                Case 33922 ' TIEPOINT
+                Case TAG_TIEPOINT ' TIEPOINT
                     Dim v As Double() = LerVetorDouble(fs, tipo, cont, vval, D.LE)
                     If (v IsNot Nothing) AndAlso (v.Length >= 6) Then
                         ' This moves the tie point (I,J) back to pixel (0,0). It relies on PSX/PSY
@@ -629,7 +629,7 @@ Public Class ClassFCIMG
                         D.OY = v(4) + v(1) * D.PSY
                         D.TemGeo = True
                     End If
-                Case 34735 ' GEOKEYS - codigo EPSG projetado (3072) ou geografico (2048).
+                Case TAG_GEOKEYS ' GEOKEYS - codigo EPSG projetado (3072) ou geografico (2048).
                     Dim v As Long() = LerVetorInteiro(fs, buf, eValo, tipo, cont, vval, inline, D.LE)
                     If (v IsNot Nothing) AndAlso (v.Length >= 8) Then
                         Dim p As Integer
@@ -644,7 +644,7 @@ Public Class ClassFCIMG
                             End If
                         Next
                     End If
-                Case 34264 ' MODELTRANSFORMATION
+                Case TAG_TRANSFORM ' MODELTRANSFORMATION
                     Dim v As Double() = LerVetorDouble(fs, tipo, cont, vval, D.LE)
                     If (v IsNot Nothing) AndAlso (v.Length >= 16) Then
                         If (D.PSX = 0) Then : D.PSX = Math.Abs(v(0)) : End If
@@ -1556,8 +1556,7 @@ Public Class ClassFCIMG
             bmp.Save(arq, ImageFormat.Tiff)
         Else
             Dim ep As New EncoderParameters(1)
-            ' A value of 2 is EncoderValue.CompressionLZW.
-            ep.Param(0) = New EncoderParameter(System.Drawing.Imaging.Encoder.Compression, 2L)
+            ep.Param(0) = New EncoderParameter(System.Drawing.Imaging.Encoder.Compression, CLng(EncoderValue.CompressionLZW))
             Try
                 bmp.Save(arq, cod, ep)
             Finally

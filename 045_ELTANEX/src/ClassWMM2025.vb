@@ -162,7 +162,7 @@ Public Class ClassWMM2025
         If Carregado Then Return
 
         '   Alocação 13x13 (índices 0..12)
-        ReDim WG(12, 12), WH(12, 12), WGD(12, 12), WHD(12, 12)
+        ReDim WG(MAXORD, MAXORD), WH(MAXORD, MAXORD), WGD(MAXORD, MAXORD), WHD(MAXORD, MAXORD)
 
         Dim leuArquivo As Boolean = False
 
@@ -184,7 +184,7 @@ Public Class ClassWMM2025
         ' and epoch fields are reset before the embedded table is loaded.
         If Not leuArquivo Then
             '   Fallback embutido
-            ReDim WG(12, 12), WH(12, 12), WGD(12, 12), WHD(12, 12)
+            ReDim WG(MAXORD, MAXORD), WH(MAXORD, MAXORD), WGD(MAXORD, MAXORD), WHD(MAXORD, MAXORD)
             mEpoca = 2025
             mValIni = 2025
             mValFim = 2030
@@ -255,7 +255,7 @@ Public Class ClassWMM2025
     ''' </summary>
     Public Shared Function AnoDecimal(ByVal ano As Integer, ByVal mes As Integer, ByVal dia As Integer) As Double
         If mes < 1 Then mes = 1
-        If mes > MAXORD Then mes = MAXORD
+        If mes > 12 Then mes = 12
         Dim diasNoMes As Integer = Date.DaysInMonth(ano, mes)
         If dia < 1 Then dia = 1
         If dia > diasNoMes Then dia = diasNoMes
@@ -280,7 +280,7 @@ Public Class ClassWMM2025
     Private Shared Sub Legendre(ByVal ct As Double, ByVal st As Double, ByRef P As Double(,), ByRef DP As Double(,))
         '   P (n,m):  polinômios de Legendre normalizados até ordem MAXORD.
         '   DP(n,m):  derivadas dos polinômios (campo sempre normalizado)
-        ReDim P(12, 12), DP(12, 12)
+        ReDim P(MAXORD, MAXORD), DP(MAXORD, MAXORD)
         P(0, 0) = 1.0 : DP(0, 0) = 0.0
         Dim n As Integer
         For n = 1 To MAXORD
@@ -415,7 +415,7 @@ Public Class ClassWMM2025
 
         ' Saída em unidades WMM (nT, e derivada em nT/ano)
         intensH = bh                                  'NÃO MEXER!
-        intensF = Math.Sqrt(CType(bh * bh + Bd * Bd, Double))
+        intensF = Math.Sqrt(bh * bh + Bd * Bd)
 
         ' Declination is positive east of true north, and inclination is positive downward.
         declinacao = Math.Atan2(Be, Bn) * GRA

@@ -110,9 +110,9 @@ Public Class ClassCONFRO
         End Try
 
         Dim resbuf As New ResultBuffer(
-            New TypedValue(5016), ' abre lista 
-            New TypedValue(5003, retorno),
-            New TypedValue(5017)) ' fecha a lista
+            New TypedValue(LispDataType.ListBegin), ' abre lista 
+            New TypedValue(LispDataType.Int16, retorno),
+            New TypedValue(LispDataType.ListEnd)) ' fecha a lista
 
         Return resbuf
     End Function
@@ -161,7 +161,7 @@ Public Class ClassCONFRO
         End Try
 
         Dim resbuf As New ResultBuffer(
-            New TypedValue(5003, retorno))
+            New TypedValue(LispDataType.Int16, retorno))
         Return resbuf
     End Function
 
@@ -212,7 +212,7 @@ Public Class ClassCONFRO
         End Try
 
         Dim resbuf As New ResultBuffer(
-            New TypedValue(5003, retorno))
+            New TypedValue(LispDataType.Int16, retorno))
 
         Return resbuf
     End Function
@@ -262,7 +262,7 @@ Public Class ClassCONFRO
         End Try
 
         Dim resbuf As New ResultBuffer(
-            New TypedValue(5003, retorno))
+            New TypedValue(LispDataType.Int16, retorno))
         Return resbuf
     End Function
     <LispFunction("FCCONFROSICARWMS")>
@@ -309,7 +309,7 @@ Public Class ClassCONFRO
         End Try
 
         Dim resbuf As New ResultBuffer(
-            New TypedValue(5003, retorno))
+            New TypedValue(LispDataType.Int16, retorno))
         Return resbuf
     End Function
 
@@ -352,7 +352,7 @@ Public Class ClassCONFRO
         End Try
 
         Dim resbuf As New ResultBuffer(
-            New TypedValue(5003, retorno))
+            New TypedValue(LispDataType.Int16, retorno))
 
         Return resbuf
     End Function
@@ -391,7 +391,7 @@ Public Class ClassCONFRO
         End Try
 
         Dim resbuf As New ResultBuffer(
-            New TypedValue(5003, retorno))
+            New TypedValue(LispDataType.Int16, retorno))
 
         Return resbuf
     End Function
@@ -737,7 +737,7 @@ Public Class ClassCONFRO
             For I = 2 To VARS.Length - 1
                 Dim TT As Integer = VARS(I).TypeCode
 
-                If TT = 5002 Or TT = 5009 Then 'strings para par de cordenadas
+                If TT = LispDataType.Point2d Or TT = LispDataType.Point3d Then 'strings para par de cordenadas
                     'SE TIVER AS DUAS INFORMAÇÕES EX: (CODIGO_NASTRO, (COORDENADAS))
 
                     Try
@@ -747,17 +747,17 @@ Public Class ClassCONFRO
                             XXS.Add(P(1))
                         End If
                     Catch : End Try
-                ElseIf TT = 5016 Then
+                ElseIf TT = LispDataType.ListBegin Then
                     'SE NÃO TIVER A INFORMAÇÃO EX: ((COORDENADAS))
                     ini = True : POLIATUAL = New List(Of Double)
-                ElseIf (TT = 5017) Then
+                ElseIf (TT = LispDataType.ListEnd) Then
                     If POLIATUAL.Count >= 2 Then
                         XYS.Add(POLIATUAL(0))
                         XXS.Add(POLIATUAL(1))
                     End If
                     POLIATUAL = New List(Of Double)
                     ini = False
-                ElseIf TT = 5001 Or TT = 5010 Or TT = 5003 Then
+                ElseIf TT = LispDataType.Double Or TT = LispDataType.Int32 Or TT = LispDataType.Int16 Then
                     Dim V As Double = 0.0
                     Try : V = CType(VARS(I).Value, Double) : Catch : V = 0.0 : End Try
                     POLIATUAL.Add(V)
@@ -908,16 +908,16 @@ Public Class ClassCONFRO
         WBE32(BW, 1)
         WBE32(BW, TAMREGSHX)
         BW.Write(5)
-        BW.Write(CType(XMIN, Double))
-        BW.Write(CType(YMIN, Double))
-        BW.Write(CType(XMAX, Double))
-        BW.Write(CType(YMAX, Double))
+        BW.Write(XMIN)
+        BW.Write(YMIN)
+        BW.Write(XMAX)
+        BW.Write(YMAX)
         BW.Write(1)
         BW.Write(NP)
         BW.Write(0)
         For I = 0 To NP - 1
-            BW.Write(CType(XS.Item(I), Double))
-            BW.Write(CType(YS.Item(I), Double))
+            BW.Write(XS.Item(I))
+            BW.Write(YS.Item(I))
         Next I
         BW.Flush()
         BW.Close()
@@ -992,14 +992,14 @@ Public Class ClassCONFRO
         Dim LTOTAL As Integer = 1
         Dim I As Integer
         For I = 0 To NCOL - 1
-            Dim LUTF8 As Integer = DBFBYTES(VALORES.Item(I)).Length
-            If LUTF8 < 1 Then LUTF8 = 1
-            If LUTF8 > 254 Then LUTF8 = 254
-            LCOL(I) = CInt(LUTF8)
-            LTOTAL += LUTF8
+            Dim LBYTES As Integer = DBFBYTES(VALORES.Item(I)).Length
+            If LBYTES < 1 Then LBYTES = 1
+            If LBYTES > 254 Then LBYTES = 254
+            LCOL(I) = LBYTES
+            LTOTAL += LBYTES
         Next I
 
-        Dim DATASET As Integer = 32 + 32 * NCOL + 1
+        Dim TAMCAB As Integer = 32 + 32 * NCOL + 1
         Dim FS As FileStream = New FileStream(ARQ & ".dbf", FileMode.Create)
         Dim BW As BinaryWriter = New BinaryWriter(FS)
 
@@ -1009,7 +1009,7 @@ Public Class ClassCONFRO
         BW.Write(CByte(DATA.Month))
         BW.Write(CByte(DATA.Day))
         BW.Write(1)
-        BW.Write(CShort(DATASET))
+        BW.Write(CShort(TAMCAB))
         BW.Write(CShort(LTOTAL))
         For I = 1 To 20
             BW.Write(CByte(0))
@@ -1023,7 +1023,7 @@ Public Class ClassCONFRO
 
             For J = 0 To 10
                 If J < NB.Length Then
-                    BW.Write(CByte(NB(J)))
+                    BW.Write(NB(J))
                 Else
                     BW.Write(CByte(0))
                 End If
@@ -1048,7 +1048,7 @@ Public Class ClassCONFRO
 
             For J = 0 To LFIELD - 1
                 If J < VB.Length Then
-                    BW.Write(CByte(VB(J)))
+                    BW.Write(VB(J))
                 Else
                     BW.Write(CByte(32))
                 End If
@@ -1424,11 +1424,11 @@ Public Class ClassCONFRO
             Dim I As Integer
             For I = 2 To VARS.Length - 1
                 Dim TT As Integer = VARS(I).TypeCode
-                If TT = 5016 Then
+                If TT = LispDataType.ListBegin Then
                     NIVEL += 1
                     If NIVEL = 2 Then POLY = New List(Of Double())
                     If NIVEL = 3 Then GPAR = New List(Of Double)
-                ElseIf TT = 5017 Then
+                ElseIf TT = LispDataType.ListEnd Then
                     If NIVEL = 3 AndAlso Not GPAR Is Nothing AndAlso GPAR.Count >= 2 AndAlso Not POLY Is Nothing Then
                         Dim PT(1) As Double
                         PT(0) = GPAR(0) : PT(1) = GPAR(1)
@@ -1439,7 +1439,7 @@ Public Class ClassCONFRO
                         POLY = Nothing
                     End If
                     NIVEL -= 1
-                ElseIf TT = 5002 Or TT = 5009 Then
+                ElseIf TT = LispDataType.Point2d Or TT = LispDataType.Point3d Then
                     If Not POLY Is Nothing Then
                         Dim P() As Double = LERPARDOUBLE(VARS(I).Value.ToString())
                         If P.Length >= 2 Then
@@ -1448,7 +1448,7 @@ Public Class ClassCONFRO
                             POLY.Add(PT)
                         End If
                     End If
-                ElseIf TT = 5001 Or TT = 5010 Or TT = 5003 Then
+                ElseIf TT = LispDataType.Double Or TT = LispDataType.Int32 Or TT = LispDataType.Int16 Then
                     If Not GPAR Is Nothing Then
                         Dim V As Double = 0.0
                         Try : V = CType(VARS(I).Value, Double) : Catch : V = 0.0 : End Try
@@ -1546,11 +1546,11 @@ Public Class ClassCONFRO
         BW.Write(NQ)
         BW.Write(NP)
         For I = 0 To NQ - 1
-            BW.Write(CInt(PARTES.Item(I)))
+            BW.Write(PARTES.Item(I))
         Next I
         For I = 0 To NP - 1
-            BW.Write(CType(XS.Item(I), Double))
-            BW.Write(CType(YS.Item(I), Double))
+            BW.Write(XS.Item(I))
+            BW.Write(YS.Item(I))
         Next I
         BW.Flush()
         BW.Close() : FS.Close()
