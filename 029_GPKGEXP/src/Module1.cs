@@ -22,10 +22,7 @@ namespace GPKGEXP
         // ---------------------------------------------------------------
 
         [DllImport("sqlite3.dll", EntryPoint = "sqlite3_open", CallingConvention = CallingConvention.Cdecl)]
-        public static extern int sqlite3_open(string filename, ref IntPtr ppDb);
-
-        [DllImport("sqlite3.dll", EntryPoint = "sqlite3_open", CallingConvention = CallingConvention.Cdecl)]
-        private static extern int sqlite3_open(byte[] filename, ref IntPtr ppDb);
+        public static extern int sqlite3_open(byte[] filename, ref IntPtr ppDb);
 
         [DllImport("sqlite3.dll", EntryPoint = "sqlite3_close", CallingConvention = CallingConvention.Cdecl)]
         public static extern int sqlite3_close(IntPtr pDb);
