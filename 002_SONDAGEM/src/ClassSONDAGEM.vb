@@ -20,9 +20,10 @@ Public Class ClassSONDAGEM
     ''' </summary>
     <CommandMethod("SONDAGEM")>
     Sub NewCmd1()
-        Dim NOVaFORM As FormSONDAGEM = New FormSONDAGEM
-        ' AutoCAD's modal host keeps the form owned by the main window and blocks further commands
-        ' until it closes.
-        Autodesk.AutoCAD.ApplicationServices.Application.ShowModalDialog(NOVaFORM)
+        Using NOVaFORM As FormSONDAGEM = New FormSONDAGEM
+            ' AutoCAD's modal host keeps the form owned by the main window and blocks further
+            ' commands until it closes.
+            Autodesk.AutoCAD.ApplicationServices.Application.ShowModalDialog(NOVaFORM)
+        End Using
     End Sub
 End Class
