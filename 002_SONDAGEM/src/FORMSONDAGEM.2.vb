@@ -68,7 +68,7 @@ Partial Friend Class FormSONDAGEM
             ' Val always reads a dot as the decimal separator, but Format follows the current
             ' culture and can emit a comma. The loop turns it back into a dot, so "3.5" becomes
             ' "03,50" and then "03.50".
-            TXTPROFS.Text = Format(Val(TXTPROFS.Text), "00.00")
+            TXTPROFS.Text = Format(Val(TXTPROFS.Text.Replace(",", ".")), "00.00")
             TXT = ""
             ' Only five characters are kept, the width of "00.00". Depths of 100 or more lose
             ' their last decimal, so 123.45 becomes "123.4".
@@ -85,7 +85,7 @@ Partial Friend Class FormSONDAGEM
     Private Sub TXTPROFS_Exit(ByVal Cancel As Boolean)
         If TXTPROFS.Text <> "" Then
             ' Same normalization as TXTPROFS_LostFocus.
-            TXTPROFS.Text = Format(Val(TXTPROFS.Text), "00.00")
+            TXTPROFS.Text = Format(Val(TXTPROFS.Text.Replace(",", ".")), "00.00")
             TXT = ""
             For I = 1 To 5
                 If Mid(TXTPROFS.Text, I, 1) = "," Then
@@ -650,10 +650,11 @@ Partial Friend Class FormSONDAGEM
         If XFLAGVERIFICA = True Then
             If FLAGSALVAR = True Then
 
-                ' Answering No returns without drawing and keeps the form open. Yes saves and then
-                ' draws.
+                ' Answering No, or cancelling the save dialog after Yes, returns without drawing and
+                ' keeps the form open. Yes saves and then draws.
                 If MsgBox("Deseja SALVAR ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Aviso") = MsgBoxResult.Yes Then
                     CMDSALVARDADOS_Click(CMDSALVARDADOS, New System.EventArgs())
+                    If FLAGSALVAR = True Then Exit Sub
                 Else
                     Exit Sub
                 End If
