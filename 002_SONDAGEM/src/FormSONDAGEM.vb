@@ -48,14 +48,14 @@ Partial Friend Class FormSONDAGEM
     End Sub
     ''' <summary>
     ''' Val reads only a dot as the decimal mark and stops at the first other character. Format then
-    ''' writes the current culture's separator, so a comma is turned back into a dot. Only the first
-    ''' five characters are copied. For example, "1.5" becomes "1,50" and then "1.50".
+    ''' writes the current culture's separator, so a comma is turned back into a dot. Every
+    ''' character is copied. For example, "1.5" becomes "1,50" and then "1.50".
     ''' </summary>
     Private Sub TXTCOT1_Exit(ByVal Cancel As Boolean)
         If TXTCOT1.Text <> "" Then
             TXTCOT1.Text = Format(Val(TXTCOT1.Text), "0.00")
             TXT = ""
-            For I = 1 To 5
+            For I = 1 To Len(TXTCOT1.Text)
                 If Mid(TXTCOT1.Text, I, 1) = "," Then
                     TXT = TXT & "."
                 Else
@@ -73,7 +73,7 @@ Partial Friend Class FormSONDAGEM
         If TXTENGE.Text <> "" Then
             TXTENGE.Text = Format(Val(TXTENGE.Text), "0.00")
             TXT = ""
-            For I = 1 To 5
+            For I = 1 To Len(TXTENGE.Text)
                 If Mid(TXTENGE.Text, I, 1) = "," Then
                     TXT = TXT & "."
                 Else
@@ -306,6 +306,7 @@ Partial Friend Class FormSONDAGEM
         TXTTEXTO1.Text = ""
         TXTTEXTO2.Text = ""
         TXTTEXTO3.Text = ""
+        TXTTEXTO.Text = ""
         FLAGSALVAR = True
     End Sub
 
