@@ -66,10 +66,11 @@ Public Class ClassCONFRO
             dataStream.Write(byteArray, 0, byteArray.Length)
             dataStream.Close()
             ' Obter resposta
-            Dim response As System.Net.WebResponse = request.GetResponse()
+            Using response As System.Net.WebResponse = request.GetResponse()
             Dim responseStream As Stream = response.GetResponseStream()
-            Dim reader As New StreamReader(responseStream)
+            Using reader As New StreamReader(responseStream)
             Dim resultado As String = reader.ReadToEnd()
+            XRES = 1
             If resultado.Contains("""url"":") Then
                 Dim urlStart As Integer = resultado.IndexOf("""url"":""") + 7
                 Dim urlEnd As Integer = resultado.IndexOf("""", urlStart)
@@ -94,8 +95,8 @@ Public Class ClassCONFRO
                     End If
                 End If
             End If
-            reader.Close()
-            response.Close()
+            End Using
+            End Using
         Catch ex As System.Net.WebException
             MsgBox("ERRO WEB: " & ex.Message)
             If ex.Response IsNot Nothing Then
@@ -103,6 +104,9 @@ Public Class ClassCONFRO
                 Dim reader As New StreamReader(errorStream)
                 reader.Close()
             End If
+            XRES = 1
+        Catch ex As System.Exception
+            MsgBox("ERRO: " & ex.Message)
             XRES = 1
         End Try
 
@@ -569,6 +573,7 @@ Public Class ClassCONFRO
         ' --- fallback síncrono ---
         Try : XDIAG.ShowDialog()
         Catch : worker.Invoke() : End Try
+        XDIAG.Dispose()
     End Sub
 
     Private Function SNCIBAIXAR(ByVal XCAMPO As String, ByVal XCOD As String) As String
@@ -598,13 +603,13 @@ Public Class ClassCONFRO
         ' 180000 ms is three minutes. A timeout or an HTTP error status makes GetResponse throw
         ' WebException, which the callers turn into an error text.
         XREQ.Timeout = 180000
-        Dim XRESP As System.Net.WebResponse = XREQ.GetResponse()
-        Dim XSTREAM As Stream = XRESP.GetResponseStream()
-        Dim XREADER As New StreamReader(XSTREAM, Encoding.UTF8)
-        Dim XSTR As String = XREADER.ReadToEnd()
-        XREADER.Close()
-        XRESP.Close()
-        Return XSTR
+        Using XRESP As System.Net.WebResponse = XREQ.GetResponse()
+            Dim XSTREAM As Stream = XRESP.GetResponseStream()
+            Using XREADER As New StreamReader(XSTREAM, Encoding.UTF8)
+                Dim XSTR As String = XREADER.ReadToEnd()
+                Return XSTR
+            End Using
+        End Using
     End Function
 
     ''' <summary>
