@@ -310,8 +310,6 @@ Partial Public Class FormMEMORIAL
         ComboBox4.Text = XMC
         ComboBox5.Text = VC12
         ComboBox6.Text = VC13
-        ComboBox8.Text = XLNCDD(NCDD)
-        ComboBox9.Text = XLNCDC(NCDC)
         ' A file with an empty model loads as MODELO-1.
         If VC14 = "" Then
             ComboBox10.Text = "MODELO-1"
@@ -333,6 +331,8 @@ Partial Public Class FormMEMORIAL
         XFLAGV = VC59
         NCDD = Val(VC60)
         NCDC = Val(VC61)
+        ComboBox8.Text = XLNCDD(NCDD)
+        ComboBox9.Text = XLNCDC(NCDC)
         TXTRESPONSAVEL.Text = VC71
         TXTTITULO.Text = VC72
         TXTCREA.Text = VC73
@@ -448,25 +448,25 @@ Partial Public Class FormMEMORIAL
     ''' </summary>
     Public Sub VERIFICADADOSX()
         ' IDENTIFICA
-        If IsNothing(TXT02.Text) Then
+        If String.IsNullOrEmpty(TXT02.Text) Then
             TXT02.Focus()
             MsgBox("*** Informe o Imovel. ***", MsgBoxStyle.ApplicationModal)
             Exit Sub
         End If
         'PROPRIETÁRIO
-        If IsNothing(TXT03.Text) Then
+        If String.IsNullOrEmpty(TXT03.Text) Then
             TXT03.Focus()
             MsgBox("*** Informe o Proprietario. ***", MsgBoxStyle.ApplicationModal)
             Exit Sub
         End If
         'MUNICIPIO
-        If IsNothing(TXT04.Text) Then
+        If String.IsNullOrEmpty(TXT04.Text) Then
             TXT04.Focus()
             MsgBox("*** Informe o Municipio. ***", MsgBoxStyle.ApplicationModal)
             Exit Sub
         End If
         'ESTADO
-        If IsNothing(TXT05.Text) Then
+        If String.IsNullOrEmpty(TXT05.Text) Then
             TXT05.Focus()
             MsgBox("*** Informe o Estado. ***", MsgBoxStyle.ApplicationModal)
             Exit Sub
@@ -477,12 +477,12 @@ Partial Public Class FormMEMORIAL
             MsgBox("*** Não há Pontos Selecionados. ***", MsgBoxStyle.ApplicationModal)
             Exit Sub
         End If
-        If IsNothing(ComboBox5.Text) Then
+        If String.IsNullOrEmpty(ComboBox5.Text) Then
             ComboBox5.Focus()
             MsgBox("*** Selecione uma ESCALA. ***", MsgBoxStyle.ApplicationModal)
             Exit Sub
         End If
-        If IsNothing(ComboBox6.Text) Then
+        If String.IsNullOrEmpty(ComboBox6.Text) Then
             ComboBox6.Focus()
             MsgBox("*** Selecione um FORMATO. ***", MsgBoxStyle.ApplicationModal)
             Exit Sub
