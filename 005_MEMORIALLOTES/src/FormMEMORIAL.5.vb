@@ -22,8 +22,11 @@ Partial Public Class FormMEMORIAL
         If IDATUM = 2 Then A = 6378137
         If IDATUM = 3 Then A = 6378137
 
-        ' This constant is the same for every IDATUM; only A changes with the datum.
+        ' This constant is the flattening for IDATUM 0; the other datums take theirs from their semi-minor axes.
         ALFA = 0.003352891869237217
+        If IDATUM = 1 Then ALFA = (A - 6356911.94612795) / A
+        If IDATUM = 2 Then ALFA = (A - 6356752.31424518) / A
+        If IDATUM = 3 Then ALFA = (A - 6356752.31) / A
 
         ' Val reads only a period as the decimal separator and stops at the first other character.
         ' "7400000,55" reads as 7400000, and empty text reads as 0.
@@ -161,7 +164,7 @@ Partial Public Class FormMEMORIAL
             P = MERIDDEGRAU + M + ((E1 - (1 + Int(E1))) * 100 / 3600)
         Else
             M = Int(E1) / 60
-            P = MERIDDEGRAU + M + ((Int(E1) - E1) * 100 / 3600)
+            P = MERIDDEGRAU + M + ((E1 - Int(E1)) * 100 / 3600)
         End If
 
         C1 = 0.234375 * E4 + 0.41015625 * E6 + 0.538330078125 * E8 + 0.63446044921875 * E10
@@ -183,7 +186,7 @@ Partial Public Class FormMEMORIAL
 
         Else
             N = Int(E1) / 60
-            Q = MERIDDEGRAU1 + N + ((Int(E1) - E1) * 100 / 3600)
+            Q = MERIDDEGRAU1 + N + ((E1 - Int(E1)) * 100 / 3600)
 
         End If
 
@@ -202,7 +205,7 @@ Partial Public Class FormMEMORIAL
             DLONGITUDE = (LONDESCDEC + G1 + ((E1 - (1 + Int(E1))) * 100 / 3600))
         Else
             G1 = Int(E1) / 60
-            DLONGITUDE = (LONDESCDEC + G1 + ((Int(E1) - E1) * 100 / 3600))
+            DLONGITUDE = (LONDESCDEC + G1 + ((E1 - Int(E1)) * 100 / 3600))
         End If
 
         ' Has the form a/sqrt(1 − e² sin²), evaluated at Q; NLAT below uses the same form at LATF.
@@ -232,7 +235,7 @@ Partial Public Class FormMEMORIAL
 
         Else
             G1 = Int(E1) / 60
-            DLATITUDE = (LONDESCDEC + G1 + ((Int(E1) - E1) * 100 / 3600))
+            DLATITUDE = (LONDESCDEC + G1 + ((E1 - Int(E1)) * 100 / 3600))
 
         End If
 
@@ -240,7 +243,7 @@ Partial Public Class FormMEMORIAL
         TERMO3 = 5.5245825495862E-22 * DMERICENT * Math.Sin(RADIANOS(Q * Math.Sign(Q))) * Math.Cos(RADIANOS(Q * Math.Sign(Q))) ^ 3 / 24 * (5 - Math.Tan(RADIANOS(Q * Math.Sign(Q))) ^ 2 + 9 * INVE2 * Math.Cos(RADIANOS(Q * Math.Sign(Q))) ^ 2 + 4 * INVE2 ^ 2 * Math.Cos(RADIANOS(Q * Math.Sign(Q))) ^ 4) * 0.9996 * 1.0E+16 * ((P - MERIDIANO_CENTRAL_) * 3600 * 0.0001 * Math.Sign((P - MERIDIANO_CENTRAL_) * 3600 * 0.0001)) ^ 4
 
         ' *** 4 TERMO
-        TERMO4 = 1.29852166793243E-32 * DMERICENT * (Math.Sin(RADIANOS(DLATITUDE * Math.Sign(DLATITUDE))) * (Math.Cos(RADIANOS(DLATITUDE * Math.Sign(DLATITUDE))) ^ 5 / 720) * (61 - 58 * Math.Tan(RADIANOS(DLATITUDE * Math.Sign(DLATITUDE))) ^ 2 + Math.Tan(RADIANOS(DLATITUDE * Math.Sign(DLATITUDE))) ^ 4 + 270 * INVE2 * Math.Cos(DLATITUDE * Math.Sign(DLATITUDE)) ^ 2 - 330 * INVE2 * Math.Sin(DLATITUDE * Math.Sign(DLATITUDE)) ^ 2) * 0.9996 * 1.0E+24) * (0.0001 * (MERIDIANO_CENTRAL_ * Math.Sign(MERIDIANO_CENTRAL_) - DLONGITUDE * Math.Sign(DLONGITUDE)) * 3600 * Math.Sign(0.0001 * (DLONGITUDE * Math.Sign(MERIDIANO_CENTRAL_) - MERIDIANO_CENTRAL_ * Math.Sign(DLONGITUDE)) * 3600)) ^ 6
+        TERMO4 = 1.29852166793243E-32 * DMERICENT * (Math.Sin(RADIANOS(DLATITUDE * Math.Sign(DLATITUDE))) * (Math.Cos(RADIANOS(DLATITUDE * Math.Sign(DLATITUDE))) ^ 5 / 720) * (61 - 58 * Math.Tan(RADIANOS(DLATITUDE * Math.Sign(DLATITUDE))) ^ 2 + Math.Tan(RADIANOS(DLATITUDE * Math.Sign(DLATITUDE))) ^ 4 + 270 * INVE2 * Math.Cos(RADIANOS(DLATITUDE * Math.Sign(DLATITUDE))) ^ 2 - 330 * INVE2 * Math.Sin(RADIANOS(DLATITUDE * Math.Sign(DLATITUDE))) ^ 2) * 0.9996 * 1.0E+24) * (0.0001 * (MERIDIANO_CENTRAL_ * Math.Sign(MERIDIANO_CENTRAL_) - DLONGITUDE * Math.Sign(DLONGITUDE)) * 3600 * Math.Sign(0.0001 * (DLONGITUDE * Math.Sign(MERIDIANO_CENTRAL_) - MERIDIANO_CENTRAL_ * Math.Sign(DLONGITUDE)) * 3600)) ^ 6
 
         NORTE = TERMO1 + TERMO2 + TERMO3 + TERMO4
         ' B times 180/π is meters per radian, so XLAT is a first latitude estimate in radians.
