@@ -126,12 +126,12 @@ Partial Public Class FormEDITARVERTICES
 
         pnlClip.Controls.Add(grd)
 
+        pnlGrid.Controls.Add(pnlClip)
         pnlGrid.Controls.Add(hbar)
         pnlGrid.Controls.Add(vbar)
-        pnlGrid.Controls.Add(pnlClip)
 
-        Me.Controls.Add(pnlBase)
         Me.Controls.Add(pnlGrid)
+        Me.Controls.Add(pnlBase)
 
         AcceptButton = btnOK
         CancelButton = btnVoltar
