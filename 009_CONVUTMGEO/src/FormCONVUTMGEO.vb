@@ -15,6 +15,7 @@ Partial Public Class FormCONVUTMGEO
     Private BTUSAPT As Button
     Private LSTMUNIC As List(Of MUNICIPIO_STL)
     Private FLAGMONTOU As Boolean = False
+    Private FLAGLEUMUN As Boolean = False
     ''' <summary>
     ''' Index of the "UTM -&gt; STL / PTL" entry in ComboBox1. Load adds entries 0 and 1, so the
     ''' appended entry lands at 2.
@@ -214,7 +215,7 @@ Partial Public Class FormCONVUTMGEO
         Dim MODOSTL As Boolean = ComboBox1.SelectedIndex = ICONV_STL
         GroupBox1.Visible = Not MODOSTL
         GroupBox1.Enabled = Not MODOSTL
-        If BTUSAPT IsNot Nothing Then BTUSAPT.Visible = Not MODOSTL
+        If BTUSAPT IsNot Nothing Then BTUSAPT.Visible = MODOSTL
         ' The geographic output format does not apply to STL / PTL.
         ComboBox8.Enabled = Not MODOSTL
         Label7.Enabled = Not MODOSTL
@@ -313,8 +314,10 @@ Partial Public Class FormCONVUTMGEO
     Private Sub STL_RECARREGA_MUNICIPIOS(ByVal sender As Object, ByVal e As EventArgs)
         Try
             LSTMUNIC = STL_LE_MUNICIPIOS(STL_ARQ_MUNICIPIOS())
+            FLAGLEUMUN = True
         Catch
             LSTMUNIC = New List(Of MUNICIPIO_STL)
+            FLAGLEUMUN = False
         End Try
         ' Entry 0 is the placeholder, so combo index i maps to LSTMUNIC(i − 1).
         CBMUNIC.Items.Clear() : CBMUNIC.Items.Add("<informar os parametros abaixo>")
@@ -336,6 +339,11 @@ Partial Public Class FormCONVUTMGEO
     End Sub
 
     Private Sub STL_GRAVA_MUNICIPIO(ByVal sender As Object, ByVal e As EventArgs)
+        ' An existing table that could not be read is not rewritten.
+        If Not FLAGLEUMUN AndAlso System.IO.File.Exists(STL_ARQ_MUNICIPIOS()) Then
+            MsgBox("Nao foi possivel ler a tabela MUNICIPIOS_STL.TXT; o sistema nao foi gravado.")
+            Exit Sub
+        End If
         Dim XNOME As String = InputBox("Nome do municipio / sistema:", "STL")
         ' Cancel or a blank name aborts, while a blank UF is allowed.
         If XNOME Is Nothing OrElse XNOME.Trim().Length = 0 Then Exit Sub
@@ -594,8 +602,8 @@ Partial Public Class FormCONVUTMGEO
             End If
             If XREL.Length > 0 Then
                 RTCONV.Text &= vbCrLf & XREL.ToString()
-                ' The note tests the combined count against 16, the sum of the two caps of 8.
-                If NREJ + NAV > 16 Then RTCONV.Text &= "  ... o restante esta no cabecalho do arquivo gerado." & vbCrLf
+                ' The note is shown when either count passes its cap of 8.
+                If NREJ > 8 OrElse NAV > 8 Then RTCONV.Text &= "  ... o restante esta no cabecalho do arquivo gerado." & vbCrLf
             End If
             MsgBox("Arquivo gerado:" & vbCrLf & XSAI & vbCrLf & If(FLAGCONV, vbCrLf & "Convergencia:" & vbCrLf & XSAI2 & vbCrLf, "") & vbCrLf & _
                 NCONV.ToString() & " convertido(s), " & NREJ.ToString() & " rejeitado(s), " & NAV.ToString() & " com aviso." & vbCrLf & vbCrLf & _
@@ -735,7 +743,7 @@ Partial Public Class FormCONVUTMGEO
         K_MICREG.SetValue("VXIMC", IMC, _
                     Microsoft.Win32.RegistryValueKind.DWord)
 
-        K_MICREG.SetValue("VXEW", IEW, _
+        K_MICREG.SetValue("VXIEW", IEW, _
                     Microsoft.Win32.RegistryValueKind.DWord)
 
         K_MICREG.SetValue("VXIHE", IHE, _
@@ -747,7 +755,7 @@ Partial Public Class FormCONVUTMGEO
         K_MICREG.SetValue("VXISEP", ISEP, _
                     Microsoft.Win32.RegistryValueKind.DWord)
 
-        K_MICREG.SetValue("VXEXT", IEXT, _
+        K_MICREG.SetValue("VXIEXT", IEXT, _
                     Microsoft.Win32.RegistryValueKind.DWord)
 
         K_MICREG.SetValue("VXIARQG", IARQG, _
@@ -792,7 +800,7 @@ Partial Public Class FormCONVUTMGEO
         OpenFileDialog1.FileName = NOMEARQ
         OpenFileDialog1.DefaultExt = XEXT
         OpenFileDialog1.Filter = "Arquivos |*.TXT"
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         NOMEARQ = OpenFileDialog1.FileName
 
         ' guarda o arquivo convertido
@@ -805,8 +813,10 @@ Partial Public Class FormCONVUTMGEO
 
         Dim XCOTA As String
         Dim LINHEAD As String
-        Dim SR As StreamReader = My.Computer.FileSystem.OpenTextFileReader(NOMEARQ)
+        Dim SR As StreamReader = Nothing
         Dim CAMPOS() As String
+        Try
+        SR = My.Computer.FileSystem.OpenTextFileReader(NOMEARQ)
 
         Do
             LINHEAD = SR.ReadLine
@@ -825,7 +835,7 @@ Partial Public Class FormCONVUTMGEO
             CAMPOS = (LINHEAD.Split(New String() {","}, StringSplitOptions.None))
             VVPT = CAMPOS(0)
 
-            If CAMPOS.Length > 1 Then
+            If CAMPOS.Length > 2 Then
                 If IARQU = 0 Then
                     VVUTMX = CAMPOS(1)
                     VVUTMY = CAMPOS(2)
@@ -866,10 +876,12 @@ Partial Public Class FormCONVUTMGEO
             End If
 
         Loop
+        Finally
+            If SR IsNot Nothing Then SR.Close()
+            FileClose(1)
+        End Try
 
         MsgBox("Arquivo com Coordenadas UTM convertida para GEO com sucesso!")
-        SR.Close()
-        FileClose(1)
         MsgBox("Arquivo " & ARQ1 & "criado com sucesso!")
 
         'atualiza o Registry
@@ -1110,13 +1122,13 @@ Partial Public Class FormCONVUTMGEO
         Dim ABS1 As Double = XXLATDEC
         Dim XGRAU As String = CType(Math.Abs(Fix(ABS1)), String)
         Dim XMINU As String = CType(Math.Abs(Fix((ABS1 - Fix(ABS1)) * 60)), String)
-        Dim XSEGU As String = Format(Math.Abs((((ABS1 - Fix(ABS1)) * 60 - Fix((ABS1 - Fix(ABS1)) * 60)) * 60)), "00.00000")
+        Dim XSEGU As String = Format(Math.Abs((((ABS1 - Fix(ABS1)) * 60 - Fix((ABS1 - Fix(ABS1)) * 60)) * 60)), "00.00000").Replace(",", ".")
         AY1 = XGRAU
         AY2 = XMINU.PadLeft(2, "0"c)
         Dim XAUX As Double = Fix(Val(XSEGU))
         AY3 = XAUX.ToString().PadLeft(2, "0"c)
         XAUX = Val(XSEGU)
-        AY4 = XAUX.ToString()
+        AY4 = XAUX.ToString().Replace(",", ".")
         ' The fraction of the seconds is scaled to five digits, so 12.5" gives AY3 "12" and AY4
         ' "50000".
         XAUX = Fix((Val(AY4) - Fix(Val(AY3))) * 100000)
@@ -1126,13 +1138,13 @@ Partial Public Class FormCONVUTMGEO
         ABS1 = XXLONDEC
         XGRAU = CType(Math.Abs(Fix(ABS1)), String)
         XMINU = CType(Math.Abs(Fix((ABS1 - Fix(ABS1)) * 60)), String)
-        XSEGU = Format(Math.Abs((((ABS1 - Fix(ABS1)) * 60 - Fix((ABS1 - Fix(ABS1)) * 60)) * 60)), "00.00000")
+        XSEGU = Format(Math.Abs((((ABS1 - Fix(ABS1)) * 60 - Fix((ABS1 - Fix(ABS1)) * 60)) * 60)), "00.00000").Replace(",", ".")
         AX1 = XGRAU
         AX2 = XMINU.PadLeft(2, "0"c)
         XAUX = Fix(Val(XSEGU))
         AX3 = XAUX.ToString().PadLeft(2, "0"c)
         XAUX = Val(XSEGU)
-        AX4 = XAUX.ToString()
+        AX4 = XAUX.ToString().Replace(",", ".")
         XAUX = Fix((Val(AX4) - Fix(Val(AX3))) * 100000)
         AX4 = XAUX.ToString().PadLeft(5, "0"c)
 
@@ -1162,10 +1174,10 @@ Partial Public Class FormCONVUTMGEO
         LONDEC = (GRX + MINX / 60 + SEGX / 3600) * SINALX
 
         'determina o meridiano central do FUSO
-        FUSO0 = CInt(Fix(LONDEC / 6) * 6 + 3)
-        FUSO1 = CInt(Fix(FUSO0 / 6) + 31)
+        FUSO0 = CInt(Int(LONDEC / 6) * 6 + 3)
+        FUSO1 = CInt(Int(FUSO0 / 6) + 31)
         YY = FUSO0
-        NORI = CInt(Fix(YY / 6) + 31) 'codigo do FUSO UTM
+        NORI = CInt(Int(YY / 6) + 31) 'codigo do FUSO UTM
 
         Dim K0 As Double = 0.9996
         Dim XUM As Double = 1
@@ -1251,7 +1263,7 @@ Partial Public Class FormCONVUTMGEO
         If Math.Round(S, 5) >= 60 Then
             S = 60 - (Math.Round(S, 5))
             M = M + 1
-            If M + 1 >= 60 Then
+            If M >= 60 Then
                 M = M - 60
                 D = D + 1
             End If
