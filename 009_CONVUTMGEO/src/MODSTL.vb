@@ -112,7 +112,15 @@ Public Module ModSTL
         Dim LA As Double = Math.Abs(XSEG)
         Dim LG As Integer = CInt(Fix(LA / 3600))
         Dim LM As Integer = CInt(Fix((LA - LG * 3600.0) / 60))
-        Dim LS As Double = LA - LG * 3600.0 - LM * 60.0
+        Dim LS As Double = STL_VAL(STL_FMT(LA - LG * 3600.0 - LM * 60.0, XCASAS))
+        If LS >= 60.0 Then
+            LS -= 60.0
+            LM += 1
+            If LM >= 60 Then
+                LM -= 60
+                LG += 1
+            End If
+        End If
         Dim LSTR As String = STL_FMT(LS, XCASAS)
         ' Keeps the seconds at two integer digits. For example, 3723.5 s with two places gives
         ' "+1°02'03.50"".
