@@ -120,11 +120,19 @@ Partial Public Class SELMENO
 
                 AddHandler proc.OutputDataReceived,
                     Sub(SND, EVT)
-                        If EVT.Data IsNot Nothing Then buffOut.AppendLine(EVT.Data)
+                        If EVT.Data IsNot Nothing Then
+                            SyncLock buffOut
+                                buffOut.AppendLine(EVT.Data)
+                            End SyncLock
+                        End If
                     End Sub
                 AddHandler proc.ErrorDataReceived,
                     Sub(SND, EVT)
-                        If EVT.Data IsNot Nothing Then buffErr.AppendLine(EVT.Data)
+                        If EVT.Data IsNot Nothing Then
+                            SyncLock buffErr
+                                buffErr.AppendLine(EVT.Data)
+                            End SyncLock
+                        End If
                     End Sub
 
                 proc.Start()
@@ -141,8 +149,10 @@ Partial Public Class SELMENO
                         Catch
                         End Try
                         XCOD = -1
-                        buffErr.AppendLine(
-                            "TIMEOUT DE " & XTIMEOUT.ToString() & " SEGUNDOS EXCEDIDO. PROCESSO ENCERRADO.")
+                        SyncLock buffErr
+                            buffErr.AppendLine(
+                                "TIMEOUT DE " & XTIMEOUT.ToString() & " SEGUNDOS EXCEDIDO. PROCESSO ENCERRADO.")
+                        End SyncLock
                     End If
                 Else
                     proc.WaitForExit()
@@ -155,8 +165,12 @@ Partial Public Class SELMENO
             buffErr.AppendLine(ex.Message)
         End Try
 
-        XOUT = buffOut.ToString().TrimEnd(ControlChars.CrLf.ToCharArray())
-        XERR = buffErr.ToString().TrimEnd(ControlChars.CrLf.ToCharArray())
+        SyncLock buffOut
+            XOUT = buffOut.ToString().TrimEnd(ControlChars.CrLf.ToCharArray())
+        End SyncLock
+        SyncLock buffErr
+            XERR = buffErr.ToString().TrimEnd(ControlChars.CrLf.ToCharArray())
+        End SyncLock
 
         Return FC_RETORNO_EXE(XCOD, XOUT, XERR)
 
@@ -227,6 +241,7 @@ Partial Public Class SELMENO
                         If pasta.Trim() <> "" Then
                             Dim XTENT3 As String = Path.Combine(pasta.Trim(), XNOME)
                             If File.Exists(XTENT3) Then Return XTENT3
+                            If Not Path.HasExtension(XNOME) AndAlso File.Exists(XTENT3 & ".exe") Then Return XTENT3 & ".exe"
                         End If
                     Catch
                         ' Entrada de PATH problematica. Ignora e vai pra proxima.
