@@ -101,6 +101,7 @@ Partial Public Class SELMENO
 
     Private Shared _bpFrm As FrmBarProg = Nothing
     Private Shared _bpThread As Thread = Nothing
+    Private Shared ReadOnly _bpLock As New Object()
 
 
 
@@ -130,11 +131,20 @@ Partial Public Class SELMENO
 
             _bpThread = New Thread(
                 Sub()
-                    _bpFrm = New FrmBarProg(XPOS)
-                    _bpFrm.LbTitulo.Text = XTITULO
-                    _bpFrm.PbBarra.Maximum = XTOTAL
-                    _bpFrm.PbBarra.Value = 0
-                    Windows.Forms.Application.Run(_bpFrm)
+                    Dim frm As New FrmBarProg(XPOS)
+                    frm.LbTitulo.Text = XTITULO
+                    frm.PbBarra.Maximum = XTOTAL
+                    frm.PbBarra.Value = 0
+                    ' Cria o handle nesta thread antes de publicar o form
+                    Dim h As IntPtr = frm.Handle
+                    SyncLock _bpLock
+                        If _bpThread IsNot Thread.CurrentThread Then
+                            frm.Dispose()
+                            Return
+                        End If
+                        _bpFrm = frm
+                    End SyncLock
+                    Windows.Forms.Application.Run(frm)
 
                 End Sub)
             _bpThread.SetApartmentState(ApartmentState.STA)
@@ -236,24 +246,30 @@ Partial Public Class SELMENO
     ' ============================================================
     Private Shared Sub BarProgFechar()
 
+        Dim frm As FrmBarProg
+        Dim thr As Thread
+        SyncLock _bpLock
+            frm = _bpFrm
+            thr = _bpThread
+            _bpFrm = Nothing
+            _bpThread = Nothing
+        End SyncLock
+
         Try
-            If _bpFrm IsNot Nothing AndAlso _bpFrm.IsHandleCreated Then
-                _bpFrm.Invoke(Sub()
-                                  _bpFrm.Close()
-                              End Sub)
+            If frm IsNot Nothing AndAlso frm.IsHandleCreated Then
+                frm.Invoke(Sub()
+                               frm.Close()
+                           End Sub)
             End If
         Catch
         End Try
 
         Try
-            If _bpThread IsNot Nothing AndAlso _bpThread.IsAlive Then
-                _bpThread.Join(500)
+            If thr IsNot Nothing AndAlso thr.IsAlive Then
+                thr.Join(500)
             End If
         Catch
         End Try
-
-        _bpFrm = Nothing
-        _bpThread = Nothing
 
     End Sub
 
