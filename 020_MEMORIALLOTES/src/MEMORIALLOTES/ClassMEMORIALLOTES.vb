@@ -73,6 +73,7 @@ Public Class ClassMEMORIALLOTES
             ' This blocks the CAD until the helper exits. Success only means the program started
             ' and ended, because its exit code is never read.
             XpROCESSO.WaitForExit()
+            XpROCESSO.Dispose()
             XRETCOD = 1             ' SUCESSO
         Catch
             XRETCOD = 0             ' FALHA
@@ -113,6 +114,7 @@ Public Class ClassMEMORIALLOTES
             ProcessInfo.Verb = "runas"
             Dim XpROCESSO As Process = Process.Start(ProcessInfo)
             XpROCESSO.WaitForExit()
+            XpROCESSO.Dispose()
             XRETCOD = 1             ' SUCESSO
         Catch
             XRETCOD = 0             ' FALHA
@@ -153,6 +155,7 @@ Public Class ClassMEMORIALLOTES
             ProcessInfo.Verb = "runas"
             Dim XpROCESSO As Process = Process.Start(ProcessInfo)
             XpROCESSO.WaitForExit()
+            XpROCESSO.Dispose()
             XRET = 1
             ' The message appears only after the converter has exited, and it holds the Lisp call
             ' until it is dismissed.
