@@ -44,7 +44,7 @@ Public Class ClassCONFRO
         Dim XX As String = DirectCast(args.GetValue(0), TypedValue).Value
         Dim YY As String = DirectCast(args.GetValue(1), TypedValue).Value
         Dim XZONA As String = DirectCast(args.GetValue(2), TypedValue).Value
-        Dim XCOD As Integer = 0
+        Dim XCOD As Integer = 1
 
         'VARIAVEIS
         Dim XURL As String = ""
@@ -76,9 +76,17 @@ Public Class ClassCONFRO
 
             'RECEBER NOVO TOKEN
             Dim response As WebResponse = request.GetResponse()
-            Dim stream As Stream = response.GetResponseStream()
-            Dim read As New StreamReader(stream)
-            Dim content As String = read.ReadToEnd()
+            Dim read As StreamReader = Nothing
+            Dim content As String = ""
+            Try
+                Dim stream As Stream = response.GetResponseStream()
+                read = New StreamReader(stream)
+                content = read.ReadToEnd()
+            Finally
+                'ENCERRAR CONSULTA
+                If read IsNot Nothing Then read.Close()
+                response.Close()
+            End Try
 
             'ANALISAR AS INFORMACOES
             If content.Contains("""url"":") Then
@@ -119,10 +127,6 @@ Public Class ClassCONFRO
 
             End If
 
-            'ENCERRAR CONSULTA
-            read.Close()
-            response.Close()
-
         Catch ex As WebException
 
             MsgBox("ERRO WEB: " & ex.Message)
@@ -131,6 +135,11 @@ Public Class ClassCONFRO
                 Dim read As New StreamReader(stream)
                 read.Close()
             End If
+            XCOD = 1
+
+        Catch ex As System.Exception
+
+            MsgBox("ERRO: " & ex.Message)
             XCOD = 1
 
         End Try
@@ -638,12 +647,18 @@ Public Class ClassCONFRO
 
         'GEOSERVER ENTENDE UTF-8, ACENTOS SAO PARSEADOS
         Dim response As WebResponse = request.GetResponse()
-        Dim stream As Stream = response.GetResponseStream()
-        Dim read As New StreamReader(stream, Encoding.UTF8)
-        Dim content As String = read.ReadToEnd()
-        read.Close()
-        response.Close()
-        Return content
+        Try
+            Dim stream As Stream = response.GetResponseStream()
+            Dim read As New StreamReader(stream, Encoding.UTF8)
+            Try
+                Dim content As String = read.ReadToEnd()
+                Return content
+            Finally
+                read.Close()
+            End Try
+        Finally
+            response.Close()
+        End Try
 
     End Function
 
