@@ -32,12 +32,15 @@ Public Class FormSOLICITA
             ' The timeout is in milliseconds, so 10000 means 10 seconds for GetResponse.
             request.Timeout = 10000
 
-            Dim response = CType(request.GetResponse(), HttpWebResponse)
-            Dim responseStream = response.GetResponseStream()
-            Dim resp = New StreamReader(responseStream)
-            Dim st = resp.ReadToEnd()
-            resp.Close()
-            response.Close()
+            Dim st As String
+            Using response = CType(request.GetResponse(), HttpWebResponse)
+                Dim responseStream = response.GetResponseStream()
+                Using resp = New StreamReader(responseStream)
+                    st = resp.ReadToEnd()
+                    resp.Close()
+                End Using
+                response.Close()
+            End Using
 
             Dim mydata = JsonConvert.DeserializeObject(st)
             ' mydata is late-bound, so COUNT is resolved at run time. The loop below expects a
@@ -112,7 +115,7 @@ Public Class FormSOLICITA
 
         esubject = eprograma & " " & VVERSAO & " - " & VNSERIE & " " & VTIPO & " * CHAVE VIRTUAL SOLICITADA"
         eprodutos = ""
-        eprodutos += "<p class=MsoNormal><span style='margin-bottom:10.0pt'><span style='font-family:""Arial"",""sans-serif""'>*" & eprograma & " " & XVERSAO & " - " & XNSERIE & " " & XTIPO & " >>> " & XCLIENTE & "-" & XUF & "<br><br></span>"
+        eprodutos += "<p class=MsoNormal><span style='margin-bottom:10.0pt'><span style='font-family:""Arial"",""sans-serif""'>*" & eprograma & " " & VVERSAO & " - " & VNSERIE & " " & VTIPO & " >>> " & XCLIENTE & "-" & XUF & "<br><br></span>"
         eprodutos += "<br></p>"
         eassinatura = ""
         If eprograma = "TOPOCAD2000" Then eassinatura = "<p class=MsoNormal style='background:white'><span style='font-family:""Arial"",""sans-serif"";color: " & " black() '>Grato, <br><br><b>Empresa Exemplo</b><br><a href="" https://www.empresa-exemplo.example/"" target=""_blank"">www.empresa-exemplo.example</a><br><a href="" https://www.topocad2000.example/"" target=""_blank"">www.topocad2000.example</a></span><span style='font-family:""Arial"",""sans-serif""'><o:p></o:p></span></p>"
@@ -129,7 +132,7 @@ Public Class FormSOLICITA
 
         MAIL.Subject = esubject
         Dim msgtxt = ("<html><body>" & eprodutos & eassinatura & "</body></html>")
-        MAIL.Body = Nothing
+        MAIL.Body = msgtxt
         ' An address that MailAddress rejects throws here, outside the Try below. The exception
         ' reaches the caller's Catch, which stops the loop and turns RETCOD from 1 to 0.
         MAIL.To.Add(XEMAIL)
@@ -141,6 +144,9 @@ Public Class FormSOLICITA
             MsgBox("EMAIL: " & XEMAIL & vbCrLf & " ENVIADO COM SUCESSO!", vbInformation)
         Catch
             MsgBox("*** EMAIL: " & XEMAIL & vbCrLf & "  NÃO FOI ENVIADO. ***", vbCritical)
+        Finally
+            smtp.Dispose()
+            MAIL.Dispose()
         End Try
 
     End Sub
