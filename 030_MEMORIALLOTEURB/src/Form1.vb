@@ -181,7 +181,7 @@ Partial Public Class FormMEMORIAL
 
         'LATITUDE E LONGITUDE INICIAIS (SEXAGESIMAIS)
         If lon < 0 Then
-            LONGG = 1 + Int(lon)
+            LONGG = Fix(lon)
         Else
             LONGG = Int(lon)
         End If
@@ -193,14 +193,14 @@ Partial Public Class FormMEMORIAL
             SGLONG = LONGG + LONGM + (LOM - (1 + Int(LOM))) * 100 / 3600
         Else
             LONGM = Int(LOM) / 60
-            SGLONG = LONGG + LONGM + (Int(LOM) - LOM) * 100 / 3600
+            SGLONG = LONGG + LONGM + (LOM - Int(LOM)) * 100 / 3600
         End If
         XCC = 0.234375 * XN4 + 0.41015625 * XN6 + 0.538330078125 * XN8 + 0.63446044921875 * XN10
         XCD = 0.068359375 * XN6 + 0.15380859375 * XN8 + 0.23792266845703125 * XN10
         XCE = 0.01922607421875 * XN8 + 0.0528717041015625 * XN10
         XCF = 0.00487518310546875 * XN10
         If lat < 0 Then
-            LATG = 1 + Int(lat)
+            LATG = Fix(lat)
         Else
             LATG = Int(lat)
         End If
@@ -210,13 +210,13 @@ Partial Public Class FormMEMORIAL
             SLLAT = LATG + LATGM + (LATM - (1 + Int(LATM))) * 100 / 3600
         Else
             LATGM = Int(LATM) / 60
-            SLLAT = LATG + LATGM + (Int(LATM) - LATM) * 100 / 3600
+            SLLAT = LATG + LATGM + (LATM - Int(LATM)) * 100 / 3600
         End If
 
         ' This repeats the conversion of the same lon, so XLONG2 equals SGLONG. Likewise XLAT0
         ' below equals SLLAT.
         If lon < 0 Then
-            LONGG2 = 1 + Int(lon)
+            LONGG2 = Fix(lon)
         Else
             LONGG2 = Int(lon)
         End If
@@ -226,7 +226,7 @@ Partial Public Class FormMEMORIAL
             XLONG2 = LONGG2 + LONGM2 + (LOM2 - (1 + Int(LOM2))) * 100 / 3600
         Else
             LONGM2 = Int(LOM2) / 60
-            XLONG2 = LONGG2 + LONGM2 + (Int(LOM2) - LOM2) * 100 / 3600
+            XLONG2 = LONGG2 + LONGM2 + (LOM2 - Int(LOM2)) * 100 / 3600
         End If
 
         XNY = MRAIO / Sqrt(1 - E4 * Sin(SLLAT * _pi / 180) ^ 2)
@@ -239,7 +239,7 @@ Partial Public Class FormMEMORIAL
         XNX2 = XNX ^ 2
 
         If lat < 0 Then
-            LATG2 = 1 + Int(lat)
+            LATG2 = Fix(lat)
         Else
             LATG2 = Int(lat)
         End If
@@ -249,7 +249,7 @@ Partial Public Class FormMEMORIAL
             XLAT0 = LATG2 + LATGM2 + (LATM2 - (1 + Int(LATM2))) * 100 / 3600
         Else
             LATGM2 = Int(LATM2) / 60
-            XLAT0 = LATG2 + LATGM2 + (Int(LATM2) - LATM2) * 100 / 3600
+            XLAT0 = LATG2 + LATGM2 + (LATM2 - Int(LATM2)) * 100 / 3600
         End If
 
         XC3Y = 5.5245825495862E-22 * XNY * Sin(RADIANOS(SLLAT * Sign(SLLAT))) * Cos(RADIANOS(SLLAT * Sign(SLLAT))) ^ 3 / 24 *
@@ -259,7 +259,7 @@ Partial Public Class FormMEMORIAL
 
         XC4Y = 1.29852166793243E-32 * XNY * (Sin(RADIANOS(XLAT0 * Sign(XLAT0))) * (Cos(RADIANOS(XLAT0 * Sign(XLAT0))) ^ 5 / 720) *
                (61 - 58 * Tan(RADIANOS(XLAT0 * Sign(XLAT0))) ^ 2 + Tan(RADIANOS(XLAT0 * Sign(XLAT0))) ^ 4 _
-               + 270 * XNX2 * Cos(XLAT0 * Sign(XLAT0)) ^ 2 - 330 * XNX2 * Sin(XLAT0 * Sign(XLAT0)) ^ 2) * 0.9996 * 10 ^ 24) _
+               + 270 * XNX2 * Cos(RADIANOS(XLAT0 * Sign(XLAT0))) ^ 2 - 330 * XNX2 * Sin(RADIANOS(XLAT0 * Sign(XLAT0))) ^ 2) * 0.9996 * 10 ^ 24) _
                * (0.0001 * (XMCZ * Sign(XMCZ) - XLONG2 * Sign(XLONG2)) * 3600 * Sign(0.0001 * (XLONG2 * Sign(XMCZ) - XMCZ * Sign(XLONG2)) * 3600)) ^ 6
 
         VC3Y = XC1Y + XC2Y + XC3Y + XC4Y
