@@ -238,6 +238,7 @@ Partial Public Class FormMEMORIAL
         Dim IPONTO As Short
         Dim TXTP As String
         IPONTO = ComboBox1.SelectedIndex
+        If IPONTO < 0 Then Exit Sub
         'LEITURA DO PONTO
         TXTP = Mid(XLPONTO(IPONTO), 1, 1)
         ' Replaces only the first character of the point name with the type letter. Example: "P12"
@@ -255,6 +256,7 @@ Partial Public Class FormMEMORIAL
     Private Sub ComboBox2_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ComboBox2.TextChanged
         Dim IPONTO As Short
         IPONTO = ComboBox2.SelectedIndex
+        If IPONTO < 0 Then Exit Sub
         ' Overwrites whatever was typed with the template phrase for the category.
         ' TXTSITUACAO_TextChanged then stores it for the current point.
         TXTSITUACAO.Text = _situationLabelsExtra(IPONTO)
@@ -262,6 +264,7 @@ Partial Public Class FormMEMORIAL
     Private Sub ComboBox33_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ComboBox33.TextChanged
         Dim IPONTO As Short
         IPONTO = ComboBox33.SelectedIndex
+        If IPONTO < 0 Then Exit Sub
         TXTCONFRONTANTE.Text = XLCONFROX(IPONTO)
     End Sub
 
@@ -343,6 +346,7 @@ MODELO1:
         TXT18.Visible = False
         'VISIBILIDADE DO BOTAO DE SELECIONAR OS LIMITES
         CMDSELECIONARLIMITES.Visible = True
+        CMDSELECIONARLIMITES.Enabled = True
         TXT81.Enabled = True 'FRENTE
         TXT82.Enabled = True 'DIREITO
         TXT83.Enabled = True 'FUNDO
@@ -543,6 +547,7 @@ FIMX:
         ComboBox33.Items.AddRange(XLCONFRO)
         ' ILBP must be set before the three text boxes are assigned. Their TextChanged handlers
         ' write into XPONTO, XSITUACAO and XCONFRONTA at index ILBP.
+        If LBPONTOS.SelectedIndex < 0 Then Exit Sub
         ILBP = LBPONTOS.SelectedIndex
         ' Each assignment that changes the text raises TextChanged, which rebuilds LBPONTOS and
         ' clears its selection.
