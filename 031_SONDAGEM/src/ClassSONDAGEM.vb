@@ -45,9 +45,10 @@ Public Class ClassSONDAGEM
     <CommandMethod("SONDAGEM")>
     Public Sub NewCmd1()
         ' A fresh form is created on every run.
-        Dim lMainForm As New FormSONDAGEM
-        ' Blocks the command until the dialog closes; ZWCAD shows the form modally over its
-        ' own main window.
-        Application.ShowModalDialog(lMainForm)
+        Using lMainForm As New FormSONDAGEM
+            ' Blocks the command until the dialog closes; ZWCAD shows the form modally over its
+            ' own main window.
+            Application.ShowModalDialog(lMainForm)
+        End Using
     End Sub
 End Class
