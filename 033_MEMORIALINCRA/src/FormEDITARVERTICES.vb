@@ -425,7 +425,7 @@ Public Class FormEDITARVERTICES
         ' in.
         For i = 0 To nPT - 2
             r = Me.grd.Rows(i)
-            aPONTO(i) = CV(r, C_PONTO)
+            aPONTO(i) = CV(r, C_PONTO).Trim()
             aCZ(i) = CV(r, C_CZ)
             aSGX(i) = CV(r, C_SGX)
             aSGY(i) = CV(r, C_SGY)
