@@ -156,7 +156,7 @@ Module ModXSGL_IA
 		Try
 			' The sign comes only from the degree part: "-45°30'00,0"" gives -45.5.
 			ang_dec = Math.Abs(Val(g)) + Val(m) / 60 + Val(s) / 3600
-			If Val(g) < 0 Then ang_dec = -ang_dec
+			If g.Trim().StartsWith("-") Then ang_dec = -ang_dec
 		Catch
 			' Any parse error yields 0 instead of an exception.
 			ang_dec = 0
@@ -409,9 +409,9 @@ Module ModXSGL_IA
 	Private Function ArredondaNBR5891_IA(ByVal Valor As Double, Optional ByVal Casas As Integer = 2) As Double
 		' Rounding goes through Decimal, so 2.125 is rounded as 2.125 rather than by its binary
 		' approximation. NaN, or a value beyond the Decimal range, throws OverflowException.
-		Dim v As Decimal = Math.Round(CType(Valor, Decimal), Casas + 1, MidpointRounding.ToEven)
-		' There are two stages, both ties to even: first to Casas + 1 places, then to Casas. With
-		' Casas = 2, 2.125 gives 2.12, and 2.1251 becomes 2.125 and then 2.12.
+		Dim v As Decimal = CType(Valor, Decimal)
+		' There is a single stage, ties to even, straight to Casas places. With Casas = 2, 2.125
+		' gives 2.12, and 2.1251 gives 2.13.
 		Return Convert.ToDouble(Math.Round(v, Casas, MidpointRounding.ToEven))
 	End Function
 
