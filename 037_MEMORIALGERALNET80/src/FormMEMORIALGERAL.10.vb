@@ -291,10 +291,10 @@ Partial Public Class FormMEMORIALGERAL
     End Sub
 
     ''' <summary>
-    ''' Needs value nonzero and between -1 and 1. Log((1/v+1)/(1/v-1))/2 equals Log((1+v)/(1-v))/2.
+    ''' Needs value between -1 and 1. Log((1/v+1)/(1/v-1))/2 equals Log((1+v)/(1-v))/2.
     ''' </summary>
     Public Function ATanH(ByVal value As Double) As Double
-        Return Math.Log((1 / value + 1) / (1 / value - 1)) / 2
+        Return Math.Log((1 + value) / (1 - value)) / 2
     End Function
 
     ''' <summary>
