@@ -329,6 +329,7 @@ Partial Public Class FormMEMORIALGERAL
         Dim CINX As String
 
         CIND = ComboBox1.SelectedIndex
+        If CIND < 0 Then Exit Sub
         ' Only the first character of the chosen type is used as the prefix. "P-Ponto" gives "P",
         ' so "M12" becomes "P12" and the rest of the name is kept.
         CINX = Mid(XLPONTO(CIND), 1, 1)
@@ -347,6 +348,7 @@ Partial Public Class FormMEMORIALGERAL
         Dim CIND As Integer
         ' atualiza situação
         CIND = ComboBox2.SelectedIndex
+        If CIND < 0 Then Exit Sub
         TXTSITUACAO.Text = XLSITUAX(CIND)
     End Sub
     Private Sub ComboBox3_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox3.SelectedIndexChanged
