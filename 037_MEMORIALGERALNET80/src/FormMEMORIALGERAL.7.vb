@@ -13,7 +13,7 @@ Partial Public Class FormMEMORIALGERAL
     ''' </summary>
     Private Sub LER_DADOSX_VELHO()
         Dim X1 As String = LineInput(2)
-        Do While Not EOF(2)
+        Do
             ' The first two characters are the record code, and the value starts at column 4. For
             ' example, "05 ABC" gives code "05" and value "ABC".
             Dim XCONTA As String = Mid(X1, 1, 2)
@@ -81,7 +81,7 @@ Partial Public Class FormMEMORIALGERAL
                         ' leave the curve fields empty.
                         XDISTANCIA(I) = Mid(X23, 4, 17)
                         XRAIO(I) = Mid(X23, 21, 20)
-                        XCOMP(I) = Mid(X23, 36)
+                        XCOMP(I) = Mid(X23, 41)
                         XAZIMUTE(I) = Mid(X24, 4)
                         XCOORDX(I) = Mid(X25, 4)
                         XCOORDY(I) = Mid(X26, 4)
@@ -156,6 +156,7 @@ Partial Public Class FormMEMORIALGERAL
             End If
             ' The line is read after it is handled, so the loop test sees end of file only after
             ' each record is processed.
+            If EOF(2) Then Exit Do
             X1 = LineInput(2)
         Loop
         ' Fields are copied only after the whole file is read, so when a code repeats, its last
@@ -175,10 +176,10 @@ Partial Public Class FormMEMORIALGERAL
         ComboBox5.Text = X12
         ComboBox6.Text = X13
 
-        ComboBox11.Text = XLNCDA(NCDA)
-        ComboBox8.Text = XLNCDD(NCDD)
-        ComboBox9.Text = XLNCDC(NCDC)
-        ComboBox14.Text = XLNCDG(NCDG)
+        ComboBox11.Text = XLNCDA(CInt(X61) + 1)
+        ComboBox8.Text = XLNCDD(CInt(X62))
+        ComboBox9.Text = XLNCDC(CInt(X63))
+        ComboBox14.Text = XLNCDG(CInt(X64))
 
 
         ' A missing or empty "14" record falls back to "GERAL".
@@ -205,8 +206,7 @@ Partial Public Class FormMEMORIALGERAL
         XFLAGC = X58
         XFLAGV = X59
 
-        ' These indexes are stored only after the combo boxes above have used NCDA to NCDG, so
-        ' those boxes show the values held before this read.
+        ' The combo boxes above take these indexes directly from the values read from the file.
         NCDA = CInt(X61)
         NCDD = CInt(X62)
         NCDC = CInt(X63)
