@@ -13,11 +13,11 @@ Public Class FormReciboCAR
         xproc.FileName = "https://www.car.gov.br/pdf/" & (TXTCODIGO.Text) & "/baixar/1"
         xproc.CreateNoWindow = False
         xproc.WindowStyle = ProcessWindowStyle.Hidden
-        xproc.Verb = "runas"
+        xproc.Verb = "open"
         Dim xprocess As Process = Process.Start(xproc)
-        ' Process.Start returns Nothing when no new process starts; otherwise this dialog waits
-        ' until it exits.
-        If xprocess IsNot Nothing Then xprocess.WaitForExit()
+        ' Process.Start returns Nothing when no new process starts; otherwise this dialog releases
+        ' its handle without waiting for it to exit.
+        If xprocess IsNot Nothing Then xprocess.Dispose()
 
     End Sub
 
