@@ -172,7 +172,7 @@ Partial Public Class ClassELTANEX
         - 2 * Segunda_Excentricidade ^ 4 * Cos(LA1) ^ 4) * 10 ^ 18 / 0.9988004799360002
         Dim V4 As Double = V3 * P ^ 3
 
-        Dim V5 As Double = Tan(LA1) / 15 / elevacao ^ 5 / E1g * (2 + (5 * Tan(LA1) ^ 5) + (3 * Tan(LA1) ^ 4)) * 10 ^ 30 / 0.9980015993601282
+        Dim V5 As Double = Tan(LA1) / 15 / elevacao ^ 5 / E1g * (2 + (5 * Tan(LA1) ^ 2) + (3 * Tan(LA1) ^ 4)) * 10 ^ 30 / 0.9980015993601282
         Dim V6 As Double = V5 * P ^ 5
 
         Dim W8 As Double
