@@ -187,6 +187,7 @@ Partial Public Class ClassELTANEX
         ' Rounding to 7 places can push the minutes up to 60, so they are brought back into 0–59.
         If ANG >= 60 Then
             ANG = ANG - 60
+            GR = GR + 1
         End If
         MI = Fix(ANG)
         If MI >= 60 Then
@@ -197,7 +198,7 @@ Partial Public Class ClassELTANEX
         If Math.Round(SE, 5) >= 60 Then
             SE = 60 - Math.Round(SE, 5)
             MI = MI + 1
-            If MI + 1 >= 60 Then
+            If MI >= 60 Then
                 MI = MI - 60
                 GR = GR + 1
             End If
@@ -350,11 +351,13 @@ Partial Public Class ClassELTANEX
             psi.UseShellExecute = False
             psi.CreateNoWindow = True
             ' The process is started without waiting, so "OK" only means it was launched.
-            Process.Start(psi)
+            Process.Start(psi)?.Dispose()
 
             ' Indica sucesso
             FCCONSULTAONR = New ResultBuffer(New TypedValue(LispDataType.Text, "OK"))
         Catch ex As Teigha.Runtime.Exception
+            FCCONSULTAONR = New ResultBuffer(New TypedValue(LispDataType.Text, "ERRO"))
+        Catch ex As System.ComponentModel.Win32Exception
             FCCONSULTAONR = New ResultBuffer(New TypedValue(LispDataType.Text, "ERRO"))
         End Try
     End Function
