@@ -1338,17 +1338,18 @@ Public Class ClassFCIMG
             Next
         ElseIf (D.Bits = 16) Then
             cmb = D.Bandas * 2
+            Dim hi As Integer = If(D.LE, 1, 0), lo As Integer = 1 - hi
             Dim r As Integer
             For r = 0 To linhas - 1
                 Dim base As Integer = r * bytesLinha
                 If (base + bytesLinha > buf.Length) Then : Exit For : End If
                 Dim i As Integer
                 For i = cmb To bytesLinha - 1 Step 2
-                    Dim viant As Integer = (CInt(buf(base + i - cmb + 1)) << 8) Or buf(base + i - cmb)
-                    Dim atual As Integer = (CInt(buf(base + i + 1)) << 8) Or buf(base + i)
+                    Dim viant As Integer = (CInt(buf(base + i - cmb + hi)) << 8) Or buf(base + i - cmb + lo)
+                    Dim atual As Integer = (CInt(buf(base + i + hi)) << 8) Or buf(base + i + lo)
                     Dim val As Integer = (atual + viant) And 65535
-                    buf(base + i) = CByte(val And 255)
-                    buf(base + i + 1) = CByte((val >> 8) And 255)
+                    buf(base + i + lo) = CByte(val And 255)
+                    buf(base + i + hi) = CByte((val >> 8) And 255)
                 Next
             Next
         End If
@@ -1433,10 +1434,11 @@ Public Class ClassFCIMG
             Case 16
                 Dim pos16 As Integer = off + x * D.Bandas * 2
                 If Not (pos16 + D.Bandas * 2 - 1 < plano.Length) Then : Return : End If
+                Dim hb As Integer = If(D.LE, 1, 0)
                 If (D.Photo = 2) AndAlso (D.Bandas >= 3) Then
-                    vr = plano(pos16 + 1) : vg = plano(pos16 + 3) : vb = plano(pos16 + 5)
+                    vr = plano(pos16 + hb) : vg = plano(pos16 + 2 + hb) : vb = plano(pos16 + 4 + hb)
                 Else
-                    Dim cinza16 As Integer = plano(pos16 + 1)
+                    Dim cinza16 As Integer = plano(pos16 + hb)
                     If (D.Photo = 0) Then : cinza16 = 255 - cinza16 : End If
                     vr = cinza16 : vg = cinza16 : vb = cinza16
                 End If
