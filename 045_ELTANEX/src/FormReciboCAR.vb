@@ -18,9 +18,9 @@ Public Class FormReciboCAR
         proc.UseShellExecute = True
         proc.CreateNoWindow = False
         proc.WindowStyle = ProcessWindowStyle.Hidden
-        proc.Verb = "runas"
+        proc.Verb = "open"
         Dim p As Process = Process.Start(proc)
-        If p IsNot Nothing Then p.WaitForExit()
+        If p IsNot Nothing Then p.Dispose()
     End Sub
 
     Private Sub BTSAIR_Click(sender As Object, e As EventArgs) Handles BTSAIR.Click
