@@ -39,7 +39,7 @@ Public Class ClassCONFRO
         Dim longitude As String = CType(VARIAVEIS_LISP.GetValue(2), TypedValue).Value
         Dim UF As String = CType(VARIAVEIS_LISP.GetValue(3), TypedValue).Value
 
-        Dim retorno As Integer = 0
+        Dim retorno As Integer = 1
         Dim linkMapa As String = ""
 
         Dim jsonBody As String =
@@ -564,6 +564,7 @@ Public Class ClassCONFRO
         Catch
             worker.Invoke()
         End Try
+        DLG.Dispose()
     End Sub
     Private Function SICARFEATURES(XJSON As String) As List(Of String)
         Dim SAIDA As New List(Of String)
