@@ -624,6 +624,9 @@ Partial Public Class FORMBD
             ClearResponsavelTecnicoFields()
     End Select
 
+    DisableEdit()
+    DisableDelete()
+
   End Sub
 
   Private Sub DeleteImovel()
