@@ -280,7 +280,7 @@ Public Class FormEDITARVERTICES : Inherits Form
 
     Private Function PontoValido(ByVal s As String) As Boolean
         If s Is Nothing Then Return False
-        ' The value is trimmed before matching, but the untrimmed cell text is what gets saved. Y
+        ' The value is trimmed before matching, and the trimmed text is what gets saved. Y
         ' must be an uppercase M, P, V or X. Examples: "A2T-M-M798" passes and "ABCDE-M-1" fails
         ' (the prefix is over 4 characters).
         Return Regex.IsMatch(s.Trim(), "^([A-Za-z0-9]{1,4}-)?[MPVX]-[A-Za-z0-9]{1,7}$")
@@ -339,7 +339,15 @@ Public Class FormEDITARVERTICES : Inherits Form
                 "PONTO invalido",
                 MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Try
-                vbar.Value = 0 : grd.Top = 0
+                Dim esp As Integer = 0
+                If vbar.Enabled Then
+                    esp = grd.ColumnHeadersHeight
+                    For k As Integer = 0 To pontoInvalId - 1 : esp += grd.Rows(k).Height : Next
+                    Dim maxV As Integer = vbar.Maximum - vbar.LargeChange + 1
+                    If maxV < 0 Then maxV = 0
+                    If esp > maxV Then esp = maxV
+                End If
+                vbar.Value = esp : grd.Top = -vbar.Value
                 grd.CurrentCell = grd.Rows(pontoInvalId).Cells(C_PONTO)
             Catch : End Try
             Return
@@ -348,7 +356,7 @@ Public Class FormEDITARVERTICES : Inherits Form
         ' read-only, and their arrays are never changed.
         For i = 0 To nPT - 2
             dr = grd.Rows(i)
-            aPONTO(i)   = CV(dr, C_PONTO)
+            aPONTO(i)   = CV(dr, C_PONTO).Trim()
             aCZ(i)      = CV(dr, C_CZ)
             aSGX(i)     = CV(dr, C_SGX)
             aSGY(i)     = CV(dr, C_SGY)
