@@ -322,6 +322,15 @@ Partial Public Class FormMEMORIALINCRA
             Sec1 = Format(Math.Abs(((((decimal_value - Fix(decimal_value)) * 60) - Fix(((decimal_value - Fix(decimal_value)) * 60))) * 60)), "00.000000000000")
         End If
 
+        If Val(Sec1) >= 60 Then
+            Sec1 = Replace(Sec1, "6", "0", 1, 1)
+            Min1 = Format(Val(Min1) + 1, "00")
+            If Min1 = "60" Then
+                Min1 = "00"
+                GRAU1 = Val(GRAU1) + 1
+            End If
+        End If
+
         ' The output uses a comma as the decimal separator. Text that already holds a comma is
         ' unchanged.
         Sec1 = Replace(Sec1, ".", ",")
@@ -384,6 +393,15 @@ Partial Public Class FormMEMORIALINCRA
             Sec2 = Format(Math.Abs(((((decimal_value - Fix(decimal_value)) * 60) - Fix(((decimal_value - Fix(decimal_value)) * 60))) * 60)), "00.000000000000")
         End If
 
+        If Val(Sec2) >= 60 Then
+            Sec2 = Replace(Sec2, "6", "0", 1, 1)
+            Min2 = Format(Val(Min2) + 1, "00")
+            If Min2 = "60" Then
+                Min2 = "00"
+                GRAU2 = Val(GRAU2) + 1
+            End If
+        End If
+
         Sec2 = Replace(Sec2, ".", ",")
 
         VLA = GRAU2 & "°" & Min2 & "'" & Sec2 & Chr(34) & " " & ComboBox3.Text
@@ -401,7 +419,7 @@ Partial Public Class FormMEMORIALINCRA
     End Sub
     Function ATanH(ByVal value As Double) As Double
         'This function is the inverse hyperbolic tangent function
-        ATanH = Math.Log((1 / value + 1) / (1 / value - 1)) / 2
+        ATanH = Math.Log((1 + value) / (1 - value)) / 2
     End Function
 
 End Class
