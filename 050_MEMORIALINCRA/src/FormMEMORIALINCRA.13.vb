@@ -313,14 +313,14 @@ Partial Public Class FormMEMORIALINCRA
         AJUSTE = (xVLA * SINALX)
         K = Int(AJUSTE)
         K1 = (AJUSTE - K) * 100
-        K2 = Int(K1)
+        K2 = Int(Math.Round(K1, 6))
         K3 = (K1 - K2) * 100
 
         SINALL = Math.Sign(xVLO)
         AJUSTE1 = (xVLO * SINALL)
         K4 = Int(AJUSTE1)
         K5 = (AJUSTE1 - K4) * 100
-        K6 = Int(K5)
+        K6 = Int(Math.Round(K5, 6))
         K7 = (K5 - K6) * 100
 
         Dim VLAT As Double = (K + (K2 / 60) + (K3 / 3600)) * SINALX
