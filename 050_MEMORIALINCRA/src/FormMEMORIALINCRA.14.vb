@@ -107,14 +107,14 @@ Partial Public Class FormMEMORIALINCRA
         ' before it is 1/0.9996 (1.0004001600640255) raised to that same power. Changing the
         ' 0.000001 scaling or the 0.9996 scale factor therefore means changing all of these
         ' together.
-        PCD9 = PCD7 / (PCD8 * Math.Sin(RADIANOS(PCA8DEC))) * (61 + 90 * (Math.Tan(RADIANOS(PCD6F) * Sign(PCD6F))) ^ 2 + 45 * Math.Tan(RADIANOS(PCD6F) * Sign(PCD6F)) ^ 4 + 107 * (Math.Sqrt((PCA2A ^ 2) - (PCA2B ^ 2)) / (PCA2B ^ 2)) ^ 2 * (Math.Cos(RADIANOS(PCD6F) * Sign(PCD6F)) ^ 2) - 162 * (Math.Sqrt((PCA2A ^ 2) - (PCA2B ^ 2)) / (PCA2B ^ 2)) ^ 2 * (Math.Sin(RADIANOS(PCD6F) * Sign(PCD6F)) ^ 2) - 45 * (Math.Sqrt((PCA2A ^ 2) - (PCA2B ^ 2)) / (PCA2B ^ 2)) ^ 2 * (Math.Tan(RADIANOS(PCD6F) * Sign(PCD6F)) ^ 2) * (Math.Sin(RADIANOS(PCD6F) * Sign(PCD6F)) ^ 2)) * 1.0024033635872278 * 1.0E+36
+        PCD9 = PCD7 / (PCD8 * Math.Sin(RADIANOS(PCA8DEC))) * (61 + 90 * (Math.Tan(RADIANOS(PCD6F) * Sign(PCD6F))) ^ 2 + 45 * Math.Tan(RADIANOS(PCD6F) * Sign(PCD6F)) ^ 4 + 107 * (Math.Sqrt((PCA2A ^ 2) - (PCA2B ^ 2)) / PCA2B) ^ 2 * (Math.Cos(RADIANOS(PCD6F) * Sign(PCD6F)) ^ 2) - 162 * (Math.Sqrt((PCA2A ^ 2) - (PCA2B ^ 2)) / PCA2B) ^ 2 * (Math.Sin(RADIANOS(PCD6F) * Sign(PCD6F)) ^ 2) - 45 * (Math.Sqrt((PCA2A ^ 2) - (PCA2B ^ 2)) / PCA2B) ^ 2 * (Math.Tan(RADIANOS(PCD6F) * Sign(PCD6F)) ^ 2) * (Math.Sin(RADIANOS(PCD6F) * Sign(PCD6F)) ^ 2)) * 1.0024033635872278 * 1.0E+36
         'ETA2
         PCA8DEC = 0.000277777777777777
         PCD11 = Math.Tan(RADIANOS(PCD6F) * Sign(PCD6F)) / (2 * (PCA2A / Math.Sqrt(1 - (((PCA2A ^ 2) - (PCA2B ^ 2)) / PCA2A ^ 2) * Math.Sin(RADIANOS(PCD6F)) ^ 2)) ^ 2 * Math.Sin(RADIANOS(PCA8DEC))) * (1 + ((((PCA2A ^ 2) - (PCA2B ^ 2)) / PCA2B ^ 2)) * (Math.Cos(RADIANOS(PCD6F) * Sign(PCD6F))) ^ 2) * 1.000800480256128 * 1.0E+12
         'D
         'D4
         PCA8DEC = 0.000277777777777777
-        PCD12 = Math.Tan(RADIANOS(PCD6F) * Sign(PCD6F)) / (24 * (PCA2A / Math.Sqrt(1 - (((PCA2A ^ 2) - (PCA2B ^ 2)) / PCA2A ^ 2) * Math.Sin(RADIANOS(PCD6F)) ^ 2)) ^ 4 * Math.Sin(RADIANOS(PCA8DEC))) * (5 + 3 * (Math.Tan(RADIANOS(PCD6F) * Sign(PCD6F))) ^ 2 + 6 * (Math.Sqrt((PCA2A ^ 2) - (PCA2B ^ 2)) / (PCA2B ^ 2)) ^ 2 * (Math.Cos(RADIANOS(PCD6F) * Sign(PCD6F))) ^ 2 - 6 * (Math.Sqrt((PCA2A ^ 2) - (PCA2B ^ 2)) / (PCA2B ^ 2)) ^ 2 * (Math.Sin(RADIANOS(PCD6F) * Sign(PCD6F))) ^ 2 - 3 * (Math.Sqrt((PCA2A ^ 2) - (PCA2B ^ 2)) / (PCA2B ^ 2)) ^ 4 * (Math.Cos(RADIANOS(PCD6F) * Sign(PCD6F))) ^ 4 - 9 * (Math.Sqrt((PCA2A ^ 2) - (PCA2B ^ 2)) / (PCA2B ^ 2)) ^ 4 * (Math.Cos(RADIANOS(PCD6F) * Sign(PCD6F))) ^ 4 * (Math.Sin(RADIANOS(PCD6F) * Sign(PCD6F))) ^ 2) * 1.0016016012808964 * 1.0E+24
+        PCD12 = Math.Tan(RADIANOS(PCD6F) * Sign(PCD6F)) / (24 * (PCA2A / Math.Sqrt(1 - (((PCA2A ^ 2) - (PCA2B ^ 2)) / PCA2A ^ 2) * Math.Sin(RADIANOS(PCD6F)) ^ 2)) ^ 4 * Math.Sin(RADIANOS(PCA8DEC))) * (5 + 3 * (Math.Tan(RADIANOS(PCD6F) * Sign(PCD6F))) ^ 2 + 6 * (Math.Sqrt((PCA2A ^ 2) - (PCA2B ^ 2)) / PCA2B) ^ 2 * (Math.Cos(RADIANOS(PCD6F) * Sign(PCD6F))) ^ 2 - 6 * (Math.Sqrt((PCA2A ^ 2) - (PCA2B ^ 2)) / PCA2B) ^ 2 * (Math.Sin(RADIANOS(PCD6F) * Sign(PCD6F))) ^ 2 - 3 * (Math.Sqrt((PCA2A ^ 2) - (PCA2B ^ 2)) / PCA2B) ^ 4 * (Math.Cos(RADIANOS(PCD6F) * Sign(PCD6F))) ^ 4 - 9 * (Math.Sqrt((PCA2A ^ 2) - (PCA2B ^ 2)) / PCA2B) ^ 4 * (Math.Cos(RADIANOS(PCD6F) * Sign(PCD6F))) ^ 4 * (Math.Sin(RADIANOS(PCD6F) * Sign(PCD6F))) ^ 2) * 1.0016016012808964 * 1.0E+24
         'X
         PCD14a = 0.000001 * PCA9A
         ' Footpoint in arc-seconds, less the even-power corrections, converted back to degrees. No
@@ -224,12 +224,12 @@ Partial Public Class FormMEMORIALINCRA
         End If
         ' Carry when rounding reaches a full minute. For example, 10.9999999 with NCD = 0 gives J
         ' = 59 and K ≈ 59.9996, which formats as "60", so the result is 11°00'00".
-        If ANGCS = "60" Then
-            ANGCS = "00"
-            ANGCM = Format(Math.Abs(J + 1), "00")
+        If ANGCS.StartsWith("60") Then
+            ANGCS = "00" + ANGCS.Substring(2)
+            ANGCM = Format(Math.Abs(J) + 1, "00")
             If ANGCM = "60" Then
                 ANGCM = "00"
-                ANGCD = Math.Abs(I + 1)
+                ANGCD = Math.Abs(I) + 1
             End If
         End If
         If NCD > -1 Then
