@@ -43,7 +43,7 @@ Partial Public Class FormMEMORIALINCRA
         PrintLine(3, XLINHA)
         XLINHA = "Matrícula    : " & TXTMATRICULA.Text
         PrintLine(3, XLINHA)
-        XLINHA = "Código Imovel: " & TXTCODIGO.Text
+        XLINHA = "Código Imovel: " & TXTCINCRA.Text
         PrintLine(3, XLINHA)
         XLINHA = "Área (ha)    : " & XAREAHA
         PrintLine(3, XLINHA)
