@@ -47,7 +47,7 @@ Partial Public Class FormMEMORIALINCRA
         ComboBox6.Text = Mid(X13, 4)
         ' An empty line gives no text after the tag, so the first entry of XLPONTO is used
         ' instead.
-        If X14 = "" Then
+        If Mid(X14, 4) = "" Then
             ComboBox1.Text = XLPONTO(0)
         Else
             ComboBox1.Text = Mid(X14, 4)
