@@ -42,10 +42,10 @@ Partial Public Class FormPARCELAINCRA
     End Sub
 
     Private Sub BTCONSULTAR_Click(sender As Object, e As EventArgs) Handles BTCONSULTAR.Click
+        XCODIGOI = TXTCODIGO.Text.Trim
         K_MICREG = Registry.CurrentUser.CreateSubKey(MICREG, RegistryKeyPermissionCheck.ReadWriteSubTree)
         K_MICREG.SetValue("XCODIGOI", XCODIGOI, RegistryValueKind.String)
         K_MICREG.Close()
-        XCODIGOI = TXTCODIGO.Text.Trim
         XRETCOD = 1
         Dim XARQCONSULTAINCRA As String = XDRV & "INCRA\" & "CONSULTAINCRA.EXE"
 
@@ -55,7 +55,14 @@ Partial Public Class FormPARCELAINCRA
         startInfo.CreateNoWindow = False
         startInfo.WindowStyle = ProcessWindowStyle.Hidden
         startInfo.Verb = "runas"
-        Dim processo As Process = Process.Start(startInfo)
+        Dim processo As Process = Nothing
+        Try
+            processo = Process.Start(startInfo)
+        Catch ex As Exception
+            XRETCOD = 0
+            MsgBox(ex.Message, MsgBoxStyle.ApplicationModal)
+            Exit Sub
+        End Try
         ' Blocks until the external lookup ends, so its output file can be checked afterwards.
         processo.WaitForExit()
         Dim xarq As String = XDRV & "INCRA\" & XCODIGOI & ".csv"
