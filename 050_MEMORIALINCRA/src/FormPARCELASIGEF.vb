@@ -99,7 +99,7 @@ Public Class FormPARCELASIGEF
         Catch ex As Exception
             XRETCOD = 0
             BTIMPORTAR.Visible = False
-            MsgBox("PARCELA NÃO ENCONTARADA")
+            MsgBox("ERRO AO CONSULTAR PARCELA: " & ex.Message)
         End Try
     End Sub
 
