@@ -25,7 +25,9 @@ Public Class FormPARCELASIGEFCSV
             ' Only the code is passed here, with no login.
             psi.Arguments = ARGSEGURO(XCODIGO)
             psi.Verb = "runas"
-            Process.Start(psi).WaitForExit()
+            Using XPROC As Process = Process.Start(psi)
+                XPROC.WaitForExit()
+            End Using
 
 
             Dim XARQUIVO1 As String = XDRV & "SIGEF\" & XCODIGO & "-informa.csv"
