@@ -72,7 +72,7 @@ Public Class ClassCONFRO
             dataStream.Close()
 
             ' 4. Resposta da API
-            Dim response As System.Net.WebResponse = request.GetResponse()
+            Using response As System.Net.WebResponse = request.GetResponse()
             Dim streamRetorno As System.IO.Stream = response.GetResponseStream()
             Dim reader As New System.IO.StreamReader(streamRetorno)
             Dim responseFromServer As String = reader.ReadToEnd()
@@ -112,6 +112,7 @@ Public Class ClassCONFRO
             ' 5. Finalização
             reader.Close()
             response.Close()
+            End Using
 
         Catch ex As System.Net.WebException
             MsgBox("ERRO WEB: " & ex.Message)
@@ -631,13 +632,16 @@ Public Class ClassCONFRO
                    Sub()
                        Dim geoJson As String = ""
                        Try
-                           ' Only WebException and AutoCAD runtime exceptions are turned into
+                           ' Connection failures and any other exception are turned into
                            ' messages here. An empty or feature-less answer leaves erro empty.
                            geoJson = SICARBAIXAR(uf, codigo)
                        Catch ex As System.Net.WebException
                            erro = "ERRO: FALHA DE CONEXAO - " & ex.Message
                            geoJson = ""
                        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+                           erro = "ERRO: " & ex.Message
+                           geoJson = ""
+                       Catch ex As System.Exception
                            erro = "ERRO: " & ex.Message
                            geoJson = ""
                        End Try
@@ -743,7 +747,7 @@ Public Class ClassCONFRO
         ' 180000 ms is 3 minutes. Exceptions are not caught here and reach the caller.
         xReq.Timeout = 180000
 
-        Dim xResp As Net.WebResponse = xReq.GetResponse()
+        Using xResp As Net.WebResponse = xReq.GetResponse()
         Dim xSR As New System.IO.StreamReader(xResp.GetResponseStream(),
                                           System.Text.Encoding.UTF8)
         Dim xJSON As String = xSR.ReadToEnd()
@@ -752,6 +756,7 @@ Public Class ClassCONFRO
         xResp.Close()
 
         Return xJSON
+        End Using
     End Function
     '== executa um trabalho em segundo plano exibindo uma barra de progresso,
     '== para evitar o congelamento da interface do usuário ==
@@ -832,6 +837,8 @@ Public Class ClassCONFRO
             xForm.ShowDialog()
         Catch
             worker.Invoke()
+        Finally
+            xForm.Dispose()
         End Try
     End Sub
     '== divide o GeoJSON em muitos blocos de "features" ==
