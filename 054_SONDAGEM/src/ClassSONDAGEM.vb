@@ -24,6 +24,7 @@ Public Class ClassSONDAGEM
         ' Shown through the host rather than ShowDialog, so the drawing window owns it; the
         ' command waits here until the form closes.
         Gssoft.Gscad.ApplicationServices.Application.ShowModalDialog(sondagemForm)
+        sondagemForm.Dispose()
 
     End Sub
 End Class
