@@ -93,6 +93,7 @@ Friend Module Ui
     ''' <summary>Clicks a button of f once no message box is open (a click posted under a box runs in its loop).</summary>
     Public Sub Click(f As Form, button As String)
         WaitUntil(Function() Not Forms().Any(Function(x) x.GetType().Name = "MessageBoxForm"), "message box answered")
+        Thread.Sleep(300) ' lets a message box that just closed leave its modal loop before the click
         Post(f, Sub() Ctl(Of Button)(f, button).PerformClick())
     End Sub
 
