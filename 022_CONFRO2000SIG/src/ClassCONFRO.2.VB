@@ -76,6 +76,7 @@ Partial Public Class ClassCONFRO
         Catch
             worker.Invoke()
         End Try
+        XFRM.Dispose()
     End Sub
 
     <Gssoft.Gscad.Runtime.LispFunction("FCCONSULTASIGEF")>
@@ -135,7 +136,7 @@ Partial Public Class ClassCONFRO
                         XERR = "ERRO: FALHA DE CONEXAO - " _
                             & Ew.Message
                         XJSON = ""
-                    Catch Ex As Gssoft.Gscad.Runtime.Exception
+                    Catch Ex As System.Exception
                         XERR = "ERRO: " & Ex.Message
                         XJSON = ""
                     End Try

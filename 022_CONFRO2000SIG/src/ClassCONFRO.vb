@@ -543,7 +543,7 @@ Public Class ClassCONFRO
                     Catch Ew As System.Net.WebException
                         XERR = "ERRO: FALHA DE CONEXAO - " & Ew.Message
                         XJSON = ""
-                    Catch Ex As Gssoft.Gscad.Runtime.Exception
+                    Catch Ex As System.Exception
                         XERR = "ERRO: " & Ex.Message
                         XJSON = ""
                     End Try

@@ -70,9 +70,9 @@ Public Class ClassCONFRO
             dataStream.Write(byteArray, 0, byteArray.Length)
             dataStream.Close()
 
-            Dim response As WebResponse = request.GetResponse()
+            Using response As WebResponse = request.GetResponse()
             Dim responseStream As Stream = response.GetResponseStream()
-            Dim reader As New StreamReader(responseStream)
+            Using reader As New StreamReader(responseStream)
             Dim responseFromServer As String = reader.ReadToEnd()
 
             If responseFromServer.Contains("""url"":") Then
@@ -96,8 +96,8 @@ Public Class ClassCONFRO
                 End If
             End If
 
-            reader.Close()
-            response.Close()
+            End Using
+            End Using
 
         Catch ex As WebException
             MsgBox("ERRO WEB: " & ex.Message)
@@ -106,6 +106,9 @@ Public Class ClassCONFRO
                 Dim errorReader As New StreamReader(errorStream)
                 errorReader.Close()
             End If
+            retorno = 1
+        Catch ex As System.Exception
+            MsgBox("ERRO: " & ex.Message)
             retorno = 1
         End Try
 
@@ -509,13 +512,11 @@ Public Class ClassCONFRO
         RQ.Method = "GET"
         RQ.UserAgent = "Mozilla/5.0 (Windows NT 10.0; Win64; x64) TOPOCAD2000/1.0"
         RQ.Timeout = 180000
-        Dim RS As System.Net.WebResponse = RQ.GetResponse()
-        Dim SR As New System.IO.StreamReader(RS.GetResponseStream(), System.Text.Encoding.UTF8)
-        Dim JSON As String = SR.ReadToEnd()
-        SR.Close()
-        RS.Close()
-
-        Return JSON
+        Using RS As System.Net.WebResponse = RQ.GetResponse()
+            Using SR As New System.IO.StreamReader(RS.GetResponseStream(), System.Text.Encoding.UTF8)
+                Return SR.ReadToEnd()
+            End Using
+        End Using
     End Function
     Private Sub SICARPROGRESSO(titulo As String, worker As System.Threading.ThreadStart)
         Dim DLG As New System.Windows.Forms.Form()

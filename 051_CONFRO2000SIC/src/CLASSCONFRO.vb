@@ -37,7 +37,7 @@ Public Class ClassCONFRO
         Dim tvUF As TypedValue = CType(tvs.GetValue(3), TypedValue)
         Dim CODE_UF As String = CStr(tvUF.Value)
 
-        Dim isOK As Integer = 0
+        Dim isOK As Integer = 1
 
         Dim urlResult As String = ""
 
@@ -100,12 +100,11 @@ Public Class ClassCONFRO
                     If Uri.TryCreate(urlResult, UriKind.Absolute, xUri) AndAlso
                        (xUri.Scheme = Uri.UriSchemeHttp OrElse xUri.Scheme = Uri.UriSchemeHttps) Then
                         Process.Start(startInfo)
+                        isOK = 0 ' Sucesso
                     End If
 
-                    ' isOK is 0 both when the map opened and when no usable url came back. Only a
-                    ' WebException sets 1, and the value is returned inside a list. The other map
-                    ' functions do the reverse and return 1 on success.
-                    isOK = 0 ' Sucesso
+                    ' isOK is 0 only when the map opened, 1 otherwise, returned inside a list. The other
+                    ' map functions do the reverse and return 1 on success.
                 End If
             End If
 
@@ -121,6 +120,9 @@ Public Class ClassCONFRO
                 Dim reader As New System.IO.StreamReader(messageStream)
                 reader.Close()
             End If
+            isOK = 1
+        Catch ex As System.Exception
+            MsgBox("ERRO: " & ex.Message)
             isOK = 1
         End Try
 

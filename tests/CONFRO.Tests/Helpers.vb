@@ -10,6 +10,8 @@ Public Module Host
     Private ReadOnly Gate As New Object
     Private _ready As Boolean
     Public BrowserLog As String
+    ''' <summary>While set, the token services answer 200 without a "url".</summary>
+    Public TokenReplyWithoutUrl As Boolean
 
     ''' <summary>Starts the web stand-in, points http(s) at it and sends opened URLs to the browser log.</summary>
     Public Sub Ready()
@@ -23,6 +25,8 @@ Public Module Host
             Environment.SetEnvironmentVariable("BROWSER_LOG", BrowserLog)
             Environment.SetEnvironmentVariable("PATH", Path.Combine(root, "stubs", "browser") & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
             WebStandIn.Redirect.Install(WebStandIn.Server.Start())
+            Net.WebRequest.RegisterPrefix("https://api.example/", New TokenHosts())
+            Net.WebRequest.RegisterPrefix("https://api-mapas.example/", New TokenHosts())
             ShellStandIn.ShellOpen.Install()
             Dialogs.Start()
             _ready = True
@@ -79,6 +83,18 @@ Public Module Host
         End Using
     End Sub
 End Module
+
+''' <summary>Sends the token hosts to the stand-in as Redirect does, or, while TokenReplyWithoutUrl is
+''' set, to its WFS route, which answers 200 with an empty FeatureCollection.</summary>
+Public Class TokenHosts
+    Implements Net.IWebRequestCreate
+
+    Public Function Create(address As Uri) As Net.WebRequest Implements Net.IWebRequestCreate.Create
+        Dim target As String = address.Host & address.PathAndQuery
+        If Host.TokenReplyWithoutUrl Then target = "geo.example/geoserver/ows?service=WFS&request=GetFeature&outputFormat=application/json&typeName=SNCI:SNCI-Brasil&CQL_FILTER=cod_imovel%3D%27none%27"
+        Return Net.WebRequest.CreateDefault(New Uri(WebStandIn.Server.BaseUrl & "/" & target))
+    End Function
+End Class
 
 Public Module Lisp
     ''' <summary>Turns .NET values into Lisp arguments: String = Text, Double, Short, "(" / ")" = list.</summary>

@@ -32,6 +32,17 @@ Public Class SicTests
         Dim url As String = Host.Opened().Last()
         Assert.StartsWith("https://api-mapas.example/mapa?token=", url)
         Assert.EndsWith("&lat=-18.7562&lon=-44.4310&uf=MG", url)
+
+        ' A reply without a url opens nothing and gives 1.
+        Dim before As Integer = Host.Opened().Length
+        Host.TokenReplyWithoutUrl = True
+        Try
+            r = Lisp.Tree(Cad.FCUMAPSICAR(A("12.345.678/0001-95", "-18.7562", "-44.4310", "MG")))
+            Assert.Equal(1, CInt(DirectCast(r(0), List(Of Object))(0)))
+        Finally
+            Host.TokenReplyWithoutUrl = False
+        End Try
+        Assert.Equal(before, Host.Opened().Length)
     End Sub
 
     <Fact>

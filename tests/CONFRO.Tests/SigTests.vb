@@ -35,6 +35,17 @@ Public Class SigTests
         Dim refused = Lisp.Tree(Cad.FCCONFROUMAPX(G("", "-18.7562", "-44.4310")))
         Assert.Equal(1, CInt(DirectCast(refused(0), List(Of Object))(0)))
         Assert.Contains(Dialogs.Seen.ToList(), Function(t) t.StartsWith("ERRO WEB:"))
+
+        ' A reply without a url opens nothing and gives 1.
+        Dim before As Integer = Host.Opened().Length
+        Host.TokenReplyWithoutUrl = True
+        Try
+            Dim none = Lisp.Tree(Cad.FCCONFROUMAPX(G("123.456.789-09", "-18.7562", "-44.4310")))
+            Assert.Equal(1, CInt(DirectCast(none(0), List(Of Object))(0)))
+        Finally
+            Host.TokenReplyWithoutUrl = False
+        End Try
+        Assert.Equal(before, Host.Opened().Length)
     End Sub
 
     <Fact>
