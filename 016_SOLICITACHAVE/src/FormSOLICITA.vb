@@ -46,16 +46,13 @@ Public Class FormSOLICITA
             Dim request = TryCast(System.Net.WebRequest.Create(JSURL), System.Net.HttpWebRequest)
             request.Timeout = 10000
 
-            Dim response = TryCast(request.GetResponse(), System.Net.HttpWebResponse)
-            Dim mThing = response.GetResponseStream()
-            Dim sReader As System.IO.StreamReader
             Dim sResult As String
-            sReader = New System.IO.StreamReader(mThing)
-
-            sResult = sReader.ReadToEnd()
-
-            sReader.Close()
-            response.Close()
+            Using response = TryCast(request.GetResponse(), System.Net.HttpWebResponse)
+                Dim mThing = response.GetResponseStream()
+                Using sReader As New System.IO.StreamReader(mThing)
+                    sResult = sReader.ReadToEnd()
+                End Using
+            End Using
 
             Dim obj As Object
             obj = Newtonsoft.Json.JsonConvert.DeserializeObject(sResult)
@@ -209,6 +206,9 @@ Public Class FormSOLICITA
             MsgBox("EMAIL: " & XEMAIL & vbCrLf & " ENVIADO COM SUCESSO!", MsgBoxStyle.Information)
         Catch
             MsgBox("*** EMAIL: " & XEMAIL & vbCrLf & "  NÃO FOI ENVIADO. ***", MsgBoxStyle.Critical)
+        Finally
+            Smtp.Dispose()
+            Message.Dispose()
         End Try
 
     End Sub
