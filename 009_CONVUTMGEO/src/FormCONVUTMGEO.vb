@@ -1162,13 +1162,13 @@ Partial Public Class FormCONVUTMGEO
         ABSY = Y1 * SINALY
         GRY = Int(ABSY)
         MINY0 = (ABSY - GRY) * 100
-        MINY = Int(MINY0)
+        MINY = Int(Math.Round(MINY0, 6))
         SEGY = (MINY0 - MINY) * 100
         SINALX = Math.Sign(X1)
         ABSX = X1 * SINALX
         GRX = Int(ABSX)
         MINX0 = (ABSX - GRX) * 100
-        MINX = Int(MINX0)
+        MINX = Int(Math.Round(MINX0, 6))
         SEGX = (MINX0 - MINX) * 100
         LATDEC = (GRY + MINY / 60 + SEGY / 3600) * SINALY
         LONDEC = (GRX + MINX / 60 + SEGX / 3600) * SINALX
@@ -1253,7 +1253,7 @@ Partial Public Class FormCONVUTMGEO
         Wsig = Math.Round(AngDeg, 9)
         D = Fix(Wsig)
         Wsig = Math.Round((Wsig - D) * 60, 7)
-        If Wsig >= 60 Then Wsig = Wsig - 60
+        If Wsig >= 60 Then Wsig = Wsig - 60 : D = D + 1
         M = Fix(Wsig)
         If M >= 60 Then
             M = M - 60
@@ -1293,7 +1293,7 @@ Partial Public Class FormCONVUTMGEO
     End Function
 
     Public Function ATanH(ByVal value As Double) As Double
-        ATanH = Math.Log((1 / value + 1) / (1 / value - 1)) / 2
+        ATanH = Math.Log((1 + value) / (1 - value)) / 2
     End Function
 
     Public Function ASinH(ByVal value As Double) As Double

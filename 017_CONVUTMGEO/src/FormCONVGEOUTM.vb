@@ -968,13 +968,13 @@ Public Class FormCONVGEOUTM
         VANG = XXLATDEC
         VG = CStr(Math.Abs(Fix(VANG)))
         VM = CStr(Math.Abs(Fix((VANG - Fix(VANG)) * 60)))
-        VS = Format(Math.Abs(((VANG - Fix(VANG)) * 60 - Fix((VANG - Fix(VANG)) * 60)) * 60), "00.00000")
+        VS = Format(Math.Abs(((VANG - Fix(VANG)) * 60 - Fix((VANG - Fix(VANG)) * 60)) * 60), "00.00000").Replace(",", ".")
         STLATG = VG
         STLATM = VM.PadLeft(2, "0"c)
         VAUX = Fix(Val(VS))
         STLATS = VAUX.ToString().PadLeft(2, "0"c)
         VAUX = Val(VS)
-        STLATSD = VAUX.ToString()
+        STLATSD = VAUX.ToString().Replace(",", ".")
         ' The fractional seconds are kept as five zero-padded digits.
         VAUX = Fix((Val(STLATSD) - Fix(Val(STLATS))) * 100000)
         STLATSD = VAUX.ToString().PadLeft(5, "0"c)
@@ -983,13 +983,13 @@ Public Class FormCONVGEOUTM
         VANG = XXLONDEC
         VG = CStr(Math.Abs(Fix(VANG)))
         VM = CStr(Math.Abs(Fix((VANG - Fix(VANG)) * 60)))
-        VS = Format(Math.Abs(((VANG - Fix(VANG)) * 60 - Fix((VANG - Fix(VANG)) * 60)) * 60), "00.00000")
+        VS = Format(Math.Abs(((VANG - Fix(VANG)) * 60 - Fix((VANG - Fix(VANG)) * 60)) * 60), "00.00000").Replace(",", ".")
         STLONG = VG
         STLONM = VM.PadLeft(2, "0"c)
         VAUX = Fix(Val(VS))
         STLONS = VAUX.ToString().PadLeft(2, "0"c)
         VAUX = Val(VS)
-        STLONSD = VAUX.ToString()
+        STLONSD = VAUX.ToString().Replace(",", ".")
         VAUX = Fix((Val(STLONSD) - Fix(Val(STLONS))) * 100000)
         STLONSD = VAUX.ToString().PadLeft(5, "0"c)
 
@@ -1008,14 +1008,14 @@ Public Class FormCONVGEOUTM
         VALAT = VLATGMS * VSINLAT
         VGLAT = Int(VALAT)
         VMLATX = (VALAT - VGLAT) * 100
-        VMLAT = Int(VMLATX)
+        VMLAT = Int(Math.Round(VMLATX, 6))
         VSLAT = (VMLATX - VMLAT) * 100
 
         VSINLON = Math.Sign(VLONGMS)
         VALON = VLONGMS * VSINLON
         VGLON = Int(VALON)
         VMLONX = (VALON - VGLON) * 100
-        VMLON = Int(VMLONX)
+        VMLON = Int(Math.Round(VMLONX, 6))
         VSLON = (VMLONX - VMLON) * 100
 
         VLATD = (VGLAT + VMLAT / 60 + VSLAT / 3600) * VSINLAT
@@ -1259,7 +1259,7 @@ Public Class FormCONVGEOUTM
         D = Math.Round(AngDeg, 9)
         G = Fix(D)
         D = Math.Round((D - G) * 60, 7)
-        If D >= 60 Then D = D - 60
+        If D >= 60 Then D = D - 60 : G = G + 1
         MN = Fix(D)
 
         If MN >= 60 Then
@@ -1272,7 +1272,7 @@ Public Class FormCONVGEOUTM
         If Math.Round(S, 5) >= 60 Then
             S = 60 - Math.Round(S, 5)
             MN = MN + 1
-            If MN + 1 >= 60 Then
+            If MN >= 60 Then
                 MN = MN - 60
                 G = G + 1
             End If
@@ -1310,11 +1310,11 @@ Public Class FormCONVGEOUTM
     End Function
 
     ''' <summary>
-    ''' atanh(x) = ½ ln((1 + x)/(1 − x)), written here with 1/x. x must be non-zero with |x| &lt; 1.
+    ''' atanh(x) = ½ ln((1 + x)/(1 − x)). x must satisfy |x| &lt; 1.
     ''' </summary>
     Public Function ATanH(ByVal value As Double) As Double
 
-        Return Math.Log((1 / value + 1) / (1 / value - 1)) / 2
+        Return Math.Log((1 + value) / (1 - value)) / 2
 
     End Function
 

@@ -27,6 +27,7 @@ Public Class FormCONVUTMGEO
     Dim BTUSAPT As Button
     Dim LSTMUNIC As List(Of ModSTL.MUNICIPIO_STL)
     Dim FLAGMONTOU As Boolean = False
+    Dim FLAGLEUMUN As Boolean = False
     Private Const ICONV_STL As Integer = 2
     Dim RTTOP0 As Integer
     Dim RTALT0 As Integer
@@ -264,7 +265,7 @@ Public Class FormCONVUTMGEO
         Dim XSTL As Boolean = (ComboBox1.SelectedIndex = ICONV_STL)
         GroupBox1.Visible = Not XSTL
         GroupBox1.Enabled = Not XSTL
-        If BTUSAPT IsNot Nothing Then BTUSAPT.Visible = Not XSTL
+        If BTUSAPT IsNot Nothing Then BTUSAPT.Visible = XSTL
         ComboBox8.Enabled = Not XSTL
         Label7.Enabled = Not XSTL
         If XSTL Then
@@ -388,8 +389,10 @@ Public Class FormCONVUTMGEO
     Private Sub STL_RECARREGA_MUNICIPIOS(sender As Object, e As EventArgs)
         Try
             LSTMUNIC = ModSTL.STL_LE_MUNICIPIOS(STL_ARQ_MUNICIPIOS())
+            FLAGLEUMUN = True
         Catch ex As Exception
             LSTMUNIC = New List(Of ModSTL.MUNICIPIO_STL)
+            FLAGLEUMUN = False
         End Try
         CBMUNIC.Items.Clear()
         CBMUNIC.Items.Add("<informar os parametros abaixo>")
@@ -414,6 +417,11 @@ Public Class FormCONVUTMGEO
     ''' fails. ';' in the name and UF becomes a space.
     ''' </summary>
     Private Sub STL_GRAVA_MUNICIPIO(sender As Object, e As EventArgs)
+        ' An existing table that could not be read is not rewritten.
+        If Not FLAGLEUMUN AndAlso File.Exists(STL_ARQ_MUNICIPIOS()) Then
+            MsgBox("Nao foi possivel ler a tabela MUNICIPIOS_STL.TXT; o sistema nao foi gravado.")
+            Exit Sub
+        End If
         Dim XNOME As String = InputBox("Nome do municipio / sistema:", "STL", "")
         ' Cancelling the InputBox returns an empty string, which ends the action.
         If XNOME Is Nothing OrElse XNOME.Trim().Length = 0 Then Exit Sub
@@ -653,8 +661,8 @@ Public Class FormCONVUTMGEO
             If RBSTL.Checked AndAlso XCOTA = 0 AndAlso XLIDAS > 0 Then RTCONV.Text = RTCONV.Text & "  (sem cota no arquivo: o desnivel do item 5.7.2 nao foi" & vbCrLf & "   verificado)" & vbCrLf
             If XSBM.Length > 0 Then
                 RTCONV.Text = RTCONV.Text & vbCrLf & XSBM.ToString()
-                ' 16 is the sum of the two on-screen caps of 8.
-                If XREJ + XAVI > 16 Then RTCONV.Text = RTCONV.Text & "  ... o restante esta no cabecalho do arquivo gerado." & vbCrLf
+                ' The note is shown when either count passes its cap of 8.
+                If XREJ > 8 OrElse XAVI > 8 Then RTCONV.Text = RTCONV.Text & "  ... o restante esta no cabecalho do arquivo gerado." & vbCrLf
             End If
             MsgBox("Arquivo gerado:" & vbCrLf & XARQS & vbCrLf & If(XCOMCONV, vbCrLf & "Convergencia:" & vbCrLf & XARQC & vbCrLf, "") & vbCrLf & XCONV.ToString() & " convertido(s), " & XREJ.ToString() & " rejeitado(s), " & XAVI.ToString() & " com aviso." & vbCrLf & vbCrLf & "O arquivo de pontos esta no formato do PONTOSTXT.")
         Catch ex As Exception
@@ -827,8 +835,9 @@ Public Class FormCONVUTMGEO
         XARQW = XARQW1
         FileOpen(1, XARQW, OpenMode.Output)
         Dim XLINHA As String
-        Dim XSR As StreamReader
+        Dim XSR As StreamReader = Nothing
         Dim XGMS As String
+        Try
         XSR = New StreamReader(XARQR)
         Do
             XLINHA = XSR.ReadLine
@@ -878,9 +887,11 @@ Public Class FormCONVUTMGEO
                 End If
             End If
         Loop Until XLINHA Is Nothing
+        Finally
+            If XSR IsNot Nothing Then XSR.Close()
+            FileClose(1)
+        End Try
         MsgBox("Arquivo com Coordenadas UTM convertida para GEO com sucesso!")
-        XSR.Close()
-        FileClose(1)
         MsgBox("Arquivo " & XARQW1 + "criado com sucesso!")
         K_CONREG = Registry.CurrentUser.OpenSubKey(CONREG, RegistryKeyPermissionCheck.ReadWriteSubTree)
         K_CONREG.SetValue("VXARQR", XARQR, RegistryValueKind.String)
@@ -1216,20 +1227,20 @@ Public Class FormCONVUTMGEO
         XXLAT = XXLATDEC
         XGRAU = Abs(Fix(XXLAT))
         XMIN = Abs(Fix((XXLAT - Fix(XXLAT)) * 60))
-        XSEG = Format(Abs(((XXLAT - Fix(XXLAT)) * 60 - Fix((XXLAT - Fix(XXLAT)) * 60)) * 60), "00.00000")
+        XSEG = Format(Abs(((XXLAT - Fix(XXLAT)) * 60 - Fix((XXLAT - Fix(XXLAT)) * 60)) * 60), "00.00000").Replace(",", ".")
         XLATd = XGRAU
         XLATm = XMIN.PadLeft(2, "0"c)
         XLATs = Fix(Val(XSEG)).ToString.PadLeft(2, "0"c)
-        XLATd1 = Val(XSEG).ToString
+        XLATd1 = Val(XSEG).ToString.Replace(",", ".")
         XLATd1 = Fix((Val(XLATd1) - Fix(Val(XLATs))) * 100000).ToString.PadLeft(5, "0"c)
         XXLAT = XXLONDEC
         XGRAU = Abs(Fix(XXLAT))
         XMIN = Abs(Fix((XXLAT - Fix(XXLAT)) * 60))
-        XSEG = Format(Abs(((XXLAT - Fix(XXLAT)) * 60 - Fix((XXLAT - Fix(XXLAT)) * 60)) * 60), "00.00000")
+        XSEG = Format(Abs(((XXLAT - Fix(XXLAT)) * 60 - Fix((XXLAT - Fix(XXLAT)) * 60)) * 60), "00.00000").Replace(",", ".")
         XLONGd = XGRAU
         XLONGm = XMIN.PadLeft(2, "0"c)
         XLONGs = Fix(Val(XSEG)).ToString.PadLeft(2, "0"c)
-        XLONGd1 = Val(XSEG).ToString
+        XLONGd1 = Val(XSEG).ToString.Replace(",", ".")
         XLONGd1 = Fix((Val(XLONGd1) - Fix(Val(XLONGs))) * 100000).ToString.PadLeft(5, "0"c)
         ' Val always reads "." as the decimal point, so the packed string is culture-independent.
         ' Example: 23.5 packs as 23.3000000000 and unpacks back to 23.5.
@@ -1246,13 +1257,13 @@ Public Class FormCONVUTMGEO
         ' Multiplying the packed value by 100 twice peels off minutes and then seconds. Example:
         ' 23.3015 gives 30 minutes and 15 seconds.
         XLATDECMIN = (XLAT - XLATDECINT) * 100
-        XLATDECSEG = Int(XLATDECMIN)
+        XLATDECSEG = Int(Math.Round(XLATDECMIN, 6))
         XLATSEG = (XLATDECMIN - XLATDECSEG) * 100
         XSINLON = Sign(XLONG1)
         XLONG = XLONG1 * XSINLON
         XLONGDECINT = Int(XLONG)
         XLONGDECMIN = (XLONG - XLONGDECINT) * 100
-        XLONGDECSEG = Int(XLONGDECMIN)
+        XLONGDECSEG = Int(Math.Round(XLONGDECMIN, 6))
         XLONGSEG = (XLONGDECMIN - XLONGDECSEG) * 100
         XLATDEC = (XLATDECINT + XLATDECSEG / 60 + XLATSEG / 3600) * XSINLAT
         XLONGDEC = (XLONGDECINT + XLONGDECSEG / 60 + XLONGSEG / 3600) * XSINLON
@@ -1345,7 +1356,7 @@ Public Class FormCONVUTMGEO
         valor1 = Math.Round(AngDeg, 9)
         vsec = Fix(valor1)
         valor1 = Math.Round((valor1 - vsec) * 60, 7)
-        If valor1 >= 60 Then valor1 = valor1 - 60
+        If valor1 >= 60 Then valor1 = valor1 - 60 : vsec = vsec + 1
         vmin = Fix(valor1)
         If vmin >= 60 Then
             vmin = vmin - 60
@@ -1355,7 +1366,7 @@ Public Class FormCONVUTMGEO
         If Math.Round(valor1, 5) >= 60 Then
             valor1 = 60 - Math.Round(valor1, 5)
             vmin = vmin + 1
-            If (vmin + 1) >= 60 Then
+            If vmin >= 60 Then
                 vmin = vmin - 60
                 vsec = vsec + 1
             End If
@@ -1382,10 +1393,10 @@ Public Class FormCONVUTMGEO
         Return ((vgrau + vmin / 60 + valor1 / 3600) * vSI)
     End Function
     ''' <summary>
-    ''' Equal to 0.5·ln((1+v)/(1-v)) for 0 &lt; |v| &lt; 1.
+    ''' Equal to 0.5·ln((1+v)/(1-v)) for |v| &lt; 1.
     ''' </summary>
     Public Function ATanH(value As Double) As Double
-        Return Math.Log((1 / value + 1) / (1 / value - 1)) / 2
+        Return Math.Log((1 + value) / (1 - value)) / 2
     End Function
     Public Function ASinH(value As Double) As Double
         Return Math.Log(value + Math.Sqrt(value * value + 1))

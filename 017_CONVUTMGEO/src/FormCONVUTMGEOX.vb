@@ -216,6 +216,7 @@ Public Class FormCONVUTMGEOX
         '
         Dim srwr As New System.IO.StreamWriter(XARQSAI)
         Dim srdr As New System.IO.StreamReader(XARQ)
+        Try
         '
 
 NLX:    XLINE = srdr.ReadLine()
@@ -232,8 +233,9 @@ NLW:    If InStr(1, XLINE, "  ") > 0 Then
         End If
         '
         XLX = XLINE.Split(" ")
-        ' A line with fewer than three fields raises IndexOutOfRangeException here.
+        ' Lines with fewer than three fields are skipped.
         VVPT = XLX(0)
+        If XLX.Length < 3 Then GoTo NLX
         '
         If IARQU = 0 Then
             ' IARQU 0 reads PT X Y and 1 reads PT Y X, matching the XLARU order. Only 0 and 1 are
@@ -271,9 +273,11 @@ NLW:    If InStr(1, XLINE, "  ") > 0 Then
         '
 NLY:    MsgBox("Arquivo com Coordenadas UTM convertida para GEO com sucesso!")
         '
+        Finally
         srdr.Close()
         ' Output is guaranteed on disk only once the writer is closed.
         srwr.Close()
+        End Try
         '
         '
         MsgBox("Arquivo " + XARQSAI + "criado com sucesso!")
@@ -614,26 +618,26 @@ NLY:    MsgBox("Arquivo com Coordenadas UTM convertida para GEO com sucesso!")
         INE = XXLATDEC
         GR_G = CType(Math.Abs(Fix(INE)), String)
         GR_M = CType(Math.Abs(Fix((INE - Fix(INE)) * 60)), String)
-        GR_S = Format(Math.Abs(((INE - Fix(INE)) * 60 - Fix((INE - Fix(INE)) * 60)) * 60), "00.00000")
+        GR_S = Format(Math.Abs(((INE - Fix(INE)) * 60 - Fix((INE - Fix(INE)) * 60)) * 60), "00.00000").Replace(",", ".")
         '
         XX_LAT_G = GR_G
         XX_LAT_M = GR_M.PadLeft(2, "0"c)
         ' Seconds are split into two whole digits and a five-digit fraction so every part sits at
         ' a fixed place after the decimal point.
         XX_LAT_S = Fix(Val(GR_S)).ToString.PadLeft(2, "0"c)
-        LAT_DMS = Val(GR_S).ToString
+        LAT_DMS = Val(GR_S).ToString.Replace(",", ".")
         LAT_DMS = Fix((Val(LAT_DMS) - Fix(Val(XX_LAT_S))) * 100000).ToString.PadLeft(5, "0"c)
         '
         '
         INE = XXLONDEC
         GR_G = CType(Math.Abs(Fix(INE)), String)
         GR_M = CType(Math.Abs(Fix((INE - Fix(INE)) * 60)), String)
-        GR_S = Format(Math.Abs(((INE - Fix(INE)) * 60 - Fix((INE - Fix(INE)) * 60)) * 60), "00.00000")
+        GR_S = Format(Math.Abs(((INE - Fix(INE)) * 60 - Fix((INE - Fix(INE)) * 60)) * 60), "00.00000").Replace(",", ".")
         '
         XX_LON_G = GR_G
         XX_LON_M = GR_M.PadLeft(2, "0"c)
         XX_LON_S = Fix(Val(GR_S)).ToString.PadLeft(2, "0"c)
-        LON_DMS = Val(GR_S).ToString
+        LON_DMS = Val(GR_S).ToString.Replace(",", ".")
         LON_DMS = Fix((Val(LON_DMS) - Fix(Val(XX_LON_S))) * 100000).ToString.PadLeft(5, "0"c)
 
         LATDMS = Val(XX_LAT_G & "." & XX_LAT_M & XX_LAT_S & LAT_DMS)
@@ -651,7 +655,7 @@ NLY:    MsgBox("Arquivo com Coordenadas UTM convertida para GEO com sucesso!")
         '
         LATG = Int(CXLAT)
         XLUT = (CXLAT - LATG) * 100
-        LATM = Int(XLUT)
+        LATM = Int(Math.Round(XLUT, 6))
         LATS = (XLUT - LATM) * 100
         '
         SINLONG = Math.Sign(LONDMS)
@@ -659,7 +663,7 @@ NLY:    MsgBox("Arquivo com Coordenadas UTM convertida para GEO com sucesso!")
         '
         LONGR = Int(CXLONG)
         LXLUT = (CXLONG - LONGR) * 100
-        LONM = Int(LXLUT)
+        LONM = Int(Math.Round(LXLUT, 6))
         LONS = (LXLUT - LONM) * 100
         '
         LATDEC = (LATG + (LATM / 60) + (LATS / 3600)) * SINLAT
@@ -822,7 +826,7 @@ NLY:    MsgBox("Arquivo com Coordenadas UTM convertida para GEO com sucesso!")
         AAA = Fix(length)
         length = Math.Round((length - AAA) * 60, 7)
 
-        If length >= 60 Then length = length - 60
+        If length >= 60 Then length = length - 60 : AAA += 1
 
         BBB = Fix(length)
 
@@ -837,7 +841,7 @@ NLY:    MsgBox("Arquivo com Coordenadas UTM convertida para GEO com sucesso!")
             CCC = 60 - Math.Round(CCC, 5)
             BBB = BBB + 1
 
-            If ((BBB + 1) >= 60) Then
+            If (BBB >= 60) Then
                 BBB = BBB - 60
                 AAA += 1
             End If
@@ -873,7 +877,7 @@ NLY:    MsgBox("Arquivo com Coordenadas UTM convertida para GEO com sucesso!")
     '
     Public Function ATanH(ByVal value As Double) As Double
         '
-        ATanH = Math.Log((1 / value + 1) / (1 / value - 1)) / 2
+        ATanH = Math.Log((1 + value) / (1 - value)) / 2
 
     End Function
 

@@ -104,6 +104,24 @@ Public Class ConvUtmGeoTests
         Assert.Equal(arq, Registry.CurrentUser.OpenSubKey("Software\Valnero\CONVUTMGEO").GetValue("VXARQR"))
     End Sub
 
+    <Fact>
+    Public Sub UtmToGeographicFile_AFailedRunLeavesTheNextRunWorking()
+        Dim dir = NewTemp()
+        Dim bad = Path.Combine(dir, "BAD.TXT")
+        ' An easting far off the grid stops the conversion with an arithmetic error at the second line.
+        File.WriteAllLines(bad, {"P1,762300,7468000", "P2,1000000000,7468000"})
+        Dim arq = Path.Combine(dir, "PTS.TXT")
+        File.WriteAllLines(arq, {"P1,762300,7468000"})
+        Dim f = OpenUtmGeo()
+        Ui.C(Of ComboBox)(f, "ComboBox8").SelectedIndex = 2
+        Ui.FileToOpen = bad
+        Assert.ThrowsAny(Of ArithmeticException)(Sub() Click(f, "CMDSELECIONA"))
+        Ui.FileToOpen = arq
+        Click(f, "CMDSELECIONA")
+        f.Close()
+        Assert.Single(File.ReadAllLines(Path.Combine(dir, "PTS-CONV.TXT")))
+    End Sub
+
     Private Shared Function OpenStl(arqPontos As String) As FormCONVUTMGEO
         Dim f = OpenUtmGeo()
         Ui.C(Of ComboBox)(f, "ComboBox1").SelectedIndex = 2   ' UTM -> STL / PTL
@@ -140,6 +158,9 @@ Public Class ConvUtmGeoTests
         ' The rejected point is one comment line, whatever the platform's line end.
         Assert.Contains(File.ReadAllLines(Path.Combine(dir, "lev-STL.txt"), Latin1), Function(l) l.StartsWith("*REJEITADO LONGE") AndAlso l.Contains("excede o limite"))
         Assert.True(File.Exists(Path.Combine(dir, "lev-STL-CONV.txt")))
+        ' Seconds that round up at the given places carry into the minutes.
+        Assert.Equal("+0°01'00.000""", ModSTL.STL_GMS(59.9996, 3))
+        Assert.Equal("-0°00'10.000""", ModSTL.STL_GMS(-9.9996, 3))
     End Sub
 
     <Fact>
