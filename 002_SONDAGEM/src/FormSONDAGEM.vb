@@ -314,7 +314,7 @@ Partial Friend Class FormSONDAGEM
         If TXTPROF1S.Text <> "" Then
             ' "00.00" keeps depths under 10 at five characters, such as "02.50". This is the fixed
             ' form that the row match in CMDOKM_Click relies on.
-            TXTPROF1S.Text = Format(Val(TXTPROF1S.Text), "00.00")
+            TXTPROF1S.Text = Format(Val(TXTPROF1S.Text.Replace(",", ".")), "00.00")
             TXT = ""
             For I = 1 To 5
                 If Mid(TXTPROF1S.Text, I, 1) = "," Then
@@ -328,7 +328,7 @@ Partial Friend Class FormSONDAGEM
     End Sub
     Private Sub TXTPROF1S_Exit(ByVal Cancel As Boolean)
         If TXTPROF1S.Text <> "" Then
-            TXTPROF1S.Text = Format(Val(TXTPROF1S.Text), "00.00")
+            TXTPROF1S.Text = Format(Val(TXTPROF1S.Text.Replace(",", ".")), "00.00")
             TXT = ""
             For I = 1 To 5
                 If Mid(TXTPROF1S.Text, I, 1) = "," Then
@@ -342,7 +342,7 @@ Partial Friend Class FormSONDAGEM
     End Sub
     Private Sub TXTPROF2S_LostFocus(sender As Object, e As EventArgs) Handles TXTPROF2S.LostFocus
         If TXTPROF2S.Text <> "" Then
-            TXTPROF2S.Text = Format(Val(TXTPROF2S.Text), "00.00")
+            TXTPROF2S.Text = Format(Val(TXTPROF2S.Text.Replace(",", ".")), "00.00")
             TXT = ""
             For I = 1 To 5
                 If Mid(TXTPROF2S.Text, I, 1) = "," Then
@@ -368,7 +368,7 @@ Partial Friend Class FormSONDAGEM
     End Sub
     Private Sub TXTPROF2S_Exit(ByVal Cancel As Boolean)
         If TXTPROF2S.Text <> "" Then
-            TXTPROF2S.Text = Format(Val(TXTPROF2S.Text), "00.00")
+            TXTPROF2S.Text = Format(Val(TXTPROF2S.Text.Replace(",", ".")), "00.00")
             TXT = ""
             For I = 1 To 5
                 If Mid(TXTPROF2S.Text, I, 1) = "," Then

@@ -22,6 +22,7 @@ Implements Teigha.Runtime.IExtensionApplication
         Dim FormCoord As New FormSONDAGEM
         ' Modal over the CAD window; the command returns only after the dialog closes.
         Bricscad.ApplicationServices.Application.ShowModalDialog(FormCoord)
+        FormCoord.Dispose()
     End Sub
 
 End Class

@@ -120,6 +120,8 @@ Public Class SondagemTests
         Assert.Equal(2, Items(f.LBGOLPES).Length)
         Assert.StartsWith("02.00", Items(f.LBGOLPES)(0))
         Assert.StartsWith("03.00", Items(f.LBGOLPES)(1))
+        f.TXTPROFS.Focus() : f.TXTPROFS.Text = "4,5" : f.TXTGO1S.Focus()
+        Assert.Equal("04.50", f.TXTPROFS.Text)
     End Sub
 
     <Fact>
@@ -139,6 +141,7 @@ Public Class SondagemTests
         Assert.Equal({"ATERRO", "AREIA1", "NENHUM", "NENHUM"}, {f.ComboBox1.Text, f.ComboBox2.Text, f.ComboBox3.Text, f.ComboBox4.Text})
         Assert.Equal("ATERRO ARENOSO", f.TXTTEXTO.Text)
         f.CMDDELM.PerformClick()
+        Assert.Equal("", f.TXTTEXTO.Text)
         lista = Items(f.LBMATERIAL)
         Assert.Equal(2, lista.Length)
         Assert.StartsWith("01.50 04.00", lista(0))
