@@ -47,7 +47,9 @@ Partial Public Class ClassELTANEX
             ' CreateNoWindow takes effect only when UseShellExecute is False.
             proInfo.UseShellExecute = False
             ' This blocks the CAD session until the script ends, with no timeout.
-            System.Diagnostics.Process.Start(proInfo).WaitForExit()
+            Dim XPROC As System.Diagnostics.Process = System.Diagnostics.Process.Start(proInfo)
+            XPROC.WaitForExit()
+            XPROC.Dispose()
             ARQTXT = XDRV & "GDAL\\UTMGEO3-GEOX.TXT"
             Dim fd1 As StreamReader = New StreamReader(ARQTXT)
             LINHA = fd1.ReadLine()
@@ -111,7 +113,9 @@ Partial Public Class ClassELTANEX
             proInfo.CreateNoWindow = True
             proInfo.WindowStyle = System.Diagnostics.ProcessWindowStyle.Hidden
             proInfo.UseShellExecute = False
-            System.Diagnostics.Process.Start(proInfo).WaitForExit()
+            Dim XPROC As System.Diagnostics.Process = System.Diagnostics.Process.Start(proInfo)
+            XPROC.WaitForExit()
+            XPROC.Dispose()
             ARQTXT = XDRV & "GDAL\\GEOUTM3-UTMX.TXT"
             Dim fd1 As StreamReader = New StreamReader(ARQTXT)
             LINHA = fd1.ReadLine()
@@ -150,7 +154,9 @@ Partial Public Class ClassELTANEX
             Dim proInfo As System.Diagnostics.ProcessStartInfo = New System.Diagnostics.ProcessStartInfo(RUNCMD, XDATUM)
             proInfo.CreateNoWindow = True
             proInfo.WindowStyle = System.Diagnostics.ProcessWindowStyle.Hidden
-            System.Diagnostics.Process.Start(proInfo).WaitForExit()
+            Dim XPROC As System.Diagnostics.Process = System.Diagnostics.Process.Start(proInfo)
+            XPROC.WaitForExit()
+            XPROC.Dispose()
             ARQTXT = XDRV & "GDAL\\GEOUTM-UTMX.TXT"
             Dim fd1 As StreamReader = New StreamReader(ARQTXT)
             LINHA = fd1.ReadLine()
@@ -197,7 +203,9 @@ Partial Public Class ClassELTANEX
             proInfo.CreateNoWindow = True
             proInfo.WindowStyle = System.Diagnostics.ProcessWindowStyle.Hidden
             proInfo.UseShellExecute = False
-            System.Diagnostics.Process.Start(proInfo).WaitForExit()
+            Dim XPROC As System.Diagnostics.Process = System.Diagnostics.Process.Start(proInfo)
+            XPROC.WaitForExit()
+            XPROC.Dispose()
             ARQTXT = XDRV & "GDAL\\UTMUTM3-OUT.TXT"
             Dim fd1 As StreamReader = New StreamReader(ARQTXT)
             LINHA = fd1.ReadLine()

@@ -515,21 +515,21 @@ Partial Public Class ClassELTANEX
         ' Compare Text lets lower-case letters match too.
         LAT_GRA = Math.Abs(Fix(XXLATDECSTR))
         LAT_MIN = Math.Abs(Fix((XXLATDECSTR - Fix(XXLATDECSTR)) * 60))
-        LAT_SEG = Format(Math.Abs((((XXLATDECSTR - Fix(XXLATDECSTR)) * 60) - Fix((XXLATDECSTR - Fix(XXLATDECSTR)) * 60)) * 60), "00.00000")
+        LAT_SEG = Format(Math.Abs((((XXLATDECSTR - Fix(XXLATDECSTR)) * 60) - Fix((XXLATDECSTR - Fix(XXLATDECSTR)) * 60)) * 60), "00.00000").Replace(",", ".")
         LAT_GRA = LAT_GRA
         LAT_MIN = LAT_MIN.PadLeft(2, "0")
         LAT_SEGINT = Fix(Val(LAT_SEG)).ToString.PadLeft(2, "0")
-        LAT_SEGDEC = Val(LAT_SEG).ToString
+        LAT_SEGDEC = Val(LAT_SEG).ToString.Replace(",", ".")
         LAT_SEGDEC = Fix((Val(LAT_SEGDEC) - Fix(Val(LAT_SEGINT))) * 100000).ToString.PadLeft(5, "0")
 
         XXLONDECSTR = XXLONDEC
         LONG_GRA = Math.Abs(Fix(XXLONDECSTR))
         LONG_MIN = Math.Abs(Fix((XXLONDECSTR - Fix(XXLONDECSTR)) * 60))
-        LONG_SEG = Format(Math.Abs((((XXLONDECSTR - Fix(XXLONDECSTR)) * 60) - Fix((XXLONDECSTR - Fix(XXLONDECSTR)) * 60)) * 60), "00.00000")
+        LONG_SEG = Format(Math.Abs((((XXLONDECSTR - Fix(XXLONDECSTR)) * 60) - Fix((XXLONDECSTR - Fix(XXLONDECSTR)) * 60)) * 60), "00.00000").Replace(",", ".")
         LONG_GRA = LONG_GRA
         LONG_MIN = LONG_MIN.PadLeft(2, "0")
         LONG_SEGINT = Fix(Val(LONG_SEG)).ToString.PadLeft(2, "0")
-        LONG_SEGDEC = Val(LONG_SEG).ToString
+        LONG_SEGDEC = Val(LONG_SEG).ToString.Replace(",", ".")
         LONG_SEGDEC = Fix((Val(LONG_SEGDEC) - Fix(Val(LONG_SEGINT))) * 100000).ToString.PadLeft(5, "0")
 
         ' Packs degrees, minutes and seconds into one D.MMSSsssss number, which the block below
@@ -556,13 +556,13 @@ Partial Public Class ClassELTANEX
         LAT_DG_1 = LAT_DG * (SINAL_LAT)
         LAT_DG_INT_INT = Int(LAT_DG_1)
         LAT_DG_INT_FRAC = (LAT_DG_1 - LAT_DG_INT_INT) * 100
-        LAT_DG_INT_FRAC_00 = Int(LAT_DG_INT_FRAC)
+        LAT_DG_INT_FRAC_00 = Int(Math.Round(LAT_DG_INT_FRAC, 6))
         LAT_DG_INT_FRAC_00_INT = (LAT_DG_INT_FRAC - LAT_DG_INT_FRAC_00) * 100
         SINAL_LONG = Math.Sign(LONG_DG)
         LONG_DG_1 = LONG_DG * (SINAL_LONG)
         LONG_DG_INT_INT = Int(LONG_DG_1)
         LONG_DG_INT_FRAC = (LONG_DG_1 - LONG_DG_INT_INT) * 100
-        LONG_DG_INT_FRAC_00 = Int(LONG_DG_INT_FRAC)
+        LONG_DG_INT_FRAC_00 = Int(Math.Round(LONG_DG_INT_FRAC, 6))
         LONG_DG_INT_FRAC_00_INT = (LONG_DG_INT_FRAC - LONG_DG_INT_FRAC_00) * 100
 
 

@@ -113,7 +113,7 @@ Partial Public Class ClassELTANEX
         ' VALOR EXACTO
         Dim MO As Double
         ' MO is the sixth-order northing term; the scaled meridian arc here is MO2.
-        MO = B10 * Math.Cos(RADIANOS(LP * Math.Sign(LP))) ^ 5 / 720 * (61 - 58 * Math.Tan(RADIANOS(LP * Math.Sign(LP))) ^ 2 + Math.Tan(RADIANOS(LP * Math.Sign(LP))) ^ 4 + (270 * (Math.Sqrt(aa ^ 2 - bb ^ 2) / bb) ^ 2) * Math.Cos(LP * Math.Sign(LP)) ^ 2 - (330 * (Math.Sqrt(aa ^ 2 - bb ^ 2) / bb) ^ 2) * Math.Sin(LP * Math.Sign(LP)) ^ 2) * K0 * 10 ^ 24
+        MO = B10 * Math.Cos(RADIANOS(LP * Math.Sign(LP))) ^ 5 / 720 * (61 - 58 * Math.Tan(RADIANOS(LP * Math.Sign(LP))) ^ 2 + Math.Tan(RADIANOS(LP * Math.Sign(LP))) ^ 4 + (270 * (Math.Sqrt(aa ^ 2 - bb ^ 2) / bb) ^ 2) * Math.Cos(RADIANOS(LP * Math.Sign(LP))) ^ 2 - (330 * (Math.Sqrt(aa ^ 2 - bb ^ 2) / bb) ^ 2) * Math.Sin(RADIANOS(LP * Math.Sign(LP))) ^ 2) * K0 * 10 ^ 24
 
 
         'VALOR APROXIMADO m1
@@ -348,7 +348,7 @@ Partial Public Class ClassELTANEX
         Dim MO As Double
         ' The scale 0.999995 is written out in this term and in every other term below. Changing
         ' the scale factor means editing each of these places.
-        MO = B10 * Math.Cos(RADIANOS(LP * Math.Sign(LP))) ^ 5 / 720 * (61 - 58 * Math.Tan(RADIANOS(LP * Math.Sign(LP))) ^ 2 + Math.Tan(RADIANOS(LP * Math.Sign(LP))) ^ 4 + (270 * (Math.Sqrt(aa ^ 2 - bb ^ 2) / bb) ^ 2) * Math.Cos(LP * Math.Sign(LP)) ^ 2 - (330 * (Math.Sqrt(aa ^ 2 - bb ^ 2) / bb) ^ 2) * Math.Sin(LP * Math.Sign(LP)) ^ 2) * 0.999995 * 10 ^ 24
+        MO = B10 * Math.Cos(RADIANOS(LP * Math.Sign(LP))) ^ 5 / 720 * (61 - 58 * Math.Tan(RADIANOS(LP * Math.Sign(LP))) ^ 2 + Math.Tan(RADIANOS(LP * Math.Sign(LP))) ^ 4 + (270 * (Math.Sqrt(aa ^ 2 - bb ^ 2) / bb) ^ 2) * Math.Cos(RADIANOS(LP * Math.Sign(LP))) ^ 2 - (330 * (Math.Sqrt(aa ^ 2 - bb ^ 2) / bb) ^ 2) * Math.Sin(RADIANOS(LP * Math.Sign(LP))) ^ 2) * 0.999995 * 10 ^ 24
 
 
         'VALOR APROXIMADO m1

@@ -217,8 +217,8 @@ Partial Public Class ClassELTANEX
     End Function
 
     Function ATanH(value As Double) As Double
-        ' Equals ½·ln((1+v)/(1−v)) and is real only for 0 < |value| < 1.
-        Return Math.Log((1 / value + 1) / (1 / value - 1)) / 2
+        ' Equals ½·ln((1+v)/(1−v)) and is real only for |value| < 1.
+        Return Math.Log((1 + value) / (1 - value)) / 2
     End Function
 
     Function ASinH(value As Double) As Double

@@ -82,6 +82,7 @@ Public Class EltanexTests
         ' FCRTMGEO (41 message boxes, closed by Dialogs) hands back the point that FCGEORTM came from.
         Dim back = Vals(Cad.FCRTMGEO(Rb(CShort(3), CDbl(rtm(1)), CDbl(rtm(0)), CShort(45), "S", "W")))
         Near(-23.5, back(0), 0.0000001) : Near(-46.6, back(1), 0.0000001)
+        Near(-23.5, back(0), 0.000000001)
         Dim tm = Vals(Cad.FCGEORTM2(Rb(CShort(3), -23.5, -46.6, 45.0, 500000.0, 10000000.0, 0.9996, "S", "W")))
         Near(7400218.8603, tm(0), 0.001) : Near(336625.1319, tm(1), 0.001)
 
@@ -264,6 +265,8 @@ Public Class EltanexTests
 
         Dim modulos = Path.Combine(Path.GetDirectoryName(GetType(ClassELTANEX).Assembly.Location), "MODULOS")
         Directory.CreateDirectory(modulos)
+        File.Delete(Path.Combine(modulos, "ONR-CONSULTA.exe"))
+        Assert.Equal("ERRO", CStr(Vals(Cad.FCCONSULTAONR(Rb(-46.6, -23.5, "imovel")))(0)))
         File.Copy(Repo("stubs", "programs", "ONR-CONSULTA", "bin", "Debug", "ONR-CONSULTA.exe"), Path.Combine(modulos, "ONR-CONSULTA.exe"), True)
         Dim log = Path.Combine(modulos, "ONR-CONSULTA.log")
         File.Delete(log)
