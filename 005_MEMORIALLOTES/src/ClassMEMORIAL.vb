@@ -47,7 +47,9 @@ Public Class ClassMEMORIAL
             processInfo.WindowStyle = ProcessWindowStyle.Hidden
             processInfo.Verb = "runas"
             ' AutoCAD waits here until the helper exits. A failed start goes to Catch.
-            Process.Start(processInfo).WaitForExit()
+            Dim XpROCESSO As Process = Process.Start(processInfo)
+            XpROCESSO.WaitForExit()
+            XpROCESSO.Dispose()
             ' The helper's exit code is not read, so 1 only means it started and ended.
             XRETCOD = 1
         Catch
@@ -81,7 +83,9 @@ Public Class ClassMEMORIAL
             processInfo.CreateNoWindow = False
             processInfo.WindowStyle = ProcessWindowStyle.Hidden
             processInfo.Verb = "runas"
-            Process.Start(processInfo).WaitForExit()
+            Dim XpROCESSO As Process = Process.Start(processInfo)
+            XpROCESSO.WaitForExit()
+            XpROCESSO.Dispose()
             XRETCOD = 1
         Catch
             XRETCOD = 0
@@ -112,7 +116,9 @@ Public Class ClassMEMORIAL
             processInfo.CreateNoWindow = False
             processInfo.WindowStyle = ProcessWindowStyle.Hidden
             processInfo.Verb = "runas"
-            Process.Start(processInfo).WaitForExit()
+            Dim XpROCESSO As Process = Process.Start(processInfo)
+            XpROCESSO.WaitForExit()
+            XpROCESSO.Dispose()
             XRETCOD = 1
         Catch
             XRETCOD = 0

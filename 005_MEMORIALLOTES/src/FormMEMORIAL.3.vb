@@ -225,12 +225,13 @@ Partial Public Class FormMEMORIAL
 
   ''' <summary>
   ''' Replaces only the first character of the point name with the letter of the chosen type, so
-  ''' "P12" with "M-Marco" becomes "M12". SelectedIndex must be a listed item.
+  ''' "P12" with "M-Marco" becomes "M12". Text that is not a listed item changes nothing.
   ''' </summary>
   Private Sub ComboBox1_TextChanged(eventSender As System.Object, eventArgs As System.EventArgs) Handles ComboBox1.TextChanged
     Dim i As Int16
     Dim VTXT As String
     i = ComboBox1.SelectedIndex
+    If i < 0 Then Exit Sub
     VTXT = Mid(XLPONTO(i), 1, 1)
     TXTPONTO.Text = VTXT & Mid(TXTPONTO.Text, 2)
     ' Setting TXTPONTO.Text also fires TXTPONTO_TextChanged, which stores the value and rebuilds
@@ -245,12 +246,14 @@ Partial Public Class FormMEMORIAL
   Private Sub ComboBox2_TextChanged(eventSender As System.Object, eventArgs As System.EventArgs) Handles ComboBox2.TextChanged
     Dim i As Int16
     i = ComboBox2.SelectedIndex
+    If i < 0 Then Exit Sub
     ' Assigning the text fires TXTSITUACAO_TextChanged, which stores it into XSITUACAO(ILBP).
     TXTSITUACAO.Text = (XLSITUAX(i))
   End Sub
   Private Sub ComboBox33_TextChanged(eventSender As System.Object, eventArgs As System.EventArgs) Handles ComboBox33.TextChanged
     Dim i As Int16
     i = ComboBox33.SelectedIndex
+    If i < 0 Then Exit Sub
     TXTCONFRONTANTE.Text = (XLCONFROX(i))
   End Sub
 
@@ -331,6 +334,7 @@ Partial Public Class FormMEMORIAL
         LBL18.Visible = False
         TXT18.Visible = False
         CMDSELECIONARLIMITES.Visible = True
+        CMDSELECIONARLIMITES.Enabled = True
         TXT81.Enabled = True
         TXT82.Enabled = True
         TXT83.Enabled = True
@@ -482,6 +486,7 @@ Partial Public Class FormMEMORIAL
     ComboBox33.Items.Clear()
     ComboBox33.Items.AddRange(CType(XLCONFRO, Object()))
 
+    If LBPONTOS.SelectedIndex < 0 Then Exit Sub
     ILBP = LBPONTOS.SelectedIndex
     TXTPONTO.Text = XPONTO(ILBP)
     TXTSITUACAO.Text = XSITUACAO(ILBP)

@@ -152,7 +152,7 @@ Partial Public Class FormMEMORIAL
         ' Holds 180/π, about 57.29578 degrees per radian.
         FATOR_DE_ESCALA = 180 / (Math.Atan(1) * 4)
         If LONGITUDE < 0 Then
-            MERIDDEGRAU = 1 + Int(LONGITUDE)
+            MERIDDEGRAU = Fix(LONGITUDE)
         Else
             MERIDDEGRAU = Int(LONGITUDE)
         End If
@@ -173,7 +173,7 @@ Partial Public Class FormMEMORIAL
         H1 = 0.00487518310546875 * E10
 
         If LATITUDE < 0 Then
-            MERIDDEGRAU1 = 1 + Int(LATITUDE)
+            MERIDDEGRAU1 = Fix(LATITUDE)
         Else
             MERIDDEGRAU1 = Int(LATITUDE)
         End If
@@ -191,7 +191,7 @@ Partial Public Class FormMEMORIAL
         End If
 
         If LONGITUDE < 0 Then
-            LONDESCDEC = 1 + Int(LONGITUDE)
+            LONDESCDEC = Fix(LONGITUDE)
         Else
             LONDESCDEC = Int(LONGITUDE)
         End If
@@ -221,7 +221,7 @@ Partial Public Class FormMEMORIAL
         INVE2 = INVE1 ^ 2
 
         If LATITUDE < 0 Then
-            LONDESCDEC = 1 + Int(LATITUDE)
+            LONDESCDEC = Fix(LATITUDE)
         Else
             LONDESCDEC = Int(LATITUDE)
         End If

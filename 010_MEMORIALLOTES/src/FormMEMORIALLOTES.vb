@@ -735,7 +735,7 @@ Public Partial Class FormMEMORIALLOTES
     Dim XHE As String
 
     '----------------------------------------------------------
-    Private Sub ComboBox17_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ComboBox17_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ComboBox17.SelectedIndexChanged
         IDATUM = ComboBox17.SelectedIndex
         XDATUM = XLDATUM(IDATUM)
     End Sub

@@ -63,7 +63,7 @@ Partial Public Class FormMEMORIAL
         ' and XARCGRAU and every Sin(... * _pi / 180) term become 0.
         _pi = 3.14159265358979
         MRAIO = 0.0
-        ' Only the radius depends on IDATUM; the flattening below is shared by all datums. Any
+        ' The radius and the flattening below depend on IDATUM. Any
         ' IDATUM outside 0–3 leaves MRAIO at 0. The Double divisions by MRAIO then yield Infinity
         ' or NaN rather than an exception.
         If IDATUM = 0 Then MRAIO = 6378160
@@ -71,6 +71,9 @@ Partial Public Class FormMEMORIAL
         If IDATUM = 2 Then MRAIO = 6378137
         If IDATUM = 3 Then MRAIO = 6378137
         MINV_F = 0.003352891869237217
+        If IDATUM = 1 Then MINV_F = (MRAIO - 6356911.94612795) / MRAIO
+        If IDATUM = 2 Then MINV_F = (MRAIO - 6356752.31424518) / MRAIO
+        If IDATUM = 3 Then MINV_F = (MRAIO - 6356752.31) / MRAIO
         ' Val reads only the leading number and uses "." as the decimal separator. So "7395000,5"
         ' reads as 7395000, and non-numeric text reads as 0.
         XUY = Val(_utmX)

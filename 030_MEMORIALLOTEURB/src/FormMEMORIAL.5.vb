@@ -215,8 +215,6 @@ Partial Public Class FormMEMORIAL
         ComboBox4.Text = _centralMeridian
         ComboBox5.Text = W12
         ComboBox6.Text = W13
-        ComboBox8.Text = _cddList(_cddIndex)
-        ComboBox9.Text = _cdcList(_cdcIndex)
         ' Older files without tag 14 fall back to the first model.
         If W14 = "" Then
             ComboBox10.Text = "MODELO-1"
@@ -238,6 +236,8 @@ Partial Public Class FormMEMORIAL
         _flagV = W59
         _cddIndex = Val(W60)
         _cdcIndex = Val(W61)
+        ComboBox8.Text = _cddList(_cddIndex)
+        ComboBox9.Text = _cdcList(_cdcIndex)
         TXTRESPONSAVEL.Text = W71
         TXTTITULO.Text = W72
         TXTCREA.Text = W73

@@ -8,22 +8,22 @@ Partial Public Class FormMEMORIAL
     ''' was.
     ''' </summary>
     Sub VERIFICADADOSX()
-        If IsNothing(TXT02.Text) Then
+        If String.IsNullOrEmpty(TXT02.Text) Then
             TXT02.Focus()
             MsgBox("*** Informe o Imovel. ***")
             Exit Sub
         End If
-        If IsNothing(TXT03.Text) Then
+        If String.IsNullOrEmpty(TXT03.Text) Then
             TXT03.Focus()
             MsgBox("*** Informe o Proprietario. ***")
             Exit Sub
         End If
-        If IsNothing(TXT04.Text) Then
+        If String.IsNullOrEmpty(TXT04.Text) Then
             TXT04.Focus()
             MsgBox("*** Informe o Municipio. ***")
             Exit Sub
         End If
-        If IsNothing(TXT05.Text) Then
+        If String.IsNullOrEmpty(TXT05.Text) Then
             TXT05.Focus()
             MsgBox("*** Informe o Estado. ***")
             Exit Sub
@@ -33,12 +33,12 @@ Partial Public Class FormMEMORIAL
             MsgBox("*** Não há Pontos Selecionados. ***")
             Exit Sub
         End If
-        If IsNothing(ComboBox5.Text) Then
+        If String.IsNullOrEmpty(ComboBox5.Text) Then
             ComboBox5.Focus()
             MsgBox("*** Selecione uma ESCALA. ***")
             Exit Sub
         End If
-        If IsNothing(ComboBox6.Text) Then
+        If String.IsNullOrEmpty(ComboBox6.Text) Then
             ComboBox6.Focus()
             MsgBox("*** Selecione um FORMATO. ***")
             Exit Sub

@@ -245,6 +245,14 @@ Partial Public Class FormMEMORIALGERAL
         If NCDG = 10 Then X2L = Format(Math.Abs(((LA - Fix(LA)) * 60 - (Fix((LA - Fix(LA)) * 60))) * 60), "00.0000000000")
         If NCDG = 11 Then X2L = Format(Math.Abs(((LA - Fix(LA)) * 60 - (Fix((LA - Fix(LA)) * 60))) * 60), "00.00000000000")
         If NCDG = 12 Then X2L = Format(Math.Abs(((LA - Fix(LA)) * 60 - (Fix((LA - Fix(LA)) * 60))) * 60), "00.000000000000")
+        If Val(X2L) >= 60 Then
+            X2L = Replace(X2L, "6", "0", 1, 1)
+            MINL = Val(MINL) + 1
+            If MINL = "60" Then
+                MINL = "0"
+                CD = Val(CD) + 1
+            End If
+        End If
 
         ' Format follows the current culture. After this Replace the seconds carry a decimal comma
         ' whether the culture wrote a point or a comma.
@@ -275,6 +283,14 @@ Partial Public Class FormMEMORIALGERAL
         If NCDG = 10 Then X2L2 = Format(Math.Abs(((LA - Fix(LA)) * 60 - (Fix((LA - Fix(LA)) * 60))) * 60), "00.0000000000")
         If NCDG = 11 Then X2L2 = Format(Math.Abs(((LA - Fix(LA)) * 60 - (Fix((LA - Fix(LA)) * 60))) * 60), "00.00000000000")
         If NCDG = 12 Then X2L2 = Format(Math.Abs(((LA - Fix(LA)) * 60 - (Fix((LA - Fix(LA)) * 60))) * 60), "00.000000000000")
+        If Val(X2L2) >= 60 Then
+            X2L2 = Replace(X2L2, "6", "0", 1, 1)
+            MINL2 = Val(MINL2) + 1
+            If MINL2 = "60" Then
+                MINL2 = "0"
+                CD2 = Val(CD2) + 1
+            End If
+        End If
 
         SEGL2 = Replace(X2L2, ".", ",")
         VLA = CD2 & "°" & MINL2 & "'" & SEGL2 & Chr(34) & " " & ComboBox3.Text

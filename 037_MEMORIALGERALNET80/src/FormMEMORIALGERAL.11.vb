@@ -50,26 +50,26 @@ Partial Public Class FormMEMORIALGERAL
         AnguloW = VLACM
         GrausW = CStr(Math.Abs(Fix(AnguloW)))
         MinutosW = CStr(Math.Abs(Fix((AnguloW - Fix(AnguloW)) * 60)))
-        SegundosW = Format$(Math.Abs(((AnguloW - Fix(AnguloW)) * 60 - Fix((AnguloW - Fix(AnguloW)) * 60)) * 60), "00.00000")
+        SegundosW = Format$(Math.Abs(((AnguloW - Fix(AnguloW)) * 60 - Fix((AnguloW - Fix(AnguloW)) * 60)) * 60), "00.00000").Replace(",", ".")
         A5OrigemS = GrausW
         A6OrigemS = MinutosW.PadLeft(2, "0")
         ValorW = Fix(Val(SegundosW))
         A7InteiroS = ValorW.ToString.PadLeft(2, "0")
         ValorW = Val(SegundosW)
-        A7DecimoS = ValorW.ToString
+        A7DecimoS = ValorW.ToString.Replace(",", ".")
         ValorW = Fix((Val(A7DecimoS) - Fix(Val(A7InteiroS))) * 100000)
         A7DecimoS = ValorW.ToString.PadLeft(5, "0")
 
         AnguloW = VLOCM
         GrausW = CStr(Math.Abs(Fix(AnguloW)))
         MinutosW = CStr(Math.Abs(Fix((AnguloW - Fix(AnguloW)) * 60)))
-        SegundosW = Format$(Math.Abs(((AnguloW - Fix(AnguloW)) * 60 - Fix((AnguloW - Fix(AnguloW)) * 60)) * 60), "00.00000")
+        SegundosW = Format$(Math.Abs(((AnguloW - Fix(AnguloW)) * 60 - Fix((AnguloW - Fix(AnguloW)) * 60)) * 60), "00.00000").Replace(",", ".")
         B5OrigemS = GrausW
         B6OrigemS = MinutosW.PadLeft(2, "0")
         ValorW = Fix(Val(SegundosW))
         B7InteiroS = ValorW.ToString.PadLeft(2, "0")
         ValorW = Val(SegundosW)
-        B7DecimoS = ValorW.ToString
+        B7DecimoS = ValorW.ToString.Replace(",", ".")
         ValorW = Fix((Val(B7DecimoS) - Fix(Val(B7InteiroS))) * 100000)
         B7DecimoS = ValorW.ToString.PadLeft(5, "0")
 
@@ -91,14 +91,14 @@ Partial Public Class FormMEMORIALGERAL
         LAT_MINUTOS = ((LAT_POSITIVA - LAT_GRAUS) * 100)
         ' LAT_SEGUNDOS holds whole minutes and LAT_DECIMOS the seconds, as laid out in the packed
         ' value.
-        LAT_SEGUNDOS = Int(LAT_MINUTOS)
+        LAT_SEGUNDOS = Int(Math.Round(LAT_MINUTOS, 6))
         LAT_DECIMOS = ((LAT_MINUTOS - LAT_SEGUNDOS) * 100)
 
         SINAL_LON = Math.Sign(LongitudeMC)
         LON_POSITIVA = LongitudeMC * SINAL_LON
         LON_GRAUS = Int(LON_POSITIVA)
         LON_MINUTOS = ((LON_POSITIVA - LON_GRAUS) * 100)
-        LON_SEGUNDOS = Int(LON_MINUTOS)
+        LON_SEGUNDOS = Int(Math.Round(LON_MINUTOS, 6))
         LON_DECIMOS = ((LON_MINUTOS - LON_SEGUNDOS) * 100)
 
         LatitudeCDMC = ((LAT_GRAUS + (LAT_SEGUNDOS / 60) + (LAT_DECIMOS / 3600)) * (SINAL_LAT))
@@ -132,6 +132,14 @@ Partial Public Class FormMEMORIALGERAL
         GrausW = CStr(Math.Abs(Fix(AnguloW)))
         MinutosW = CStr(Math.Abs(Fix((AnguloW - Fix(AnguloW)) * 60)))
         SegundosW = Format$(Math.Abs(((AnguloW - Fix(AnguloW)) * 60 - Fix((AnguloW - Fix(AnguloW)) * 60)) * 60), "00.000")
+        If Val(SegundosW) >= 60 Then
+            SegundosW = Replace(SegundosW, "6", "0", 1, 1)
+            MinutosW = Val(MinutosW) + 1
+            If MinutosW = "60" Then
+                MinutosW = "0"
+                GrausW = Val(GrausW) + 1
+            End If
+        End If
         VCM = CONVMAN + GrausW + "°" + MinutosW + "'" + SegundosW + """ "
 
         VFATORESCALA = Format$(K, "#0.00000000")
@@ -202,6 +210,9 @@ Partial Public Class FormMEMORIALGERAL
         End If
 
         A2FATOR = 0.003352891869237217
+        If IDATUM = 1 Then A2FATOR = (CMA - 6356911.94612795) / CMA
+        If IDATUM = 2 Then A2FATOR = (CMA - 6356752.31424518) / CMA
+        If IDATUM = 3 Then A2FATOR = (CMA - 6356752.31) / CMA
 
         XUTM = Val(VUTMX)
         YUTM = Val(VUTMY)
@@ -386,7 +397,7 @@ Partial Public Class FormMEMORIALGERAL
         SEMIEIXOA = CMA
         SEMIEIXOB = CMB
         ' In this routine A2FATOR is the first eccentricity sqrt(a² - b²) / a and B2FATOR is its
-        ' square. This is not the constant used under the same name in CALCULA_FATOR_ESCALAX.
+        ' square. This is not the flattening used under the same name in CALCULA_FATOR_ESCALAX.
         A2FATOR = Math.Sqrt((SEMIEIXOA ^ 2.0#) - (SEMIEIXOB ^ 2.0#)) / SEMIEIXOA
         B2FATOR = A2FATOR ^ 2.0#
 
@@ -403,10 +414,10 @@ Partial Public Class FormMEMORIALGERAL
         COEFA2 = COEFA * SEMIEIXOA * (1 - B2FATOR) * PI / 180
         FATORGRAUS = 180 / (Math.Atan(1.0#) * 4)
 
-        ' Int rounds toward minus infinity, so for a negative value 1 + Int gives the degrees
-        ' truncated toward zero. The *100 that follows reads the packed minutes.
+        ' For a negative value Fix gives the degrees truncated toward zero, also for a whole
+        ' degree. The *100 that follows reads the packed minutes.
         If LongitudeMC < 0 Then
-            B5OrigemW = 1 + Int(LongitudeMC)
+            B5OrigemW = Fix(LongitudeMC)
         Else
             B5OrigemW = Int(LongitudeMC)
         End If
@@ -416,7 +427,7 @@ Partial Public Class FormMEMORIALGERAL
             B10OrigemW = B5OrigemW + B7OrigemW + (B6OrigemW - (1.0# + Int(B6OrigemW))) * 100 / 3600
         Else
             B7OrigemW = Int(B6OrigemW) / 60
-            B10OrigemW = B5OrigemW + B7OrigemW + (Int(B6OrigemW) - B6OrigemW) * 100 / 3600
+            B10OrigemW = B5OrigemW + B7OrigemW + (B6OrigemW - Int(B6OrigemW)) * 100 / 3600
         End If
 
         COEFC = 0.234375 * E4 + 0.41015625 * E6 + 0.538330078125 * E8 + 0.63446044921875 * E10
@@ -425,7 +436,7 @@ Partial Public Class FormMEMORIALGERAL
         COEFF = 0.00487518310546875 * E10
 
         If LatitudeMC < 0 Then
-            N5DestinoW = 1 + Int(LatitudeMC)
+            N5DestinoW = Fix(LatitudeMC)
         Else
             N5DestinoW = Int(LatitudeMC)
         End If
@@ -435,13 +446,13 @@ Partial Public Class FormMEMORIALGERAL
             N10DestinoW = N5DestinoW + N7DestinoW + (N6DestinoW - (1.0# + Int(N6DestinoW))) * 100 / 3600
         Else
             N7DestinoW = Int(N6DestinoW) / 60
-            N10DestinoW = N5DestinoW + N7DestinoW + (Int(N6DestinoW) - N6DestinoW) * 100 / 3600
+            N10DestinoW = N5DestinoW + N7DestinoW + (N6DestinoW - Int(N6DestinoW)) * 100 / 3600
         End If
 
         ' Repeats the B10OrigemW conversion of the same longitude. C10OrigemW below likewise
         ' repeats N10DestinoW.
         If LongitudeMC < 0 Then
-            D5OrigemW = 1 + Int(LongitudeMC)
+            D5OrigemW = Fix(LongitudeMC)
         Else
             D5OrigemW = Int(LongitudeMC)
         End If
@@ -451,7 +462,7 @@ Partial Public Class FormMEMORIALGERAL
             D10OrigemW = D5OrigemW + D7OrigemW + (D6OrigemW - (1.0# + Int(D6OrigemW))) * 100 / 3600
         Else
             D7OrigemW = Int(D6OrigemW) / 60
-            D10OrigemW = D5OrigemW + D7OrigemW + (Int(D6OrigemW) - D6OrigemW) * 100 / 3600
+            D10OrigemW = D5OrigemW + D7OrigemW + (D6OrigemW - Int(D6OrigemW)) * 100 / 3600
         End If
 
         ' Prime vertical radius of curvature, a / sqrt(1 - e² sin² lat).
@@ -468,7 +479,7 @@ Partial Public Class FormMEMORIALGERAL
         A4Q = A4 ^ 2
 
         If LatitudeMC < 0 Then
-            C5OrigemW = 1 + Int(LatitudeMC)
+            C5OrigemW = Fix(LatitudeMC)
         Else
             C5OrigemW = Int(LatitudeMC)
         End If
@@ -478,12 +489,12 @@ Partial Public Class FormMEMORIALGERAL
             C10OrigemW = C5OrigemW + C7OrigemW + (C6OrigemW - (1.0# + Int(C6OrigemW))) * 100 / 3600
         Else
             C7OrigemW = Int(C6OrigemW) / 60
-            C10OrigemW = C5OrigemW + C7OrigemW + (Int(C6OrigemW) - C6OrigemW) * 100 / 3600
+            C10OrigemW = C5OrigemW + C7OrigemW + (C6OrigemW - Int(C6OrigemW)) * 100 / 3600
         End If
 
         R4 = 5.5245825495862E-22 * N31Origem * Math.Sin(RADIANOS(N10DestinoW * Math.Sign(N10DestinoW))) * Math.Cos(RADIANOS(N10DestinoW * Math.Sign(N10DestinoW))) ^ 3 / 24 * (5 - Math.Tan(RADIANOS(N10DestinoW * Math.Sign(N10DestinoW))) ^ 2 + 9 * A4Q * Math.Cos(RADIANOS(N10DestinoW * Math.Sign(N10DestinoW))) ^ 2 + 4 * A4Q ^ 2 * Math.Cos(RADIANOS(N10DestinoW * Math.Sign(N10DestinoW))) ^ 4) * 0.9996 * 1.0E+16 * ((B10OrigemW - XORJ) * 3600 * 0.0001 * Math.Sign((B10OrigemW - XORJ) * 3600 * 0.0001)) ^ 4
 
-        R6 = 1.29852166793243E-32 * N31Origem * (Math.Sin(RADIANOS(C10OrigemW * Math.Sign(C10OrigemW))) * (Math.Cos(RADIANOS(C10OrigemW * Math.Sign(C10OrigemW))) ^ 5 / 720) * (61 - 58 * Math.Tan(RADIANOS(C10OrigemW * Math.Sign(C10OrigemW))) ^ 2 + Math.Tan(RADIANOS(C10OrigemW * Math.Sign(C10OrigemW))) ^ 4 + 270 * A4Q * Math.Cos(C10OrigemW * Math.Sign(C10OrigemW)) ^ 2 - 330 * A4Q * Math.Sin(C10OrigemW * Math.Sign(C10OrigemW)) ^ 2) * 0.9996 * 1.0E+24) * (0.0001 * (XORJ * Math.Sign(XORJ) - D10OrigemW * Math.Sign(D10OrigemW)) * 3600 * Math.Sign(0.0001 * (D10OrigemW * Math.Sign(XORJ) - XORJ * Math.Sign(D10OrigemW)) * 3600)) ^ 6
+        R6 = 1.29852166793243E-32 * N31Origem * (Math.Sin(RADIANOS(C10OrigemW * Math.Sign(C10OrigemW))) * (Math.Cos(RADIANOS(C10OrigemW * Math.Sign(C10OrigemW))) ^ 5 / 720) * (61 - 58 * Math.Tan(RADIANOS(C10OrigemW * Math.Sign(C10OrigemW))) ^ 2 + Math.Tan(RADIANOS(C10OrigemW * Math.Sign(C10OrigemW))) ^ 4 + 270 * A4Q * Math.Cos(RADIANOS(C10OrigemW * Math.Sign(C10OrigemW))) ^ 2 - 330 * A4Q * Math.Sin(RADIANOS(C10OrigemW * Math.Sign(C10OrigemW))) ^ 2) * 0.9996 * 1.0E+24) * (0.0001 * (XORJ * Math.Sign(XORJ) - D10OrigemW * Math.Sign(D10OrigemW)) * 3600 * Math.Sign(0.0001 * (D10OrigemW * Math.Sign(XORJ) - XORJ * Math.Sign(D10OrigemW)) * 3600)) ^ 6
 
         R7 = R1 + R3 + R4 + R6
 
@@ -678,14 +689,13 @@ Partial Public Class FormMEMORIALGERAL
         If NCD = 2 Then A9SSSS = Format$(Math.Abs(ANGRSS), "00.00")
         If NCD = 3 Then A9SSSS = Format$(Math.Abs(ANGRSS), "00.000")
         If NCD = 4 Then A9SSSS = Format$(Math.Abs(ANGRSS), "00.0000")
-        ' Only the NCD = 0 format can produce exactly "60", so the carry into minutes and degrees
-        ' applies to whole seconds only.
-        If A9SSSS = "60" Then
-            A9SSSS = "00"
-            A9SSMM = Format$(Math.Abs(ANGRMM + 1), "00")
+        ' Seconds that round up to 60, at any NCD, carry into the minutes and the degrees.
+        If A9SSSS.StartsWith("60") Then
+            A9SSSS = Replace(A9SSSS, "6", "0", 1, 1)
+            A9SSMM = Format$(Math.Abs(ANGRMM) + 1, "00")
             If A9SSMM = "60" Then
                 A9SSMM = "00"
-                A9SSGG = Math.Abs(ANGRGG + 1)
+                A9SSGG = Math.Abs(ANGRGG) + 1
             End If
         End If
         If NCD > -1 Then A9SSSS = A9SSSS + """"

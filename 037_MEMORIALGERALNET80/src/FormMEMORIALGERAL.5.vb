@@ -26,6 +26,7 @@ Partial Public Class FormMEMORIALGERAL
 
         ' ILBP must be set before the text boxes are filled, because each TextChanged handler
         ' writes back into the arrays at ILBP.
+        If LBPONTOS.SelectedIndex < 0 Then Exit Sub
         ILBP = LBPONTOS.SelectedIndex
         TXTPONTO.Text = XPONTO(ILBP)
         TXTSITUACAO.Text = XSITUACAO(ILBP)

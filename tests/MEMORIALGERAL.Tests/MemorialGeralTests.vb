@@ -255,6 +255,10 @@ Public Class MemorialGeralTests
     <Fact>
     Public Sub Action_button_writes_its_code_and_the_data_to_the_registry()
         Seed(0)
+        ' Vertex 2 lies on the equator: a southern northing at the 10 000 000 m false origin.
+        Using k = Registry.CurrentUser.OpenSubKey(KEY, True)
+            k.SetValue("VSXCOORDY2", "10000000")
+        End Using
         Dim f = Open()
         f.TXT04.Text = "Goiania"
         f.CMDGERARMEMORIALDOC.PerformClick()
@@ -270,6 +274,24 @@ Public Class MemorialGeralTests
             Assert.Equal("-15,0123", k.GetValue("VSXLATDEC0"))
             Assert.Equal("-49,4567", k.GetValue("VSXLONDEC0"))
             Assert.InRange(Val(k.GetValue("VSXFESCALA0")), 0.9999374, 0.9999394)
+            Assert.Equal("0°0'00,0000"" S", k.GetValue("VSXLATITUDE2"))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub Old_layout_mem_is_read_to_its_last_line()
+        Seed(0)
+        ' A first line without a known header marks the old layout; "61-0" is area places 0.
+        Dim old = Path.Combine(Dir, "old.MEM")
+        File.WriteAllLines(old, {"01-MEMORIAL", "02-Sitio Velho", "57-3", "61-0", "62-2", "63-3", "64-4", "84-Oeste: Rio Verde"})
+        Dim f = Open()
+        OnFileDialog(old)
+        f.CMDABRIRDADOS.PerformClick()
+
+        NoErrors()
+        Assert.Equal("Sitio Velho", f.TXT02.Text)
+        Assert.Equal("Oeste: Rio Verde", f.TXT84.Text)
+        Assert.Equal("0", f.ComboBox11.Text)
+        f.Close()
     End Sub
 End Class
