@@ -65,7 +65,9 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
 
             ' WaitForExit blocks AutoCAD until the helper ends. A result of 1 only means it
             ' started and exited, since its exit code is never read.
-            Process.Start(info).WaitForExit()
+            Using XPROCESSO As Process = Process.Start(info)
+                XPROCESSO.WaitForExit()
+            End Using
 
             XRETCOD = 1
 
@@ -113,7 +115,9 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
             info.WindowStyle = ProcessWindowStyle.Hidden
             info.Verb = "runas"
 
-            Process.Start(info).WaitForExit()
+            Using XPROCESSO As Process = Process.Start(info)
+                XPROCESSO.WaitForExit()
+            End Using
 
             XRETCOD = 1
             MsgBox("MEMORIAL CRIADO COM SUCESSO!")
@@ -305,7 +309,9 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
             info.Arguments = LINHA
             info.Verb = "runas"
 
-            Process.Start(info).WaitForExit()
+            Using XPROCESSO As Process = Process.Start(info)
+                XPROCESSO.WaitForExit()
+            End Using
 
             XRETCOD = 1
 
@@ -510,7 +516,9 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
             info.Arguments = XCODIGO
             info.Verb = "runas"
 
-            Process.Start(info).WaitForExit()
+            Using XPROCESSO As Process = Process.Start(info)
+                XPROCESSO.WaitForExit()
+            End Using
 
             XRETCOD = 1
 
@@ -536,11 +544,18 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
         info.Arguments = PARAM
         info.Verb = "runas"
 
-        Process.Start(info).WaitForExit()
+        Try
+            Using XPROCESSO As Process = Process.Start(info)
+                XPROCESSO.WaitForExit()
+            End Using
 
-        XRETCOD = 1
+            XRETCOD = 1
 
-        MsgBox("PARCELA CONSULTADA COM SUCESSO!")
+            MsgBox("PARCELA CONSULTADA COM SUCESSO!")
+        Catch ex As System.Exception
+            XRETCOD = 0
+            MsgBox(ex.Message)
+        End Try
 
         Dim Resval As ResultBuffer = New ResultBuffer(New TypedValue(LispDataType.Int16, XRETCOD))
 

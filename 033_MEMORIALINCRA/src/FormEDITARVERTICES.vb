@@ -153,13 +153,13 @@ Public Class FormEDITARVERTICES
         AddCol("CONFRONTANTE", 220, True)
 
         Me.pnlClip.Controls.Add(Me.grd)
+        Me.pnlGrid.Controls.Add(Me.pnlClip)
         Me.pnlGrid.Controls.Add(Me.hbar)
         Me.pnlGrid.Controls.Add(Me.vbar)
-        Me.pnlGrid.Controls.Add(Me.pnlClip)
 
-        ' Adiciona rodape e area da grade
-        Me.Controls.Add(Me.pnlBase)
+        ' Adiciona area da grade e rodape
         Me.Controls.Add(Me.pnlGrid)
+        Me.Controls.Add(Me.pnlBase)
 
         Me.AcceptButton = Me.btnOK
         Me.CancelButton = Me.btnVoltar
@@ -407,11 +407,21 @@ Public Class FormEDITARVERTICES
                 "   NNNNNNN = sequencial, ate 7 numeros e/ou letras" & vbCrLf & vbCrLf & _
                 "   Exemplos: CZWI-M-000640   A2T-M-M798   M-0146", _
                 "PONTO invalido", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            ' vbar and grd.Top are reset together so the scrollbar and the grid position stay in
+            ' vbar and grd.Top are set together so the scrollbar and the grid position stay in
             ' step.
             Try
-                Me.vbar.Value = 0
-                Me.grd.Top = 0
+                Dim esp As Integer = 0
+                If Me.vbar.Enabled Then
+                    esp = Me.grd.ColumnHeadersHeight
+                    For k As Integer = 0 To firstInval - 1
+                        esp += Me.grd.Rows(k).Height
+                    Next
+                    Dim maxV As Integer = Me.vbar.Maximum - Me.vbar.LargeChange + 1
+                    If maxV < 0 Then maxV = 0
+                    If esp > maxV Then esp = maxV
+                End If
+                Me.vbar.Value = esp
+                Me.grd.Top = -Me.vbar.Value
                 Me.grd.CurrentCell = Me.grd.Rows(firstInval).Cells(C_PONTO)
             Catch
             End Try

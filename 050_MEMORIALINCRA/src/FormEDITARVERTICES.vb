@@ -119,12 +119,12 @@ Public Class FormEDITARVERTICES : Inherits Form
         AddCol("CONFRONTANTE",220,  True)
 
         pnlClip.Controls.Add(grd)
+        pnlGrid.Controls.Add(pnlClip)
         pnlGrid.Controls.Add(hbar)
         pnlGrid.Controls.Add(vbar)
-        pnlGrid.Controls.Add(pnlClip)
 
-        Me.Controls.Add(pnlBase)
         Me.Controls.Add(pnlGrid)
+        Me.Controls.Add(pnlBase)
 
         ' Esc triggers btnVoltar through CancelButton.
         Me.AcceptButton = btnOK

@@ -107,7 +107,7 @@ Partial Public Class FormMEMORIALINCRA
         Dim L15 As Double = L14 * COR
         Dim L16 As Double = Math.Tan(LAT) / (3 * NLAT ^ 3 * SENIT) * (1 + Math.Tan(LAT) ^ 2 - (EL ^ 2) * Math.Cos(LAT) ^ 2 - 2 * (EL ^ 4) * Math.Cos(LAT) ^ 4) * 10 ^ 18 / 0.9988004799360002
         Dim L17 As Double = L16 * COR ^ 3
-        Dim L18 As Double = Math.Tan(LAT) / 15 / NLAT ^ 5 / SENIT * (2 + 5 * Math.Tan(LAT) ^ 5 + 3 * Math.Tan(LAT) ^ 4) * 10 ^ 30 / 0.9980015993601282
+        Dim L18 As Double = Math.Tan(LAT) / 15 / NLAT ^ 5 / SENIT * (2 + 5 * Math.Tan(LAT) ^ 2 + 3 * Math.Tan(LAT) ^ 4) * 10 ^ 30 / 0.9980015993601282
         Dim L19 As Double = L18 * COR ^ 5
         Dim R2 As Double
         If VX1 > 500000 Then
@@ -169,8 +169,11 @@ Partial Public Class FormMEMORIALINCRA
             A = 6378137
         End If
 
-        ' FP2 is 1/298.25 and stays the same for every IDATUM, while A follows the IDATUM choice.
+        ' FP2 is 1/298.25 for IDATUM 0; the other datums take theirs from their semi-minor axes.
         Dim FP2 = 0.003352891869237217
+        If IDATUM = 1 Then FP2 = (A - 6356911.94612795) / A
+        If IDATUM = 2 Then FP2 = (A - 6356752.31424518) / A
+        If IDATUM = 3 Then FP2 = (A - 6356752.31) / A
 
         VX1 = Val(VUTMX)
         VY1 = Val(VUTMY)
@@ -355,6 +358,14 @@ Partial Public Class FormMEMORIALINCRA
         VG = Math.Abs(Fix(VMX))
         Vm = Math.Abs(Fix((VMX - Fix(VMX)) * 60))
         VS = Format(Math.Abs(((((VMX - (Fix(VMX))) * 60)) - Fix(((VMX - (Fix(VMX))) * 60))) * 60), "00.000")
+        If Val(VS) >= 60 Then
+            VS = Replace(VS, "6", "0", 1, 1)
+            Vm = Val(Vm) + 1
+            If Vm = "60" Then
+                Vm = "0"
+                VG = Val(VG) + 1
+            End If
+        End If
         VCM = VSINAL & VG & "°" & Vm & "'" & VS & Chr(34) & " "
         ' This overwrites the value stored by CALCULA_FATOR_ESCALAX, so whichever routine runs
         ' last decides the reported factor.

@@ -199,6 +199,7 @@ Partial Public Class FormMEMORIALINCRA
 		If TXTPONTO.Text = "" Then Exit Sub
 		Dim I As Integer
 		I = ComboBox1.SelectedIndex
+		If I < 0 Then Exit Sub
 		If I > 4 Then MsgBox(I)
 		' The first character of the chosen XLPONTO entry replaces the fifth character of the
 		' point name. Example: "ABCD1234" with entry "V..." becomes "ABCDV234". If the name is
@@ -262,6 +263,7 @@ Partial Public Class FormMEMORIALINCRA
 	Private Sub LBPONTOS_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LBPONTOS.SelectedIndexChanged
 		ComboBox1.Items.Clear()
 		ComboBox1.Items.AddRange(XLPONTO)
+		If LBPONTOS.SelectedIndex < 0 Then Exit Sub
 		ILBP = LBPONTOS.SelectedIndex
 		' ILBP must be set before the text boxes are filled. Their TextChanged handlers write back
 		' into index ILBP, so they would otherwise overwrite the previously selected vertex.

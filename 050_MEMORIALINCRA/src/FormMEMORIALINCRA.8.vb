@@ -71,7 +71,7 @@ Partial Public Class FormMEMORIALINCRA
         ComboBox5.Text = Mid(X12, 4)
         ComboBox6.Text = Mid(X13, 4)
         ' With no saved value, the first entry of XLPONTO is used.
-        If X14 = "" Then
+        If Mid(X14, 4) = "" Then
             ComboBox1.Text = XLPONTO(0)
         Else
             ComboBox1.Text = Mid(X14, 4)

@@ -65,6 +65,7 @@ Partial Public Class FormPARCELAINCRA
         End Try
         ' Blocks until the external lookup ends, so its output file can be checked afterwards.
         processo.WaitForExit()
+        processo.Dispose()
         Dim xarq As String = XDRV & "INCRA\" & XCODIGOI & ".csv"
         If IO.File.Exists(xarq) Then
             ' A file under 100 bytes counts as a failed lookup and is deleted, so the lookup

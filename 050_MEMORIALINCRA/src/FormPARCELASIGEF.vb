@@ -79,7 +79,9 @@ Public Class FormPARCELASIGEF
             psi.Arguments = ARGSEGURO(XCODIGO) & " " & ARGSEGURO(XCPF) & " " & ARGSEGURO(XSENHA)
             psi.Verb = "runas"
             ' Blocks until the tool exits, because the files are checked only afterwards.
-            Process.Start(psi).WaitForExit()
+            Using XPROC As Process = Process.Start(psi)
+                XPROC.WaitForExit()
+            End Using
 
 
             Dim XARQUIVO1 As String = XDRV & "SIGEF\" & XCODIGO & "-informa.csv"

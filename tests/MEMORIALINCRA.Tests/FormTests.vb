@@ -83,6 +83,24 @@ Public Class FormTests
         Assert.Equal(10008.32, Double.Parse(CStr(RegValue("X85")), CultureInfo.InvariantCulture), 1)
         Assert.Equal("1.0008", RegValue("X86"))
         Assert.Equal(400.17, Double.Parse(CStr(RegValue("X87")), CultureInfo.InvariantCulture), 1)
+
+        ' A 100.42 m by 100 m rectangle whose north side lies on the equator: the equator corners
+        ' are at latitude 0, the south corners keep their sign in the local plane (vertex 2's side
+        ' runs north), and the area is rounded once, to 10050.35 (rounded first to 10050.355 it
+        ' would become 10050.36).
+        SquareKey({({"500000", "9999900"}), ({"500100.42", "9999900"}), ({"500100.42", "10000000"}), ({"500000", "10000000"})}).Close()
+        Drive(Sub() Click(Shown(Of FormMEMORIALINCRA)(), "CMDQUADROANALITICO"),
+              Sub() Call New ClassMEMORIALINCRA().NewCmd1())
+        Assert.Equal("0°00'00,00000"" S", CStr(RegValue("X202")).Split(";"c)(11))
+        Assert.Equal("0°00'00""", CStr(RegValue("X201")).Split(";"c)(27))
+        Assert.Equal(10050.35, Double.Parse(CStr(RegValue("X85")), CultureInfo.InvariantCulture), 2)
+
+        ' First vertex at 503623.18 E, where the convergence is 0'59.9998": shown with three
+        ' decimals it rounds up to a full minute, which is carried.
+        SquareKey({({"503623.18", "7000000"}), ({"503723.18", "7000000"}), ({"503723.18", "7000100"}), ({"503623.18", "7000100"})}).Close()
+        Drive(Sub() Click(Shown(Of FormMEMORIALINCRA)(), "CMDQUADROANALITICO"),
+              Sub() Call New ClassMEMORIALINCRA().NewCmd1())
+        Assert.StartsWith("-0°1'00", CStr(RegValue("X55")))
     End Sub
 
     ' A .MEM file of each format (one line per vertex, one line per field, the old format) is

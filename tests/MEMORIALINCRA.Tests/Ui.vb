@@ -145,15 +145,15 @@ Friend Module Ui
         Return String.Join(";", f) & ";*"
     End Function
 
-    ''' <summary>A 100 m square in UTM zone 22 S (central meridian 51 W), closed (5 records), with filled property data.</summary>
-    Public Function SquareKey() As RegistryKey
+    ''' <summary>A 100 m square in UTM zone 22 S (central meridian 51 W), or the four corners (x, y) given, closed (5 records), with filled property data.</summary>
+    Public Function SquareKey(Optional corners As String()() = Nothing) As RegistryKey
         Dim k = NewKey("X00", "*", "X11", "51", "X15", "S", "X02", "Fazenda Boa Vista", "X03", "Ana Souza", "X04", "Lages",
                        "X05", "SC", "X06", "Lages", "X07", "12345")
         k.SetValue("X20", 5, RegistryValueKind.DWord)
         k.SetValue("X64", 5, RegistryValueKind.DWord)
-        Dim xy = {({"500000", "7000000"}), ({"500100", "7000000"}), ({"500100", "7000100"}), ({"500000", "7000100"}), ({"500000", "7000000"})}
+        Dim xy = If(corners, {({"500000", "7000000"}), ({"500100", "7000000"}), ({"500100", "7000100"}), ({"500000", "7000100"})})
         For i = 0 To 4
-            k.SetValue("X20" & i, Packed(i + 1, "ABCD-M-000" & (i Mod 4 + 1), xy(i)(0), xy(i)(1), "100", "Estrada " & (i Mod 4 + 1), "1F" & i))
+            k.SetValue("X20" & i, Packed(i + 1, "ABCD-M-000" & (i Mod 4 + 1), xy(i Mod 4)(0), xy(i Mod 4)(1), "100", "Estrada " & (i Mod 4 + 1), "1F" & i))
         Next
         Return k
     End Function
