@@ -245,14 +245,7 @@ Partial Public Class FormMEMORIALGERAL
         If NCDG = 10 Then X2L = Format(Math.Abs(((LA - Fix(LA)) * 60 - (Fix((LA - Fix(LA)) * 60))) * 60), "00.0000000000")
         If NCDG = 11 Then X2L = Format(Math.Abs(((LA - Fix(LA)) * 60 - (Fix((LA - Fix(LA)) * 60))) * 60), "00.00000000000")
         If NCDG = 12 Then X2L = Format(Math.Abs(((LA - Fix(LA)) * 60 - (Fix((LA - Fix(LA)) * 60))) * 60), "00.000000000000")
-        If Val(X2L) >= 60 Then
-            X2L = Replace(X2L, "6", "0", 1, 1)
-            MINL = Val(MINL) + 1
-            If MINL = "60" Then
-                MINL = "0"
-                CD = Val(CD) + 1
-            End If
-        End If
+        TRANSPORTA_SEGUNDOS(X2L, MINL, CD)
 
         ' Format follows the current culture. After this Replace the seconds carry a decimal comma
         ' whether the culture wrote a point or a comma.
@@ -283,14 +276,7 @@ Partial Public Class FormMEMORIALGERAL
         If NCDG = 10 Then X2L2 = Format(Math.Abs(((LA - Fix(LA)) * 60 - (Fix((LA - Fix(LA)) * 60))) * 60), "00.0000000000")
         If NCDG = 11 Then X2L2 = Format(Math.Abs(((LA - Fix(LA)) * 60 - (Fix((LA - Fix(LA)) * 60))) * 60), "00.00000000000")
         If NCDG = 12 Then X2L2 = Format(Math.Abs(((LA - Fix(LA)) * 60 - (Fix((LA - Fix(LA)) * 60))) * 60), "00.000000000000")
-        If Val(X2L2) >= 60 Then
-            X2L2 = Replace(X2L2, "6", "0", 1, 1)
-            MINL2 = Val(MINL2) + 1
-            If MINL2 = "60" Then
-                MINL2 = "0"
-                CD2 = Val(CD2) + 1
-            End If
-        End If
+        TRANSPORTA_SEGUNDOS(X2L2, MINL2, CD2)
 
         SEGL2 = Replace(X2L2, ".", ",")
         VLA = CD2 & "°" & MINL2 & "'" & SEGL2 & Chr(34) & " " & ComboBox3.Text
@@ -307,11 +293,25 @@ Partial Public Class FormMEMORIALGERAL
     End Sub
 
     ''' <summary>
-    ''' Needs value between -1 and 1. Log((1/v+1)/(1/v-1))/2 equals Log((1+v)/(1-v))/2.
+    ''' Needs value between -1 and 1.
     ''' </summary>
     Public Function ATanH(ByVal value As Double) As Double
         Return Math.Log((1 + value) / (1 - value)) / 2
     End Function
+
+    ''' <summary>
+    ''' Seconds text that rounded up to 60 ("60", "60,000") starts again at 0 and carries one
+    ''' minute, and 60 minutes carry one degree. Minutes are written without padding.
+    ''' </summary>
+    Private Sub TRANSPORTA_SEGUNDOS(ByRef SEG As String, ByRef MINU As String, ByRef GRAU As String)
+        If Val(SEG) < 60 Then Exit Sub
+        SEG = Replace(SEG, "6", "0", 1, 1)
+        MINU = Val(MINU) + 1
+        If MINU = "60" Then
+            MINU = "0"
+            GRAU = Val(GRAU) + 1
+        End If
+    End Sub
 
     ''' <summary>
     ''' Coordinate conversion that assumes the southern hemisphere throughout. It reads XMC for the

@@ -132,14 +132,7 @@ Partial Public Class FormMEMORIALGERAL
         GrausW = CStr(Math.Abs(Fix(AnguloW)))
         MinutosW = CStr(Math.Abs(Fix((AnguloW - Fix(AnguloW)) * 60)))
         SegundosW = Format$(Math.Abs(((AnguloW - Fix(AnguloW)) * 60 - Fix((AnguloW - Fix(AnguloW)) * 60)) * 60), "00.000")
-        If Val(SegundosW) >= 60 Then
-            SegundosW = Replace(SegundosW, "6", "0", 1, 1)
-            MinutosW = Val(MinutosW) + 1
-            If MinutosW = "60" Then
-                MinutosW = "0"
-                GrausW = Val(GrausW) + 1
-            End If
-        End If
+        TRANSPORTA_SEGUNDOS(SegundosW, MinutosW, GrausW)
         VCM = CONVMAN + GrausW + "°" + MinutosW + "'" + SegundosW + """ "
 
         VFATORESCALA = Format$(K, "#0.00000000")

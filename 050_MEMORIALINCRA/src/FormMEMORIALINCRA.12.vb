@@ -322,14 +322,7 @@ Partial Public Class FormMEMORIALINCRA
             Sec1 = Format(Math.Abs(((((decimal_value - Fix(decimal_value)) * 60) - Fix(((decimal_value - Fix(decimal_value)) * 60))) * 60)), "00.000000000000")
         End If
 
-        If Val(Sec1) >= 60 Then
-            Sec1 = Replace(Sec1, "6", "0", 1, 1)
-            Min1 = Format(Val(Min1) + 1, "00")
-            If Min1 = "60" Then
-                Min1 = "00"
-                GRAU1 = Val(GRAU1) + 1
-            End If
-        End If
+        TRANSPORTA_SEGUNDOS(Sec1, Min1, GRAU1, "00")
 
         ' The output uses a comma as the decimal separator. Text that already holds a comma is
         ' unchanged.
@@ -393,14 +386,7 @@ Partial Public Class FormMEMORIALINCRA
             Sec2 = Format(Math.Abs(((((decimal_value - Fix(decimal_value)) * 60) - Fix(((decimal_value - Fix(decimal_value)) * 60))) * 60)), "00.000000000000")
         End If
 
-        If Val(Sec2) >= 60 Then
-            Sec2 = Replace(Sec2, "6", "0", 1, 1)
-            Min2 = Format(Val(Min2) + 1, "00")
-            If Min2 = "60" Then
-                Min2 = "00"
-                GRAU2 = Val(GRAU2) + 1
-            End If
-        End If
+        TRANSPORTA_SEGUNDOS(Sec2, Min2, GRAU2, "00")
 
         Sec2 = Replace(Sec2, ".", ",")
 
@@ -421,5 +407,19 @@ Partial Public Class FormMEMORIALINCRA
         'This function is the inverse hyperbolic tangent function
         ATanH = Math.Log((1 + value) / (1 - value)) / 2
     End Function
+
+    ''' <summary>
+    ''' Seconds text that rounded up to 60 ("60", "60.000") starts again at 0 and carries one
+    ''' minute, written in FORMATO, and 60 minutes carry one degree.
+    ''' </summary>
+    Private Sub TRANSPORTA_SEGUNDOS(ByRef SEG As String, ByRef MINU As String, ByRef GRAU As String, ByVal FORMATO As String)
+        If Val(SEG) < 60 Then Exit Sub
+        SEG = Replace(SEG, "6", "0", 1, 1)
+        MINU = Format(Val(MINU) + 1, FORMATO)
+        If Val(MINU) = 60 Then
+            MINU = Format(0, FORMATO)
+            GRAU = Val(GRAU) + 1
+        End If
+    End Sub
 
 End Class

@@ -358,14 +358,7 @@ Partial Public Class FormMEMORIALINCRA
         VG = Math.Abs(Fix(VMX))
         Vm = Math.Abs(Fix((VMX - Fix(VMX)) * 60))
         VS = Format(Math.Abs(((((VMX - (Fix(VMX))) * 60)) - Fix(((VMX - (Fix(VMX))) * 60))) * 60), "00.000")
-        If Val(VS) >= 60 Then
-            VS = Replace(VS, "6", "0", 1, 1)
-            Vm = Val(Vm) + 1
-            If Vm = "60" Then
-                Vm = "0"
-                VG = Val(VG) + 1
-            End If
-        End If
+        TRANSPORTA_SEGUNDOS(VS, Vm, VG, "0")
         VCM = VSINAL & VG & "°" & Vm & "'" & VS & Chr(34) & " "
         ' This overwrites the value stored by CALCULA_FATOR_ESCALAX, so whichever routine runs
         ' last decides the reported factor.
