@@ -676,15 +676,20 @@ Public Class ClassCONFRO
     End Function
 
     ''' <summary>
-    ''' Returns the first bracket-balanced block after "coordinates", such as
-    ''' "[[[-48.1,-12.3],[-48.2,-12.4]]]". Returns "" when the key is missing or the brackets never
-    ''' balance.
+    ''' Returns the first ring of the block after "coordinates", such as "[[-48.1,-12.3],[-48.2,-12.4]]"
+    ''' from "[[[-48.1,-12.3],[-48.2,-12.4]],[[...]]]". Returns "" when the key is missing or the
+    ''' brackets never balance.
     ''' </summary>
     Private Function SNCICOORDS(ByVal XJSON As String) As String
         Dim XPOS As Integer = XJSON.IndexOf("""coordinates""")
         If XPOS < 0 Then Return ""
         Dim XINI As Integer = XJSON.IndexOf("["c, XPOS)
         If XINI < 0 Then Return ""
+        ' The block starts at the first ring, the last "[[" before its first number, so the
+        ' holes and the other parts of a multipart parcel stay out of the one outline.
+        Do While XINI + 2 < XJSON.Length AndAlso XJSON(XINI + 2) = "["c
+            XINI += 1
+        Loop
         Dim XNIV As Integer = 0
         Dim XFIM As Integer = -1
         Dim XPC As Integer
@@ -704,8 +709,8 @@ Public Class ClassCONFRO
     End Function
 
     ''' <summary>
-    ''' Collects every number in order and skips brackets and commas, so all rings and polygons
-    ''' flatten into one list. Parsing uses the invariant culture, so "." is the decimal separator.
+    ''' Collects every number in order and skips brackets and commas, so all the rings and polygons
+    ''' of a block would flatten into one list; SNCICOORDS hands it one ring. Parsing uses the invariant culture, so "." is the decimal separator.
     ''' "[[-48.1,-12.3]]" gives -48.1 and -12.3.
     ''' </summary>
     Private Function SNCINUMS(ByVal XBLOCO As String) As List(Of Double)

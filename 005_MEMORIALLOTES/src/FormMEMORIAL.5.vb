@@ -301,8 +301,8 @@ Partial Public Class FormMEMORIAL
 
         ' The three terms are in arcseconds; dividing by 3600 gives degrees.
         CONVDEC = (CONV5 + CONV3 + CONV1) / 3600
-        ' The sign is dropped here, and CONVDEG is always negated below, so VCM always starts with
-        ' a minus sign.
+        ' The sign is dropped here; CONVDEG below takes the sign of (longitude - meridian) ·
+        ' latitude, because the LESTE terms use only the size of the longitude difference.
         CONVABS = Math.Abs(CONVDEC)
 
         If CONVABS < 0 Then
@@ -311,15 +311,16 @@ Partial Public Class FormMEMORIAL
             GRAU = Int(CONVABS)
         End If
 
-        ' Example: CONVABS 0.5125 gives MINDEC 30.75, MINUTO 30, SEGUNDO 45 and CONVDEG -0.3045.
+        ' Example: CONVABS 0.5125 east of the meridian in the south gives MINDEC 30.75, MINUTO 30,
+        ' SEGUNDO 45 and CONVDEG -0.3045.
         MINDEC = (CONVABS - GRAU) * 60
         MINUTO = Int(MINDEC)
         SEGUNDO = Math.Abs(Int(MINDEC) - MINDEC) * 60
         SEGDEC = SEGUNDO / 10000
-        CONVDEG = -(MINUTO / 100 + GRAU + SEGDEC)
+        CONVDEG = Math.Sign((DLONGITUDE - MERIDIANO_CENTRAL_) * CONVDEC) * (MINUTO / 100 + GRAU + SEGDEC)
 
         TOTGRAU = CONVDEG
-        VCM = Format(TOTGRAU, "#00.000000")
+        VCM = Format(TOTGRAU, "+#00.000000;-#00.000000")
         ' The fixed Mid positions assume a sign, two degree digits and a one-character decimal
         ' separator. For -0.3045 the text is -00°30'45.00" followed by a space.
         VCM = Mid(VCM, 1, 3) + "°" + Mid(VCM, 5, 2) + "'" + Format(SEGDEC * 10000, "00.00") + """ "

@@ -337,7 +337,8 @@ namespace SHPIMPVB
                         var num = System.Text.RegularExpressions.Regex.Match(cp, @"^(?:ANSI\s*)?(\d+)$", System.Text.RegularExpressions.RegexOptions.IgnoreCase);
                         dbfEncoding = num.Success ? Encoding.GetEncoding(int.Parse(num.Groups[1].Value)) : Encoding.GetEncoding(cp);
                     }
-                    catch { }
+                    // A code page the runtime does not know is said, and the text is read as UTF-8.
+                    catch (Exception ex) { Console.WriteLine("Aviso: .cpg nao reconhecido, texto lido como UTF-8: " + ex.Message); }
                 }
 
                 // records

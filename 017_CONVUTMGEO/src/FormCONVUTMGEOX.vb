@@ -153,8 +153,8 @@ Public Class FormCONVUTMGEOX
             ICONV = 1
             ComboBox1.SelectedIndex = ICONV
 
-            TXTUTMX.Text = VVUTMX
-            TXTUTMY.Text = VVUTMY
+            TXTUTMX.Text = XUTMX
+            TXTUTMY.Text = XUTMY
             '
         End If
         '
@@ -180,6 +180,7 @@ Public Class FormCONVUTMGEOX
 
         XARQ = ""
         XSEP = " "
+        If ISEP = 1 Then XSEP = ","
         XEXT = "TXT"
 
         ' The last input file is remembered under VXARQR. A missing key is created with an empty
@@ -232,7 +233,7 @@ NLW:    If InStr(1, XLINE, "  ") > 0 Then
             GoTo NLW
         End If
         '
-        XLX = XLINE.Split(" ")
+        XLX = XLINE.Split(XSEP)
         ' Lines with fewer than three fields are skipped.
         VVPT = XLX(0)
         If XLX.Length < 3 Then GoTo NLX
@@ -306,8 +307,10 @@ NLY:    MsgBox("Arquivo com Coordenadas UTM convertida para GEO com sucesso!")
 
         End If
 
-        Dim frmGS As New FormCONVGEOUTM()
-        Gssoft.Gscad.ApplicationServices.Application.ShowModalDialog(frmGS)
+        If ICONV = 0 Then
+            Dim frmGS As New FormCONVGEOUTM()
+            Gssoft.Gscad.ApplicationServices.Application.ShowModalDialog(frmGS)
+        End If
 
     End Sub
     '

@@ -732,12 +732,17 @@ Public Class ClassCONFRO
     'BLOCO DE COORDENADAS DA FEICAO
     Private Function SNCICOORDS(ByVal XJSON As String) As String
 
-        ' Returns the first coordinates array with all its nesting, from its [ to the matching ],
-        ' or "" if it never closes.
+        ' Returns the first ring of the coordinates array, from its [ to the matching ], or "" if
+        ' it never closes.
         Dim XPOS As Integer = XJSON.IndexOf("""coordinates""")
         If XPOS < 0 Then Return ""
         Dim XINI As Integer = XJSON.IndexOf("["c, XPOS)
         If XINI < 0 Then Return ""
+        ' The block starts at the first ring, the last "[[" before its first number, so the
+        ' holes and the other parts of a multipart parcel stay out of the one outline.
+        Do While XINI + 2 < XJSON.Length AndAlso XJSON(XINI + 2) = "["c
+            XINI += 1
+        Loop
 
         Dim XNIVEL As Integer = 0
         Dim XFIM As Integer = -1

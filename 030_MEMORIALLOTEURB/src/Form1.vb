@@ -331,15 +331,16 @@ Partial Public Class FormMEMORIAL
         XMIN = Int(XMINS)
         XSEG = Abs(Int(XMINS) - XMINS) * 60
         XSEGD = XSEG / 10000
-        ' The convergence is returned negated and packed like the inputs, as degrees + minutes/100
-        ' + seconds/10000. So 0.5125° gives -0.3045, that is -0°30'45".
-        XGMS = -(XMIN / 100 + XGRAUS + XSEGD)
+        ' The convergence is packed like the inputs, as degrees + minutes/100 + seconds/10000, with
+        ' the sign of (longitude - meridian) · latitude: the terms above use only the size of the
+        ' longitude difference. So 0.5125° east of the meridian in the south gives -0.3045, that
+        ' is -0°30'45".
+        XGMS = Sign((XLONG2 - XMCZ) * XLONGPMA) * (XMIN / 100 + XGRAUS + XSEGD)
         XCONV = XGMS
 
-        _convergenceText = Format(XCONV, "#00.000000")
-        ' XGMS is never positive, so the text starts with "-" and two degree digits, and the
-        ' decimal separator sits at position 4. For -0.3045 the result is -00°30'45.00" with a
-        ' trailing space.
+        _convergenceText = Format(XCONV, "+#00.000000;-#00.000000")
+        ' The text starts with its sign and two degree digits, and the decimal separator sits at
+        ' position 4. For -0.3045 the result is -00°30'45.00" with a trailing space.
         _convergenceText = Mid(_convergenceText, 1, 3) & "°" & Mid(_convergenceText, 5, 2) & "'" & Format(XSEGD * 10000, "00.00") & """ "
     End Sub
     Private Function RADIANOS(ByRef ANGG As Double) As Double

@@ -167,7 +167,13 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
 
                     mlinha = ""
                     For Each nodec As XmlNode In mlistac
-                        mlinha = mlinha & nodec.InnerText & ","
+                        ' A cell holding a comma or a quote is quoted, with its quotes doubled, so
+                        ' it stays one column.
+                        If nodec.InnerText.IndexOfAny({","c, """"c}) >= 0 Then
+                            mlinha = mlinha & """" & nodec.InnerText.Replace("""", """""") & ""","
+                        Else
+                            mlinha = mlinha & nodec.InnerText & ","
+                        End If
                     Next
                     ' TrimEnd removes every trailing comma, so trailing empty cells vanish as
                     ' well: cells a, b, "", "" give "a,b".
@@ -347,64 +353,68 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
         'ABRIR ARQUIVO TXT DE VERTICES
         Dim line As String
         ' File number 1 is fixed, so no other file may be open under that number during this call.
+        ' It is closed even when a short vertex line or the spreadsheet throws.
         FileOpen(1, XARQ2, OpenMode.Input)
-        line = LineInput(1)
-
-        ' The first line is a header whose fields carry prefixes that Mid strips. Mid(s, 4) drops
-        ' three characters and Mid(s, 5) drops four.
-        Dim Words() As String = line.Split(";")
-
-        Dim oSheet As Object = oDocument.getSheets().getByIndex(0)
-
-        'NOME DA PARCELA
-        Dim xNOME As String = Mid(Words(1), 4)
-        ' getCellByPosition takes the column first, then the row, both zero-based, so (1, 5) is
-        ' cell B6. The following cells are B10, B15 and B17.
-        oSheet.getCellByPosition(1, 5).SetString(xNOME)
-
-        'NUMERO MATRICULA
-        Dim xNUMERO As String = Mid(Words(2), 5)
-        oSheet.getCellByPosition(1, 9).SetString(xNUMERO)
-
-        'NOME COMARCA
-        Dim xCOMARCA As String = Mid(Words(3), 5)
-        oSheet.getCellByPosition(1, 14).SetString(xCOMARCA)
-
-        'UF ESTADO
-        Dim xUF As String = Mid(Words(4), 5)
-        oSheet.getCellByPosition(1, 16).SetString(xUF)
-
-        ' After two characters are dropped, the rest is truncated to an integer and used as the
-        ' index of the sheet that receives the vertex lines, e.g. "ab2" selects sheet 2.
-        Dim xsheet As Integer = CInt(Int(Mid(Words(0), 3)))
-        Dim oSheetX As Object = oDocument.getSheets().getByIndex(xsheet)
-        Dim xrow As Integer = 11
-
-        oSheet.IsVisible = True
-        oSheet.IsActive = True
-
-        While Not EOF(1)
+        Try
             line = LineInput(1)
-            Words = line.Split(";")
-            ' Each vertex line needs at least 12 ";"-separated fields, written to columns A to L.
-            ' The second argument is the row, starting at row 12 and moving down one row per line.
-            oSheetX.getCellByPosition(0, xrow).SetString(Words(0))
-            oSheetX.getCellByPosition(1, xrow).SetString(Words(1))
-            oSheetX.getCellByPosition(2, xrow).SetString(Words(2))
-            oSheetX.getCellByPosition(3, xrow).SetString(Words(3))
-            oSheetX.getCellByPosition(4, xrow).SetString(Words(4))
-            oSheetX.getCellByPosition(5, xrow).SetString(Words(5))
-            oSheetX.getCellByPosition(6, xrow).SetString(Words(6))
-            oSheetX.getCellByPosition(7, xrow).SetString(Words(7))
-            oSheetX.getCellByPosition(8, xrow).SetString(Words(8))
-            oSheetX.getCellByPosition(9, xrow).SetString(Words(9))
-            oSheetX.getCellByPosition(10, xrow).SetString(Words(10))
-            oSheetX.getCellByPosition(11, xrow).SetString(Words(11))
 
-            xrow = xrow + 1
-        End While
+            ' The first line is a header whose fields carry prefixes that Mid strips. Mid(s, 4) drops
+            ' three characters and Mid(s, 5) drops four.
+            Dim Words() As String = line.Split(";")
 
-        FileClose(1)
+            Dim oSheet As Object = oDocument.getSheets().getByIndex(0)
+
+            'NOME DA PARCELA
+            Dim xNOME As String = Mid(Words(1), 4)
+            ' getCellByPosition takes the column first, then the row, both zero-based, so (1, 5) is
+            ' cell B6. The following cells are B10, B15 and B17.
+            oSheet.getCellByPosition(1, 5).SetString(xNOME)
+
+            'NUMERO MATRICULA
+            Dim xNUMERO As String = Mid(Words(2), 5)
+            oSheet.getCellByPosition(1, 9).SetString(xNUMERO)
+
+            'NOME COMARCA
+            Dim xCOMARCA As String = Mid(Words(3), 5)
+            oSheet.getCellByPosition(1, 14).SetString(xCOMARCA)
+
+            'UF ESTADO
+            Dim xUF As String = Mid(Words(4), 5)
+            oSheet.getCellByPosition(1, 16).SetString(xUF)
+
+            ' After two characters are dropped, the rest is truncated to an integer and used as the
+            ' index of the sheet that receives the vertex lines, e.g. "ab2" selects sheet 2.
+            Dim xsheet As Integer = CInt(Int(Mid(Words(0), 3)))
+            Dim oSheetX As Object = oDocument.getSheets().getByIndex(xsheet)
+            Dim xrow As Integer = 11
+
+            oSheet.IsVisible = True
+            oSheet.IsActive = True
+
+            While Not EOF(1)
+                line = LineInput(1)
+                Words = line.Split(";")
+                ' Each vertex line needs at least 12 ";"-separated fields, written to columns A to L.
+                ' The second argument is the row, starting at row 12 and moving down one row per line.
+                oSheetX.getCellByPosition(0, xrow).SetString(Words(0))
+                oSheetX.getCellByPosition(1, xrow).SetString(Words(1))
+                oSheetX.getCellByPosition(2, xrow).SetString(Words(2))
+                oSheetX.getCellByPosition(3, xrow).SetString(Words(3))
+                oSheetX.getCellByPosition(4, xrow).SetString(Words(4))
+                oSheetX.getCellByPosition(5, xrow).SetString(Words(5))
+                oSheetX.getCellByPosition(6, xrow).SetString(Words(6))
+                oSheetX.getCellByPosition(7, xrow).SetString(Words(7))
+                oSheetX.getCellByPosition(8, xrow).SetString(Words(8))
+                oSheetX.getCellByPosition(9, xrow).SetString(Words(9))
+                oSheetX.getCellByPosition(10, xrow).SetString(Words(10))
+                oSheetX.getCellByPosition(11, xrow).SetString(Words(11))
+
+                xrow = xrow + 1
+            End While
+
+        Finally
+            FileClose(1)
+        End Try
         ' Saves over the file that was loaded from XARQ1.
         oDocument.store()
 
@@ -605,7 +615,7 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
             ' Fields are separated by "|". Serial and product are empty when their tag is missing,
             ' and every failure string starts with "ERRO:".
             Return String.Format("OK|{0}|{1}|{2}", serial, produto, If(hasBase, "Base+Rover", "Rover"))
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             Return "ERRO:" & ex.Message
         End Try
     End Function
@@ -711,7 +721,7 @@ Public Class ClassMEMORIALINCRA : Implements IExtensionApplication
 
             resultBuf.Add(New Autodesk.AutoCAD.DatabaseServices.TypedValue(LispDataType.ListEnd, Nothing)) ' Fecha lista principal
             Return resultBuf
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             Return Nothing
         End Try
     End Function

@@ -212,9 +212,10 @@ Partial Public Class FormMEMORIALGERAL
         ' The central meridian comes from ComboBox4 through XMC, entered positive and negated
         ' here. Val gives 0 for text that does not start with a number.
         XORJ = Val(XMC) * (-1)
-        ' The northing is always reduced by 10 000 000 m and the easting by 500 000 m. YUTM is
-        ' therefore taken as a southern-hemisphere northing; there is no northern branch.
+        ' The easting is reduced by 500 000 m, and a southern-hemisphere northing by 10 000 000 m;
+        ' ComboBox3 "N" takes the northing as it is.
         YORJ = 10000000
+        If ComboBox3.Text = "N" Then YORJ = 0
         CONSTC = 500000
         K0 = 0.9996
 
@@ -545,13 +546,15 @@ Partial Public Class FormMEMORIALGERAL
         CONVMINI = Int(CONVMIN)
         CONVSEG = Math.Abs(Int(CONVMIN) - CONVMIN) * 60
         CONVSEGD = CONVSEG / 10000
-        ' The result is packed as a negative DD.MMSSss whatever the sign of CONVGRAUS. For
-        ' example, 0°30'15" gives -(0.30 + 0 + 0.0015) = -0.3015.
-        CONVFINAL = -(CONVMINI / 100 + CONVG + CONVSEGD)
+        ' The result is packed as DD.MMSSss. The terms above use only the size of the longitude
+        ' difference, so the sign is that of (longitude - meridian) · latitude, as in
+        ' CALCULA_CONVERGENCIA_FATORDEESCALA. For example, 0°30'15" west of the meridian in the
+        ' south gives +(0.30 + 0 + 0.0015) = 0.3015.
+        CONVFINAL = Math.Sign((D10OrigemW - XORJ) * CONVGRAUS) * (CONVMINI / 100 + CONVG + CONVSEGD)
         ValorConv = CONVFINAL
 
-        VCM = Format$(ValorConv, "#00.000000")
-        ' Cuts the packed text by position. -0.3015 formats as "-00.301500", giving "-00°30'15.00"
+        VCM = Format$(ValorConv, "+#00.000000;-#00.000000")
+        ' Cuts the packed text by position. 0.3015 formats as "+00.301500", giving "+00°30'15.00"
         ' ". This relies on two-digit degrees and a one-character decimal separator.
         VCM = Mid(VCM, 1, 3) + "°" + Mid(VCM, 5, 2) + "'" + Format$(CONVSEGD * 10000, "00.00") + """ "
 

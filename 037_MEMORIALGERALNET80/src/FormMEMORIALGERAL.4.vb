@@ -39,6 +39,11 @@ Partial Public Class FormMEMORIALGERAL
         ' These are hidden on every call, so TXT11 disappears when leaving SIMPLES-DF.
         TXT11.Visible = False
         LBL11.Visible = False
+        ' TXT06 is enabled and back at its designer place on every call: the datum templates
+        ' disable it, and SIMPLES-MG and CARTORIO-RN move it.
+        TXT06.Enabled = True
+        TXT06.Location = New System.Drawing.Point(298, 102)
+        LBL06.Location = New System.Drawing.Point(300, 88)
 
         ' These captions are set on every call, whatever the template.
         CMDGERARMEMORIALDOC.Text = "MEMORIAL -DOC" & vbCrLf & "MSOoffice"
@@ -912,9 +917,7 @@ Partial Public Class FormMEMORIALGERAL
                 TXT06.Text = XDATUM
 
                 ' In this template the datum box takes the slot at x 380 that other templates
-                ' give to TXT10. TXT10 moves to x 455 with width 25. Other branches change
-                ' TXT06 width but, apart from CARTORIO-RN, never its location, so this
-                ' position stays after switching away.
+                ' give to TXT10. TXT10 moves to x 455 with width 25.
                 TXT06.Location = New System.Drawing.Point(380, 102)
                 LBL06.Location = New System.Drawing.Point(380, 85)
                 TXT06.Width = 70

@@ -363,7 +363,7 @@ Partial Public Class ClassELTANEX
         Else
             If IDAT1 = WGS84 And IDAT2 = SIRGAS2000 Then
                 ' WGS84 => SIRGAS2000
-                IDELTAY2 = 1
+                IDELTAY2 = -1
             Else
                 IDELTAY2 = 0
             End If

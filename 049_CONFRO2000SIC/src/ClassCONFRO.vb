@@ -635,6 +635,11 @@ Public Class ClassCONFRO
         If P < 0 Then Return ""
         Dim I1 As Integer = XJSON.IndexOf("["c, P)
         If I1 < 0 Then Return ""
+        ' The block starts at the first ring, the last "[[" before its first number, so the
+        ' holes and the other parts of a multipart parcel stay out of the one outline.
+        Do While I1 + 2 < XJSON.Length AndAlso XJSON(I1 + 2) = "["c
+            I1 += 1
+        Loop
         Dim NIVEL As Integer = 0
         Dim I2 As Integer = -1
         Dim I As Integer
@@ -767,7 +772,7 @@ Public Class ClassCONFRO
                 End If
             Next I
 
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             Return New ResultBuffer(
                 New TypedValue(CInt(LispDataType.Text), "ERRO: " & ex.Message))
         End Try
@@ -801,7 +806,7 @@ Public Class ClassCONFRO
 
             File.WriteAllText(XCAMINHO & ".prj", "GEOGCS[""SIRGAS 2000"",DATUM[""Sistema_de_Referencia_Geocentrico_para_las_AmericaS_2000"",SPHEROID[""GRS 1980"",6378137,298.257222101,AUTHORITY[""EPSG"",""7019""]],AUTHORITY[""EPSG"",""6674""]],PRIMEM[""Greenwich"",0,AUTHORITY[""EPSG"",""8901""]],UNIT[""degree"",0.0174532925199433,AUTHORITY[""EPSG"",""9122""]],AUTHORITY[""EPSG"",""4674""]]", Encoding.ASCII)
             File.WriteAllText(XCAMINHO & ".cpg", "ISO-8859-1", Encoding.ASCII)
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             Return New ResultBuffer(
                 New TypedValue(CInt(LispDataType.Text), "ERRO: " & ex.Message))
         End Try
@@ -1099,7 +1104,7 @@ Public Class ClassCONFRO
             If TOTAL = 0 Then
                 Return New ResultBuffer(New TypedValue(CInt(LispDataType.Text), "ERRO: NENHUMA FEICAO ENCONTRADA NO ZIP"))
             End If
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             Return New ResultBuffer(New TypedValue(CInt(LispDataType.Text), "ERRO: " & ex.Message))
         End Try
         Return rbf
@@ -1458,7 +1463,7 @@ Public Class ClassCONFRO
                     End If
                 End If
             Next I
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             Return New ResultBuffer(New TypedValue(CInt(LispDataType.Text), "ERRO: " & ex.Message))
         End Try
 
@@ -1498,7 +1503,7 @@ Public Class ClassCONFRO
 
             File.WriteAllText(XCAMINHO & ".prj", "GEOGCS[""SIRGAS 2000"",DATUM[""Sistema_de_Referencia_Geocentrico_para_las_AmericaS_2000"",SPHEROID[""GRS 1980"",6378137,298.257222101,AUTHORITY[""EPSG"",""7019""]],AUTHORITY[""EPSG"",""6674""]],PRIMEM[""Greenwich"",0,AUTHORITY[""EPSG"",""8901""]],UNIT[""degree"",0.0174532925199433,AUTHORITY[""EPSG"",""9122""]],AUTHORITY[""EPSG"",""4674""]]", Encoding.ASCII)
             File.WriteAllText(XCAMINHO & ".cpg", "ISO-8859-1", Encoding.ASCII)
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             Return New ResultBuffer(New TypedValue(CInt(LispDataType.Text), "ERRO: " & ex.Message))
         End Try
 

@@ -180,6 +180,8 @@ Partial Public Class FormMEMORIALINCRA
         VDATUM = (Val(ComboBox4.Text) * -1)
 
         Dim N = 10000000
+        ' A northern-hemisphere northing has no false northing.
+        If ComboBox3.Text = "N" Then N = 0
         Dim es = 500000
         Dim K0 = 0.9996
         Dim N2 = ((2 / FP2) - 1) ^ -1

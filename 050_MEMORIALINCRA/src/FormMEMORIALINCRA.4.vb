@@ -39,6 +39,14 @@ Partial Public Class FormMEMORIALINCRA
 	Private Sub CMDABRIRDADOS_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMDABRIRDADOS.Click
 		XTIPO = 1
 		GR_VAR_REGX()
+		OpenFileDialog1.CheckFileExists = True
+		OpenFileDialog1.ReadOnlyChecked = True
+		OpenFileDialog1.Title = "Selecione Arquivo de Memorial INCRA.."
+		OpenFileDialog1.FileName = XARQM
+		OpenFileDialog1.DefaultExt = "MEM"
+		OpenFileDialog1.Filter = "Arquivo de Memorial INCRA (*.MEM) |*.MEM"
+		' Cancelling leaves the registry and the loaded data as they are.
+		If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 		'LIMPAR REGISTRO
 		K_MEMREG = Registry.CurrentUser.OpenSubKey(MEMREG, RegistryKeyPermissionCheck.ReadWriteSubTree)
 		Dim MEMREGVALUENAMES() As String = K_MEMREG.GetValueNames()
@@ -47,13 +55,6 @@ Partial Public Class FormMEMORIALINCRA
 			If Mid(VALUE, 1, 3) = "YHH" Then K_MEMREG.DeleteValue(VALUE)
 		Next
 		K_MEMREG.Close()
-		OpenFileDialog1.CheckFileExists = True
-		OpenFileDialog1.ReadOnlyChecked = True
-		OpenFileDialog1.Title = "Selecione Arquivo de Memorial INCRA.."
-		OpenFileDialog1.FileName = XARQM
-		OpenFileDialog1.DefaultExt = "MEM"
-		OpenFileDialog1.Filter = "Arquivo de Memorial INCRA (*.MEM) |*.MEM"
-		OpenFileDialog1.ShowDialog()
 		XARQM = OpenFileDialog1.FileName
 		Text = "MEMORIAL INCRA * " & XARQM
 		LER_DADOSX()

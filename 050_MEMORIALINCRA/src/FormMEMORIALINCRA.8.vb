@@ -19,25 +19,29 @@ Partial Public Class FormMEMORIALINCRA
     Private Sub LER_DADOSX()
         If Not IO.File.Exists(XARQM) Then Exit Sub
         ' File number 2 stays open while the LER_DADOSX00/XXX/XVV readers pull lines from it, and
-        ' is closed only after they return.
+        ' is closed once they return or throw.
         FileOpen(2, XARQM, OpenMode.Input)
-        X00 = LineInput(2)
-        ' "00**INCRA" and "00-*" must be tested before the bare "00**" prefix, which would
-        ' otherwise catch them. Option Compare Text makes all these prefix tests case-insensitive.
-        If Mid(X00, 1, 9) = "00**INCRA" Then
-            LER_DADOSX00()
-        ElseIf Mid(X00, 1, 4) = "00-*" Then
-            LER_DADOSX00()
-        ElseIf Mid(X00, 1, 4) = "00**" Then
-            LER_DADOSXXX()
-        ElseIf Mid(X00, 1, 3) = "01-" Then
-            LER_DADOSXVV()
-        ElseIf Mid(X00, 1, 3) = "00**GERAL" Then
-            MsgBox("*** ESTE ARQUIVO É DO MEMORIAL GERAL, NÃO PODE SER ABERTO AQUI. ***")
-        Else
-            MsgBox("*** FORMATO DE ARQUIVO INVALIDO, NÃO PODE SER ABERTO. ***")
-        End If
-        FileClose(2)
+        Try
+            X00 = LineInput(2)
+            ' "00**INCRA", "00-*" and "00**GERAL" must be tested before the bare "00**" prefix,
+            ' which would otherwise catch them. Option Compare Text makes all these prefix tests
+            ' case-insensitive.
+            If Mid(X00, 1, 9) = "00**INCRA" Then
+                LER_DADOSX00()
+            ElseIf Mid(X00, 1, 4) = "00-*" Then
+                LER_DADOSX00()
+            ElseIf Mid(X00, 1, 9) = "00**GERAL" Then
+                MsgBox("*** ESTE ARQUIVO É DO MEMORIAL GERAL, NÃO PODE SER ABERTO AQUI. ***")
+            ElseIf Mid(X00, 1, 4) = "00**" Then
+                LER_DADOSXXX()
+            ElseIf Mid(X00, 1, 3) = "01-" Then
+                LER_DADOSXVV()
+            Else
+                MsgBox("*** FORMATO DE ARQUIVO INVALIDO, NÃO PODE SER ABERTO. ***")
+            End If
+        Finally
+            FileClose(2)
+        End Try
     End Sub
 
     Private Sub LER_DADOSX00()

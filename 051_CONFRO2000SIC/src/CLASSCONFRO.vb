@@ -640,7 +640,7 @@ Public Class ClassCONFRO
                        Catch ex As System.Net.WebException
                            erro = "ERRO: FALHA DE CONEXAO - " & ex.Message
                            geoJson = ""
-                       Catch ex As Autodesk.AutoCAD.Runtime.Exception
+                       Catch ex As System.Exception
                            erro = "ERRO: " & ex.Message
                            geoJson = ""
                        Catch ex As System.Exception
@@ -942,6 +942,11 @@ Public Class ClassCONFRO
 
         Dim xOA As Integer = XJSON.IndexOf("["c, xChv)
         If xOA < 0 Then Return ""
+        ' The block starts at the first ring, the last "[[" before its first number, so the
+        ' holes and the other parts of a multipart parcel stay out of the one outline.
+        Do While xOA + 2 < XJSON.Length AndAlso XJSON(xOA + 2) = "["c
+            xOA += 1
+        Loop
 
         Dim xDep As Integer = 0, xOF As Integer = -1
         Dim i As Integer
@@ -1108,7 +1113,7 @@ Public Class ClassCONFRO
                         pI.Add(vn)
                 End Select
             Next
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             Return New ResultBuffer(
             New TypedValue(5005, "ERRO: " & ex.Message))
         End Try
@@ -1158,7 +1163,7 @@ Public Class ClassCONFRO
             System.IO.File.WriteAllText(caminho & ".cpg", "ISO-8859-1",
        System.Text.Encoding.ASCII) 'o dbf do sicar usa a codificação ISO-8859-1
 
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             Return New ResultBuffer(New TypedValue(5005, "ERRO: " & ex.Message))
         End Try
 

@@ -35,7 +35,8 @@ namespace WebStandIn
             new Parcel { Layer = "SNCI:SNCI-Brasil", Id = "SNCI-Brasil.102",
                 Properties = new[] { "nome_imove", "SITIO SANTA LUZIA", "cod_imovel", "950.068.477.508-3", "num_certif", "080102000031-07",
                     "num_proces", "54170.004321/2005-02", "data_certi", "2005-03-02", "qtd_area_p", "#48.9002", "sr", "SR-06", "uf_municip", "MG-CURVELO" },
-                Coordinates = "[[[[-44.4100,-18.7600],[-44.4050,-18.7600],[-44.4050,-18.7650],[-44.4100,-18.7650],[-44.4100,-18.7600]]]]" },
+                Coordinates = "[[[[-44.4100,-18.7600],[-44.4050,-18.7600],[-44.4050,-18.7650],[-44.4100,-18.7650],[-44.4100,-18.7600]],"
+                    + "[[-44.4080,-18.7620],[-44.4070,-18.7620],[-44.4070,-18.7630],[-44.4080,-18.7620]]]]" }, // with a hole
             new Parcel { Layer = "SIGEF:SIGEF-Brasil", Id = "SIGEF-Brasil.7001",
                 Properties = new[] { "parcela_co", "3f6b2a10-8c4e-4d7a-9b1e-2a5c7d9e0f11", "rt", "JOAO P. SILVA", "art", "MG20230012345",
                     "situacao_i", "REGISTRADA", "codigo_imo", "950.068.477.494-0", "status", "CERTIFICADA", "nome_area", "FAZENDA BOA VISTA - GLEBA A",
@@ -53,7 +54,8 @@ namespace WebStandIn
             new Parcel { Layer = "sicar:sicar_imoveis_sp", Id = "sicar_imoveis_sp.90331",
                 Properties = new[] { "cod_imovel", "SP-3550308-0F9E8D7C6B5A49382716A5B4C3D2E1F0", "status_imovel", "PE", "area", "#12.0075",
                     "condicao", "Analisado", "uf", "SP", "municipio", "Sao Paulo", "m_fiscal", "#2.4015", "tipo_imovel", "IRU" },
-                Coordinates = "[[[[-46.7001,-23.8002],[-46.6950,-23.8002],[-46.6950,-23.8050],[-46.7001,-23.8050],[-46.7001,-23.8002]]]]" },
+                Coordinates = "[[[[-46.7001,-23.8002],[-46.6950,-23.8002],[-46.6950,-23.8050],[-46.7001,-23.8050],[-46.7001,-23.8002]]],"
+                    + "[[[-46.6900,-23.8002],[-46.6850,-23.8002],[-46.6850,-23.8050],[-46.6900,-23.8002]]]]" }, // two parts
         };
 
         [Route("api.example/api/mapaapi/solicitar-token")]

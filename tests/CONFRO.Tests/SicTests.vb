@@ -71,6 +71,9 @@ Public Class SicTests
         Dim pts = DirectCast(f(8), List(Of Object))
         Assert.Equal(5, pts.Count)
         Assert.Equal(New Object() {-18.768, -44.4195}, DirectCast(pts(2), List(Of Object)).ToArray())
+        ' A property of two parts gives the outline of its first part.
+        Dim sp = DirectCast(DirectCast(Lisp.Tree(Cad.FCCONSULTASICAR(A("SP-3550308-0F9E8D7C6B5A49382716A5B4C3D2E1F0")))(0), List(Of Object)).Single(), List(Of Object))
+        Assert.Equal(5, DirectCast(sp(8), List(Of Object)).Count)
 
         Assert.Equal(New Object() {Nothing}, Lisp.Tree(Cad.FCCONSULTASICAR(A("MG-3120904-0000"))).ToArray())
         Assert.StartsWith("ERRO: FALHA DE CONEXAO", CStr(Lisp.Tree(Cad.FCCONSULTASICAR(A("XX-0000000-1")))(0)))

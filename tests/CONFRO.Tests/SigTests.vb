@@ -84,6 +84,8 @@ Public Class SigTests
         ' Not a cod_imovel: the certificate number (second field tried) finds the other parcel.
         Dim byCert = DirectCast(DirectCast(Lisp.Tree(Cad.FCCONSULTASNCI(G("080102000031-07")))(0), List(Of Object))(0), List(Of Object))
         Assert.Equal("SITIO SANTA LUZIA", byCert(0))
+        ' That parcel has a hole: its outline is the outer ring alone.
+        Assert.Equal(5, DirectCast(byCert(8), List(Of Object)).Count)
 
         Dim none = Lisp.Tree(Cad.FCCONSULTASNCI(G("999.999.999.999-9")))
         Assert.Equal(New Object() {Nothing}, none.ToArray())

@@ -79,8 +79,9 @@ Public Class EltanexTests
 
         Dim rtm = Vals(Cad.FCGEORTM(Rb(CShort(3), -23.5, -46.6, CShort(45), "S", "W")))
         Near(2399191.5358, rtm(0), 0.001) : Near(236560.573, rtm(1), 0.001)
-        ' FCRTMGEO (41 message boxes, closed by Dialogs) hands back the point that FCGEORTM came from.
+        ' FCRTMGEO hands back the point that FCGEORTM came from, with no message box of its own.
         Dim back = Vals(Cad.FCRTMGEO(Rb(CShort(3), CDbl(rtm(1)), CDbl(rtm(0)), CShort(45), "S", "W")))
+        Assert.DoesNotContain(Dialogs.Seen, Function(m) m.StartsWith("E4 = "))
         Near(-23.5, back(0), 0.0000001) : Near(-46.6, back(1), 0.0000001)
         Near(-23.5, back(0), 0.000000001)
         Dim tm = Vals(Cad.FCGEORTM2(Rb(CShort(3), -23.5, -46.6, 45.0, 500000.0, 10000000.0, 0.9996, "S", "W")))

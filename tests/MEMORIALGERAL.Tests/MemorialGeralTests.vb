@@ -174,6 +174,24 @@ Public Class MemorialGeralTests
         End Using
     End Sub
 
+    ' A datum template disables TXT06, and SIMPLES-MG also moves it onto TXT10's place; the next
+    ' template gets it back enabled and in its own place.
+    <Fact>
+    Public Sub Template_switch_gives_the_datum_box_back()
+        Seed(4)
+        Dim f = Open()
+        Dim pick = Sub(name As String) f.ComboBox10.SelectedIndex = f.ComboBox10.FindString(name)
+        pick("SIMPLES-MG")
+        pick("SIMPLES-RS1")
+        Assert.Equal("Comarca", f.LBL06.Text)
+        Assert.True(f.TXT06.Enabled)
+        pick("SIMPLES-MG")
+        pick("DER-PR")
+        Assert.InRange(f.TXT06.Right, 0, f.TXT10.Left)
+        f.Close()
+        NoErrors()
+    End Sub
+
     <Fact>
     Public Sub Vertices_edited_and_scale_factor_and_convergence_saved()
         Seed(4)

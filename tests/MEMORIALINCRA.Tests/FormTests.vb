@@ -150,6 +150,41 @@ Public Class FormTests
         Assert.Contains(";26-7000100;", vertices(1))
     End Sub
 
+    ' Opening: Cancel keeps the registry, a general memorial is refused, and a file whose vertex
+    ' count is not a number stops there without keeping the file number from the next opening.
+    <Fact>
+    Public Sub MemFileOpenCancelledRefusedOrBadVertexCount()
+        NewKey("YHH01", "1").Close()
+        Dim dir = TempDir()
+        Dim geral = Path.Combine(dir, "geral.MEM"), curto = Path.Combine(dir, "curto.MEM"), bom = Path.Combine(dir, "bom.MEM")
+        File.WriteAllLines(geral, {"00**GERAL", "01-", "02-Fazenda Geral"})
+        File.WriteAllLines(curto, MemLines("00**INCRA").Take(20).Select(Function(l) l.Replace("Alfa", "Curta")).Concat({"20-dois"}))
+        File.WriteAllLines(bom, MemLines("00**INCRA"))
+        Dim kept As Object = Nothing, refused As String = Nothing
+        Drive(Sub()
+                  Dim f = Shown(Of FormMEMORIALINCRA)()
+                  Dim imovel = Function() Read(f, Function() Ctl(Of TextBox)(f, "TXTIMOVEL").Text)
+                  Click(f, "CMDABRIRDADOS")
+                  AnswerFileDialog(f, "OpenFileDialog1", Nothing)
+                  Threading.Thread.Sleep(300)
+                  kept = RegValue("YHH01")
+                  Click(f, "CMDABRIRDADOS")
+                  AnswerFileDialog(f, "OpenFileDialog1", geral)
+                  WaitUntil(Function() Dialogs.Seen.Any(Function(m) m.Contains("MEMORIAL GERAL")), "general memorial refused")
+                  refused = imovel()
+                  Click(f, "CMDABRIRDADOS")
+                  AnswerFileDialog(f, "OpenFileDialog1", curto)
+                  WaitUntil(Function() imovel() = "Fazenda Curta", "short file read")
+                  Click(f, "CMDABRIRDADOS")
+                  AnswerFileDialog(f, "OpenFileDialog1", bom)
+                  WaitUntil(Function() imovel() = "Fazenda Alfa", "next file read")
+                  Click(f, "CMDSAIR")
+              End Sub,
+              Sub() Call New ClassMEMORIALINCRA().NewCmd1())
+        Assert.Equal("1", kept)
+        Assert.Equal("", refused)
+    End Sub
+
     Private Shared Function MemLines(format As String) As List(Of String)
         Dim l As New List(Of String)
         Dim head = {"02-Fazenda Alfa", "03-Joao Lima", "04-Lages", "05-SC", "06-Lages", "07-555"}

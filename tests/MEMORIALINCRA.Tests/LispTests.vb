@@ -33,7 +33,7 @@ Public Class LispTests
     End Sub
 
     ' FCMEMOXML writes the rows of a spreadsheet-XML file to a .csv of the same name (trailing
-    ' empty cells dropped).
+    ' empty cells dropped, a cell with a comma quoted).
     <Fact>
     Public Sub XmlSpreadsheetToCsv()
         Dim dir = TempDir()
@@ -42,10 +42,10 @@ Public Class LispTests
         Dim doc As New XDocument(New XElement(ss + "Workbook",
             New XElement(ss + "DocumentProperties"), New XElement(ss + "OfficeDocumentSettings"), New XElement(ss + "ExcelWorkbook"), New XElement(ss + "Styles"),
             New XElement(ss + "Worksheet", New XElement(ss + "Table", New XElement(ss + "Column"),
-                row({"PONTO", "E", "N", ""}), row({"M-0001", "500000.00", "7000000.00", ""})))))
+                row({"PONTO", "E", "N", ""}), row({"M-0001", "500000.00", "7000000.00", ""}), row({"M-0002", "Rua A, 10"})))))
         doc.Save(Path.Combine(dir, "pontos.xml"))
         Assert.Equal(New Object() {1}, Values(New ClassMEMORIALINCRA().FCMEMOMOXML(Args(Path.Combine(dir, "pontos.xml")))))
-        Assert.Equal({"PONTO,E,N", "M-0001,500000.00,7000000.00"}, File.ReadAllLines(Path.Combine(dir, "pontos.csv")))
+        Assert.Equal({"PONTO,E,N", "M-0001,500000.00,7000000.00", "M-0002,""Rua A, 10"""}, File.ReadAllLines(Path.Combine(dir, "pontos.csv")))
     End Sub
 
     ' FCMEMOUMAP opens the map in the browser with a marker at the point given.
@@ -63,7 +63,8 @@ Public Class LispTests
     End Sub
 
     ' FCODSVB fills the header cells of the first sheet and the vertex rows (from row 12) of the
-    ' sheet named in the text file, and stores the .ods.
+    ' sheet named in the text file, and stores the .ods. A vertex line short of fields throws, and
+    ' the next call still opens its text file.
     <Fact>
     Public Sub OdsSheetFilledAndReadBack()
         Dim dir = TempDir()
@@ -85,6 +86,9 @@ Public Class LispTests
         File.WriteAllLines(txt, {"XX1;NM-Fazenda Alfa;MAT-8765;COM-Lages;UF--SC",
                                  "M-0001;A;B;C;D;E;F;G;H;I;J;L", "M-0002;1;2;3;4;5;6;7;8;9;10;11"})
         OfficeStandIn.ProgIds.Install()
+        Dim shortTxt = Path.Combine(dir, "curto.txt")
+        File.WriteAllLines(shortTxt, {"XX1;NM-A;MAT-1;COM-B;UF--SC", "M-0001;A;B"})
+        Assert.ThrowsAny(Of Exception)(Sub() Call New ClassMEMORIALINCRA().FCODSVB(Args(ods, shortTxt)))
         Assert.Equal(New Object() {1}, Values(New ClassMEMORIALINCRA().FCODSVB(Args(ods, txt))))
         Assert.Equal("Fazenda Alfa", OdsCell(ods, 0, 1, 5))
         Assert.Equal("8765", OdsCell(ods, 0, 1, 9))

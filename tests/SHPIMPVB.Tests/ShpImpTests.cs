@@ -77,6 +77,17 @@ public class ShpImpTests
         Assert.Contains("** NOME;Área São João\n", File.ReadAllText(Path.Combine(dir, "lote.TXT"), Encoding.UTF8).Replace("\r\n", "\n"));
     }
 
+    // A .cpg naming a code page the runtime does not know is said; the text is then read as UTF-8.
+    [Fact]
+    public void UnknownCpgIsReported()
+    {
+        string dir = NewTemp();
+        string shp = Path.Combine(dir, "lote.shp");
+        Shapefile.WriteAllFeatures(new[] { F(Gf.CreatePoint(new Coordinate(1, 2)), "Lote", 1) }, shp);
+        File.WriteAllText(Path.ChangeExtension(shp, ".cpg"), "CP1252");
+        Assert.Contains("Aviso: .cpg", RunMain(shp));
+    }
+
     // A deleted DBF record keeps its place, so the next shape keeps its own attributes.
     [Fact]
     public void DeletedDbfRecordKeepsShapePairing()
