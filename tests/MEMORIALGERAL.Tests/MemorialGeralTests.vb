@@ -183,13 +183,15 @@ Public Class MemorialGeralTests
         Dim pick = Sub(name As String) f.ComboBox10.SelectedIndex = f.ComboBox10.FindString(name)
         pick("SIMPLES-MG")
         pick("SIMPLES-RS1")
-        Assert.Equal("Comarca", f.LBL06.Text)
-        Assert.True(f.TXT06.Enabled)
+        Dim label = f.LBL06.Text, enabled = f.TXT06.Enabled
         pick("SIMPLES-MG")
         pick("DER-PR")
-        Assert.InRange(f.TXT06.Right, 0, f.TXT10.Left)
+        Dim right = f.TXT06.Right, nextLeft = f.TXT10.Left
         f.Close()
         NoErrors()
+        Assert.Equal("Comarca", label)
+        Assert.True(enabled)
+        Assert.InRange(right, 0, nextLeft)
     End Sub
 
     <Fact>
