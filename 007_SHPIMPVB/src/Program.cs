@@ -330,15 +330,16 @@ namespace SHPIMPVB
                 string cpgPath = Path.ChangeExtension(dbfPath, ".cpg");
                 if (File.Exists(cpgPath))
                 {
+                    string cp = "";
                     try
                     {
-                        string cp = File.ReadAllText(cpgPath).Trim();
+                        cp = File.ReadAllText(cpgPath).Trim();
                         // A code page number ("1252", "ANSI 1252") is not an encoding name.
                         var num = System.Text.RegularExpressions.Regex.Match(cp, @"^(?:ANSI\s*)?(\d+)$", System.Text.RegularExpressions.RegexOptions.IgnoreCase);
                         dbfEncoding = num.Success ? Encoding.GetEncoding(int.Parse(num.Groups[1].Value)) : Encoding.GetEncoding(cp);
                     }
                     // A code page the runtime does not know is said, and the text is read as UTF-8.
-                    catch (Exception ex) { Console.WriteLine("Aviso: .cpg nao reconhecido, texto lido como UTF-8: " + ex.Message); }
+                    catch { Console.WriteLine("Aviso: .cpg \"" + cp + "\" nao reconhecido, texto lido como UTF-8."); }
                 }
 
                 // records
