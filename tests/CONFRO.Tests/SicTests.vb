@@ -143,6 +143,8 @@ Public Class SicTests
         Assert.Equal("ERRO: ARGUMENTOS INSUFICIENTES", Lisp.Tree(Cad.FCSICARSHP(A(Path.Combine(dir, "a"), "N" & vbTab & "V")))(0))
         Assert.Equal("ERRO: GEOMETRIA INSUFICIENTE", Lisp.Tree(Cad.FCSICARSHP(A(Path.Combine(dir, "a"), "N", "(", "(", "(", 1.0, 2.0, ")", "(", 3.0, 4.0, ")", ")", ")")))(0))
         Assert.Equal("ERRO: CAMINHO NAO INFORMADO", Lisp.Tree(Cad.FCEXPORTASHP(A("", "N", "(", 1.0, 2.0, ")", "(", 3.0, 4.0, ")", "(", 5.0, 1.0, ")")))(0))
+        ' A folder that does not exist is an IO error, answered as text too.
+        Assert.StartsWith("ERRO: ", CStr(Lisp.Tree(Cad.FCEXPORTASHP(A(Path.Combine(dir, "falta", "x.shp"), "N", "(", 1.0, 2.0, ")", "(", 3.0, 4.0, ")", "(", 5.0, 1.0, ")")))(0)))
         Assert.Equal("ERRO: CODIGO NAO INFORMADO", Lisp.Tree(Cad.FCCONSULTASICAR(A("")))(0))
     End Sub
 
