@@ -709,8 +709,9 @@ Public Class ClassCONFRO
     End Function
 
     ''' <summary>
-    ''' Collects every number in order and skips brackets and commas, so all the rings and polygons
-    ''' of a block would flatten into one list; SNCICOORDS hands it one ring. Parsing uses the invariant culture, so "." is the decimal separator.
+    ''' Collects every number in order and skips brackets and commas, so the rings of a block would
+    ''' flatten into one list; SNCICOORDS hands it a single ring. Parsing uses the invariant culture,
+    ''' so "." is the decimal separator.
     ''' "[[-48.1,-12.3]]" gives -48.1 and -12.3.
     ''' </summary>
     Private Function SNCINUMS(ByVal XBLOCO As String) As List(Of Double)
